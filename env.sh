@@ -24,3 +24,21 @@ sspr_apt mono-complete xvfb xauth || return 1
 export MONO_IOMAP=all
 export MONO_EVENTLOG_TYPE="local:$SSPR_WORK/eventlog"
 mkdir -p "$SSPR_WORK/eventlog"
+
+# MariaDB: the engine behind the SQL Server stand-in. Data directory in the work folder, run as
+# root, on 127.0.0.1:3306 and the socket below; a server already answering there is used as is.
+sspr_apt mariadb-server mariadb-client || return 1
+export SSPR_MARIADB_SOCK=/tmp/sspr-mariadb.sock
+if ! mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null 2>&1; then
+  if [ ! -d "$SSPR_WORK/mariadb/mysql" ]; then
+    mariadb-install-db --user=root --datadir="$SSPR_WORK/mariadb" --lower-case-table-names=1 \
+      --skip-test-db >"$SSPR_WORK/mariadb-install.log" 2>&1 || { cat "$SSPR_WORK/mariadb-install.log" >&2; return 1; }
+  fi
+  setsid mariadbd --user=root --datadir="$SSPR_WORK/mariadb" --socket="$SSPR_MARIADB_SOCK" \
+    --bind-address=127.0.0.1 --port=3306 --lower-case-table-names=1 --skip-name-resolve \
+    --pid-file="$SSPR_WORK/mariadb.pid" --log-error="$SSPR_WORK/mariadb.err" </dev/null >/dev/null 2>&1 &
+  for _ in $(seq 60); do
+    mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null 2>&1 && break; sleep 0.5
+  done
+  mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null || { tail "$SSPR_WORK/mariadb.err" >&2; return 1; }
+fi
