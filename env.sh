@@ -42,3 +42,27 @@ if ! mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null 2>&1; th
   done
   mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null || { tail "$SSPR_WORK/mariadb.err" >&2; return 1; }
 fi
+
+# SQL Server stand-in (stubs/SqlServer): TDS on 127.0.0.1:1433 and SSRP on UDP 127.0.0.1:1434
+# (instance SQLEXPRESS), every statement handed on to the MariaDB above. Built with the dotnet
+# SDK into the work folder and started when nothing answers on 1433; log in .work/sqlserver.log,
+# failed or ignored statements in .work/sqlserver-failed.log.
+# Integrated Security: Mono's SqlClient needs a GSSAPI mechanism (gss-ntlmssp) and a user file.
+sspr_apt gss-ntlmssp || return 1
+export NTLM_USER_FILE="$SSPR_WORK/ntlm-user"
+[ -s "$NTLM_USER_FILE" ] || echo "SSPR:sspr:sspr" >"$NTLM_USER_FILE"
+sspr_sql_up() { (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; }
+if ! sspr_sql_up; then
+  dotnet build "$SSPR_ROOT/stubs/SqlServer/SqlServer.csproj" -o "$SSPR_WORK/sqlserver" \
+    >"$SSPR_WORK/sqlserver-build.log" 2>&1 || { tail -20 "$SSPR_WORK/sqlserver-build.log" >&2; return 1; }
+  setsid dotnet "$SSPR_WORK/sqlserver/SqlServerStandIn.dll" --socket "$SSPR_MARIADB_SOCK" \
+    --log-dir "$SSPR_WORK" </dev/null >>"$SSPR_WORK/sqlserver.log" 2>&1 &
+  for _ in $(seq 60); do sspr_sql_up && break; sleep 0.5; done
+  sspr_sql_up || { tail "$SSPR_WORK/sqlserver.log" >&2; return 1; }
+fi
+
+# The programs find the database server in Mono's registry (HKLM\SOFTWARE\Jalremex AG\SSPR).
+if ! grep -qs 'name="dbServer"' "/etc/mono/registry/LocalMachine/software/jalremex ag/sspr/values.xml"; then
+  csharp -e 'var k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(@"SOFTWARE\Jalremex AG\SSPR");
+    if (k.GetValue("dbServer") == null) k.SetValue("dbServer", @"localhost\SQLEXPRESS"); k.Close();' >/dev/null || return 1
+fi
