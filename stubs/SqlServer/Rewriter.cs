@@ -125,6 +125,12 @@ sealed class Rewriter
         return i;
     }
 
+    static Tok Prev(List<Tok> t, int i, int s0)
+    {
+        for (int k = i - 1; k >= s0; k--) if (t[k].Kind != TK.Space) return t[k];
+        return null;
+    }
+
     static int Match(List<Tok> t, int i, int e)
     {
         int d = 0;
@@ -331,6 +337,17 @@ sealed class Rewriter
             string type = CaseType(t, i, end);
             sb.Append(type != null ? $"{H}.to_{type}(" : "").Append(k.Text).Append(Render(t, i + 1, end + 1)).Append(type != null ? ")" : "");
             return end;
+        }
+        if (up == "ROW_NUMBER" && call && Prev(t, i, s0: 0)?.IsWord("BY") == true)
+        {
+            // EF's paging: ORDER BY row_number() OVER (ORDER BY x) OFFSET ... is ORDER BY x
+            int close = Match(t, nx, e), over = Next(t, close + 1, e);
+            if (over < e && t[over].IsWord("OVER"))
+            {
+                int lp = Next(t, over + 1, e), rp = Match(t, lp, e);
+                int ob = Next(t, lp + 1, rp), by = Next(t, ob + 1, rp);
+                if (t[ob].IsWord("ORDER") && t[by].IsWord("BY")) { sb.Append(Render(t, by + 1, rp).Trim()); return rp; }
+            }
         }
         if (up == "OFFSET")
         {
