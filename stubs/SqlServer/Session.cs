@@ -177,7 +177,23 @@ sealed class Session
                 using var cmd = new MySqlCommand($"CREATE DATABASE {Rewriter.Quote(catalog)}", c);
                 cmd.ExecuteNonQuery();
             }
-            var (code, err) = Tool.Run("mariadb", new[] { $"--socket={_o.MariaDbSocket}", "-uroot", $"--database={catalog}" }, stdinFile: path);
+            // A script with DELIMITER lines (mariadb-dump's) goes through the mariadb client; any
+            // other is sent as one multi-statement batch, so a procedure body needs no DELIMITER.
+            string script = File.ReadAllText(path);
+            var (code, err) = (0, "");
+            if (System.Text.RegularExpressions.Regex.IsMatch(script, @"^\s*DELIMITER\s", System.Text.RegularExpressions.RegexOptions.Multiline | System.Text.RegularExpressions.RegexOptions.IgnoreCase))
+                (code, err) = Tool.Run("mariadb", new[] { $"--socket={_o.MariaDbSocket}", "-uroot", $"--database={catalog}" }, stdinFile: path);
+            else
+            {
+                try
+                {
+                    using var c = new MySqlConnection(ConnectionString(catalog));
+                    c.Open();
+                    using var cmd = new MySqlCommand(script, c) { CommandTimeout = 0 };
+                    cmd.ExecuteNonQuery();
+                }
+                catch (MySqlException e) { (code, err) = (1, e.Message); }
+            }
             if (code != 0)
             {
                 using (var c = new MySqlConnection(ConnectionString(null)))
