@@ -18,7 +18,9 @@ static class Results
         while (rd.Read())
         {
             for (int i = 0; i < values.Length; i++) values[i] = rd.IsDBNull(i) ? null : rd.GetValue(i);
-            w.Row(types, values);
+            var row = new TokenWriter();   // a row goes out whole or not at all
+            row.Row(types, values);
+            w.Raw(row.ToArray());
             n++;
         }
         return n;

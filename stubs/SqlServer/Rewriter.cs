@@ -60,6 +60,12 @@ sealed class Rewriter
             "IF(TABLE_TYPE = 'VIEW', 'V', 'U') AS type FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE() " +
             $"UNION ALL SELECT ROUTINE_NAME, {H}.object_id(DATABASE(), ROUTINE_NAME, NULL), 1, IF(ROUTINE_TYPE = 'PROCEDURE', 'P', 'FN') " +
             "FROM information_schema.ROUTINES WHERE ROUTINE_SCHEMA = DATABASE()",
+        ["sys.columns"] = $"SELECT COLUMN_NAME AS name, {H}.object_id(DATABASE(), TABLE_NAME, NULL) AS object_id, {H}.to_int(ORDINAL_POSITION) AS column_id, " +
+            "IF(IS_NULLABLE = 'YES', 1, 0) AS is_nullable, IF(EXTRA LIKE '%auto_increment%', 1, 0) AS is_identity FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE()",
+        ["sys.indexes"] = $"SELECT DISTINCT INDEX_NAME AS name, {H}.object_id(DATABASE(), TABLE_NAME, NULL) AS object_id, IF(INDEX_NAME = 'PRIMARY', 1, 0) AS is_primary_key, " +
+            "IF(NON_UNIQUE = 0, 1, 0) AS is_unique FROM information_schema.STATISTICS WHERE TABLE_SCHEMA = DATABASE()",
+        ["sys.foreign_keys"] = $"SELECT CONSTRAINT_NAME AS name, {H}.object_id(DATABASE(), CONSTRAINT_NAME, NULL) AS object_id, {H}.object_id(DATABASE(), TABLE_NAME, NULL) AS parent_object_id, " +
+            $"{H}.object_id(DATABASE(), REFERENCED_TABLE_NAME, NULL) AS referenced_object_id FROM information_schema.REFERENTIAL_CONSTRAINTS WHERE CONSTRAINT_SCHEMA = DATABASE()",
         ["information_schema.tables"] = "SELECT TABLE_SCHEMA AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, TABLE_NAME, " +
             "IF(TABLE_TYPE = 'VIEW', 'VIEW', 'BASE TABLE') AS TABLE_TYPE FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE()",
         ["information_schema.columns"] = "SELECT TABLE_SCHEMA AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, TABLE_NAME, COLUMN_NAME, ORDINAL_POSITION, " +
@@ -103,8 +109,27 @@ sealed class Rewriter
         "OVER", "PARTITION", "ASC", "DESC", "ESCAPE", "IF", "RETURN", "PRINT", "EXEC", "EXECUTE",
     };
 
+    /// <summary>T-SQL column types in CREATE/ALTER TABLE; the argument is the text in parentheses (or null).</summary>
+    public static readonly Dictionary<string, Func<string, string>> ColumnTypes = new(StringComparer.OrdinalIgnoreCase)
+    {
+        ["int"] = _ => "INT", ["integer"] = _ => "INT", ["bigint"] = _ => "BIGINT", ["smallint"] = _ => "SMALLINT",
+        ["tinyint"] = _ => "TINYINT UNSIGNED", ["bit"] = _ => "TINYINT(1)",
+        ["decimal"] = a => $"DECIMAL({a ?? "18, 0"})", ["numeric"] = a => $"DECIMAL({a ?? "18, 0"})",
+        ["money"] = _ => "DECIMAL(19, 4)", ["smallmoney"] = _ => "DECIMAL(10, 4)", ["float"] = _ => "DOUBLE", ["real"] = _ => "FLOAT",
+        ["nvarchar"] = a => Max(a) ? "LONGTEXT" : $"VARCHAR({a ?? "1"})", ["varchar"] = a => Max(a) ? "LONGTEXT" : $"VARCHAR({a ?? "1"})",
+        ["nchar"] = a => $"CHAR({a ?? "1"})", ["char"] = a => $"CHAR({a ?? "1"})",
+        ["ntext"] = _ => "LONGTEXT", ["text"] = _ => "LONGTEXT", ["xml"] = _ => "LONGTEXT", ["sysname"] = _ => "VARCHAR(128)",
+        ["varbinary"] = a => Max(a) ? "LONGBLOB" : $"VARBINARY({a ?? "1"})", ["binary"] = a => $"BINARY({a ?? "1"})", ["image"] = _ => "LONGBLOB",
+        ["datetime"] = _ => "DATETIME(3)", ["smalldatetime"] = _ => "DATETIME", ["date"] = _ => "DATE",
+        ["datetime2"] = a => $"DATETIME({Math.Min(6, int.Parse(a ?? "6"))})", ["datetimeoffset"] = a => $"DATETIME({Math.Min(6, int.Parse(a ?? "6"))})",
+        ["time"] = a => $"TIME({Math.Min(6, int.Parse(a ?? "6"))})", ["uniqueidentifier"] = _ => "CHAR(36)",
+    };
+
+    static bool Max(string a) => a != null && a.Trim().Equals("max", StringComparison.OrdinalIgnoreCase);
+
     readonly Func<string, string> _var;
     readonly long _rowCount;
+    bool _ddl;
 
     /// <param name="var">Gives the MariaDB text for a T-SQL variable or parameter (a literal or a user variable).</param>
     /// <param name="rowCount">@@ROWCOUNT: the row count of the statement before.</param>
@@ -113,7 +138,37 @@ sealed class Rewriter
     public string Rewrite(List<Tok> toks)
     {
         var t = toks.Where(x => x.Significant || x.Kind == TK.Space).ToList();
+        var words = t.Where(x => x.Significant).Take(3).Select(x => x.Up).ToList();
+        _ddl = words.Count > 1 && words[0] is "CREATE" or "ALTER" && (words[1] is "TABLE" or "INDEX" or "UNIQUE" or "CLUSTERED" or "NONCLUSTERED");
+        if (_ddl) t = DefaultFor(t);
         return Render(t, 0, t.Count).Trim();
+    }
+
+    /// <summary>Statements that have no MariaDB counterpart and change nothing there.</summary>
+    public static bool Ignored(List<Tok> toks)
+    {
+        var w = toks.Where(x => x.Significant).ToList();
+        if (w.Count > 3 && w[0].Up == "ALTER" && w[1].Up == "TABLE" && w.Any(x => x.IsWord("CHECK") || x.IsWord("NOCHECK")) && w.Any(x => x.IsWord("CONSTRAINT"))
+            && !w.Any(x => x.IsWord("ADD"))) return true;                                  // ALTER TABLE t [NO]CHECK CONSTRAINT x
+        string proc = w.Count > 1 && w[0].Up is "EXEC" or "EXECUTE" ? w.Where(x => x.IsName).Skip(1).LastOrDefault()?.Name ?? "" : "";
+        return proc.Equals("sp_addextendedproperty", StringComparison.OrdinalIgnoreCase) || proc.Equals("sp_updateextendedproperty", StringComparison.OrdinalIgnoreCase);
+    }
+
+    /// <summary>ALTER TABLE t ADD CONSTRAINT c DEFAULT (x) FOR col -> ALTER TABLE t ALTER COLUMN col SET DEFAULT (x).</summary>
+    static List<Tok> DefaultFor(List<Tok> t)
+    {
+        int add = t.FindIndex(x => x.IsWord("ADD"));
+        int def = t.FindIndex(x => x.IsWord("DEFAULT"));
+        int fr = t.FindLastIndex(x => x.IsWord("FOR"));
+        if (add < 0 || def < add || fr < def || t.FindIndex(add, def - add, x => x.IsWord("CONSTRAINT")) < 0) return t;
+        int col = Next(t, fr + 1, t.Count);
+        if (col >= t.Count) return t;
+        var r = t.Take(add).ToList();
+        r.Add(new Tok { Kind = TK.Word, Text = "ALTER COLUMN " });
+        r.Add(t[col]);
+        r.Add(new Tok { Kind = TK.Word, Text = " SET DEFAULT" });
+        r.AddRange(t.Skip(def + 1).Take(fr - def - 1));
+        return r;
     }
 
     public static string Quote(string name) => "`" + name.Replace("`", "``") + "`";
@@ -270,10 +325,15 @@ sealed class Rewriter
         }
 
         var k = t[i];
-        if (k.Kind == TK.Ident) { sb.Append(Quote(k.Value)); return i; }
-        string up = k.Up;
         int nx = Next(t, i + 1, e);
         bool call = nx < e && t[nx].Kind == TK.LParen;
+        if (_ddl)
+        {
+            int r = Ddl(t, i, e, nx, call, sb);
+            if (r >= 0) return r;
+        }
+        if (k.Kind == TK.Ident) { sb.Append(Quote(k.Value)); return i; }
+        string up = k.Up;
 
         if (call && up is "CAST" or "TRY_CAST" or "CONVERT" or "TRY_CONVERT")
         {
@@ -380,6 +440,45 @@ sealed class Rewriter
         }
         sb.Append(k.Text);
         return i;
+    }
+
+    /// <summary>CREATE/ALTER TABLE and CREATE INDEX: column types, IDENTITY, and the storage clauses
+    /// MariaDB has no use for. Returns the last token used, or -1 when the token is not one of these.</summary>
+    int Ddl(List<Tok> t, int i, int e, int nx, bool call, StringBuilder sb)
+    {
+        var k = t[i];
+        var prev = Prev(t, i, 0);
+        if (prev != null && prev.IsName && !prev.IsWord("TABLE") && !prev.IsWord("ON") && ColumnTypes.TryGetValue(k.Name, out var map))
+        {
+            string arg = null; int end = i;
+            if (call) { int c = Match(t, nx, e); arg = string.Concat(t.Skip(nx + 1).Take(c - nx - 1).Select(x => x.Text)).Trim(); end = c; }
+            sb.Append(map(arg));
+            return end;
+        }
+        if (k.Kind != TK.Word) return -1;
+        switch (k.Up)
+        {
+            case "IDENTITY": sb.Append("AUTO_INCREMENT"); return call ? Match(t, nx, e) : i;
+            case "CLUSTERED": case "NONCLUSTERED": return i;
+            case "WITH":
+                if (call) return Match(t, nx, e);                                         // index options
+                if (nx < e && (t[nx].IsWord("CHECK") || t[nx].IsWord("NOCHECK"))) return nx;
+                return -1;
+            case "TEXTIMAGE_ON": return nx;
+            case "ON":
+                if (nx < e && t[nx].IsName && t[nx].Name.Equals("PRIMARY", StringComparison.OrdinalIgnoreCase)) return nx;
+                return -1;
+            case "CONSTRAINT":
+                {
+                    int after = nx < e ? Next(t, nx + 1, e) : e;
+                    if (after < e && t[after].IsWord("DEFAULT")) return nx;                    // a named default: MariaDB takes no name
+                    return -1;
+                }
+            case "ALTER":
+                if (i > 0 && nx < e && t[nx].IsWord("COLUMN")) { sb.Append("MODIFY"); return i; }
+                return -1;
+            default: return -1;
+        }
     }
 
     static int CaseEnd(List<Tok> t, int i, int e)

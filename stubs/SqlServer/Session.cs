@@ -420,6 +420,12 @@ sealed class Session
             WriteError(w, e);
             return false;
         }
+        catch (Exception e) when (e is not IOException and not SocketException)
+        {
+            Log.Failed(_id, _catalog, sql, null, "stand-in error: " + e);
+            WriteError(w, new SqlError(50000, "SQL Server stand-in error: " + e.Message));
+            return false;
+        }
     }
 
     void WriteError(TokenWriter w, SqlError e)
@@ -504,6 +510,7 @@ sealed class Session
                 }
             case "RETURN": throw new ReturnSignal();
         }
+        if (Rewriter.Ignored(toks)) { Log.Failed(_id, _catalog, s.Text, null, "ignored (no MariaDB counterpart)"); return; }
         string sql = Rewrite(s.Toks);
         RunSql(w, sql, inProc, s.Text, first);
     }

@@ -45,6 +45,7 @@ static class Lexer
             }
             else if (c == '[') { value = Quoted(s, ref i, ']'); kind = TK.Ident; }
             else if (c == '"') { value = Quoted(s, ref i, '"'); kind = TK.Ident; }
+            else if (c == '`') { value = Quoted(s, ref i, '`'); kind = TK.Ident; }
             else if (c == '\'') { value = Quoted(s, ref i, '\''); kind = TK.Str; }
             else if ((c == 'N' || c == 'n') && i + 1 < n && s[i + 1] == '\'') { i++; value = Quoted(s, ref i, '\''); kind = TK.NStr; }
             else if (c == '0' && i + 1 < n && (s[i + 1] == 'x' || s[i + 1] == 'X'))
@@ -239,7 +240,7 @@ sealed class Parser
                     string w = t.Up;
                     if (w == "CASE") caseDepth++;
                     else if (w == "END" && caseDepth > 0) { caseDepth--; goto add; }
-                    if (prev != null && Starts.Contains(w) && caseDepth == 0 && !Continues(w, prev, first, setSeen, rowSourceSeen, dmlSeen))
+                    if (prev != null && Starts.Contains(w) && caseDepth == 0 && !Continues(w, prev, NextSignificant(_i + 1), first, setSeen, rowSourceSeen, dmlSeen))
                         break;
                     if (w == "ELSE" && caseDepth > 0) goto add;
                     if (first == null) first = w;
@@ -258,7 +259,7 @@ sealed class Parser
         return toks;
     }
 
-    static bool Continues(string w, Tok prev, string first, bool setSeen, bool rowSourceSeen, bool dmlSeen)
+    static bool Continues(string w, Tok prev, Tok next, string first, bool setSeen, bool rowSourceSeen, bool dmlSeen)
     {
         if (w is "ELSE" or "END") return false;
         if (prev.Kind == TK.Comma) return true;             // GRANT SELECT, INSERT / FOR INSERT, UPDATE
@@ -274,8 +275,10 @@ sealed class Parser
                 return first == "WITH" && !dmlSeen;
             case "EXEC": case "EXECUTE":
                 return (first == "INSERT" && !rowSourceSeen) || first is "GRANT" or "DENY" or "REVOKE";
-            case "DROP": case "CREATE": case "ALTER":
-                return first == "ALTER";
+            case "DROP": // ALTER TABLE t DROP [COLUMN|CONSTRAINT] x, but not a DROP TABLE after it
+                return first == "ALTER" && !(next?.Up is "TABLE" or "VIEW" or "PROCEDURE" or "PROC" or "FUNCTION" or "INDEX" or "TRIGGER" or "DATABASE" or "SCHEMA" or "TYPE");
+            case "ALTER": // ALTER TABLE t ALTER COLUMN c ...
+                return first == "ALTER" && next?.Up == "COLUMN";
             case "IF":
                 return p is "TABLE" or "DROP" or "VIEW" or "PROCEDURE" or "PROC" or "FUNCTION" or "INDEX" or "DATABASE" or "SCHEMA" or "TRIGGER" or "COLUMN" or "CONSTRAINT";
             default:
