@@ -264,7 +264,8 @@ sealed class Parser
         if (w is "ELSE" or "END") return false;
         if (prev.Kind == TK.Comma) return true;             // GRANT SELECT, INSERT / FOR INSERT, UPDATE
         string p = prev.Up;
-        if (p is "ON" or "FOR" or "OF" or "AFTER") return true; // ON DELETE CASCADE, FOR UPDATE, INSTEAD OF INSERT
+        if (p is "ON" or "FOR" or "OF" or "AFTER" && w is "INSERT" or "UPDATE" or "DELETE" or "SELECT")
+            return true;                                     // ON DELETE CASCADE, FOR UPDATE, INSTEAD OF INSERT
         switch (w)
         {
             case "SELECT":
