@@ -329,6 +329,9 @@ sealed class Session
             w.ReturnValue(outs[i].ordinal, outs[i].name, outs[i].type.Nullable(), rd.IsDBNull(i) ? null : rd.GetValue(i));
     }
 
+    /// <summary>Transaction names in these requests carry their length in bytes, not characters.</summary>
+    static string TmName(TdsReader r) { int n = r.U8(); return Encoding.Unicode.GetString(r.Bytes(n)); }
+
     void TransactionManager(byte[] body)
     {
         var r = new TdsReader(body);
@@ -339,16 +342,16 @@ sealed class Session
         {
             switch (req)
             {
-                case 5: { byte iso = r.U8(); r.BVarChar(); SetIsolation(iso); Begin(w); break; }
+                case 5: { byte iso = r.U8(); TmName(r); SetIsolation(iso); Begin(w); break; }
                 case 7: case 8:
                     {
-                        string name = r.More ? r.BVarChar() : "";
+                        string name = r.More ? TmName(r) : "";
                         byte flags = r.More ? r.U8() : (byte)0;
                         if (req == 7) Commit(w, true); else Rollback(w, name);
-                        if ((flags & 1) != 0) { byte iso = r.U8(); r.BVarChar(); SetIsolation(iso); Begin(w); }
+                        if ((flags & 1) != 0) { byte iso = r.U8(); TmName(r); SetIsolation(iso); Begin(w); }
                         break;
                     }
-                case 9: { string name = r.BVarChar(); Scalar($"SAVEPOINT {Rewriter.Quote(name)}"); break; }
+                case 9: { string name = TmName(r); Scalar($"SAVEPOINT {Rewriter.Quote(name)}"); break; }
                 default: throw new SqlError(8509, $"Transaction manager request {req} is not supported.");
             }
             w.Done(0xFD, 0, 0, 0);
@@ -510,6 +513,21 @@ sealed class Session
                 }
             case "RETURN": throw new ReturnSignal();
         }
+        if (first == "SELECT" && toks.Count > 2 && toks[1].Kind == TK.Var && toks[2].Kind == TK.Op && toks[2].Text == "=")
+        {
+            // SELECT @v = expr, ... assigns and returns no rows: MariaDB's @v := expr, with the rows dropped
+            var t2 = new List<Tok>(s.Toks);
+            int depth = 0;
+            for (int k = 0; k < t2.Count; k++)
+            {
+                if (t2[k].Kind == TK.LParen) depth++; else if (t2[k].Kind == TK.RParen) depth--;
+                if (depth == 0 && t2[k].IsWord("FROM")) break;
+                if (depth == 0 && t2[k].Kind == TK.Op && t2[k].Text == "=" && t2.Take(k).LastOrDefault(x => x.Significant)?.Kind == TK.Var)
+                    t2[k] = new Tok { Kind = TK.Op, Text = ":=" };
+            }
+            RunSql(w, Rewrite(t2), inProc, s.Text, "ASSIGN");
+            return;
+        }
         if (Rewriter.Ignored(toks)) { Log.Failed(_id, _catalog, s.Text, null, "ignored (no MariaDB counterpart)"); return; }
         string sql = Rewrite(s.Toks);
         RunSql(w, sql, inProc, s.Text, first);
@@ -526,7 +544,13 @@ sealed class Session
             bool results = false; long rows = 0;
             do
             {
-                if (rd.FieldCount > 0)
+                if (rd.FieldCount > 0 && kind == "ASSIGN")
+                {
+                    results = true; rows = 0;
+                    while (rd.Read()) rows++;
+                    w.Done(DoneToken(inProc), (ushort)(TokenWriter.DoneMore | (_noCount ? 0 : TokenWriter.DoneCount)), TokenWriter.CmdSelect, rows);
+                }
+                else if (rd.FieldCount > 0)
                 {
                     results = true;
                     rows = Results.Write(w, rd);
