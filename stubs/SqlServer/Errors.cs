@@ -11,7 +11,14 @@ static class Errors
     {
         [1146] = (m, q) => new SqlError(208, $"Invalid object name '{Original(Quoted(m, 0)?.Split('.').Last(), q)}'."),
         [1054] = (m, q) => new SqlError(207, $"Invalid column name '{Original(Quoted(m, 0)?.Split('.').Last(), q)}'."),
-        [1305] = (m, q) => new SqlError(2812, $"Could not find stored procedure '{Original(Quoted(m, 0)?.Split('.').Last(), q)}'."),
+        [1305] = (m, q) =>
+        {
+            var f = Regex.Match(m, @"^(FUNCTION|PROCEDURE) (\S+) does not exist");
+            string name = f.Success ? f.Groups[2].Value.Split('.').Last() : "";
+            return f.Success && f.Groups[1].Value == "FUNCTION"
+                ? new SqlError(195, $"'{Original(name, q)}' is not a recognized built-in function name.", 15)
+                : new SqlError(2812, $"Could not find stored procedure '{Original(name, q)}'.");
+        },
         [1062] = (m, q) => new SqlError(2627, $"Violation of UNIQUE KEY constraint '{Quoted(m, 1)}'. Cannot insert duplicate key. The duplicate key value is ({Quoted(m, 0)})."),
         [1451] = (m, q) => new SqlError(547, $"The DELETE statement conflicted with the REFERENCE constraint. ({m})"),
         [1452] = (m, q) => new SqlError(547, $"The INSERT statement conflicted with the FOREIGN KEY constraint. ({m})"),

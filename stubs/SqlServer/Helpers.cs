@@ -9,7 +9,7 @@ static class Helpers
 {
     const string H = Rewriter.H;
 
-    static readonly string[] Ddl =
+    static string[] Ddl(string instance) => new[]
     {
         $"CREATE DATABASE IF NOT EXISTS {H} CHARACTER SET utf8mb4",
         $"CREATE OR REPLACE FUNCTION {H}.to_int(v DECIMAL(65,10)) RETURNS INT DETERMINISTIC NO SQL RETURN TRUNCATE(v, 0)",
@@ -22,6 +22,12 @@ static class Helpers
             "RETURN (SELECT CRC32(LOWER(SCHEMA_NAME)) & 0x7FFFFFFF FROM information_schema.SCHEMATA WHERE SCHEMA_NAME = n)",
         $"CREATE OR REPLACE FUNCTION {H}.db_name(i INT) RETURNS VARCHAR(64) READS SQL DATA " +
             "RETURN (SELECT SCHEMA_NAME FROM information_schema.SCHEMATA WHERE CRC32(LOWER(SCHEMA_NAME)) & 0x7FFFFFFF = i LIMIT 1)",
+        // SERVERPROPERTY(name): what this stand-in reports about itself (the version matches LOGINACK)
+        $"CREATE OR REPLACE FUNCTION {H}.serverproperty(p VARCHAR(128)) RETURNS VARCHAR(128) DETERMINISTIC NO SQL RETURN CASE LOWER(p) " +
+            "WHEN 'engineedition' THEN '4' WHEN 'productversion' THEN '15.0.4000.0' WHEN 'productlevel' THEN 'RTM' " +
+            "WHEN 'edition' THEN 'Express Edition (64-bit)' WHEN 'islocaldb' THEN '0' WHEN 'isintegratedsecurityonly' THEN '1' " +
+            $"WHEN 'instancename' THEN '{instance}' WHEN 'machinename' THEN @@hostname WHEN 'servername' THEN CONCAT(@@hostname, '\\\\{instance}') " +
+            "WHEN 'collation' THEN 'SQL_Latin1_General_CP1_CI_AS' ELSE NULL END",
         // OBJECT_ID('[db.][dbo.]name'[, type]): U/table, V/view, P/procedure, FN/function; any other type, or none, finds any kind
         $@"CREATE OR REPLACE FUNCTION {H}.object_id(cur VARCHAR(64), n VARCHAR(400), typ VARCHAR(20)) RETURNS INT READS SQL DATA
 BEGIN
@@ -42,11 +48,11 @@ BEGIN
 END",
     };
 
-    public static void Install(string connectionString)
+    public static void Install(string connectionString, string instance)
     {
         using var c = new MySqlConnection(connectionString);
         c.Open();
-        foreach (var sql in Ddl)
+        foreach (var sql in Ddl(instance))
             using (var cmd = new MySqlCommand(sql, c)) cmd.ExecuteNonQuery();
     }
 }

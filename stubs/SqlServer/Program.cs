@@ -41,7 +41,7 @@ static class Program
             }
         }
         Log.Init(o.LogDir);
-        Helpers.Install($"Server={o.MariaDbSocket};Protocol=Unix;User ID=root;Pooling=false");
+        Helpers.Install($"Server={o.MariaDbSocket};Protocol=Unix;User ID=root;Pooling=false", o.Instance);
 
         var tcp = new TcpListener(IPAddress.Loopback, o.Port);
         tcp.Start();

@@ -32,6 +32,7 @@ sealed class Rewriter
         ["DB_ID"] = a => $"{H}.db_id({(a.Count == 0 ? "DATABASE()" : a[0])})",
         ["OBJECT_ID"] = a => $"{H}.object_id(DATABASE(), {a[0]}, {(a.Count > 1 ? a[1] : "NULL")})",
         ["SCHEMA_NAME"] = _ => "'dbo'",
+        ["SERVERPROPERTY"] = a => $"{H}.serverproperty({a[0]})",
         ["SUSER_SNAME"] = _ => "CURRENT_USER()",
         ["SUSER_NAME"] = _ => "CURRENT_USER()",
         ["USER_NAME"] = _ => "CURRENT_USER()",
@@ -150,6 +151,7 @@ sealed class Rewriter
         var w = toks.Where(x => x.Significant).ToList();
         if (w.Count > 3 && w[0].Up == "ALTER" && w[1].Up == "TABLE" && w.Any(x => x.IsWord("CHECK") || x.IsWord("NOCHECK")) && w.Any(x => x.IsWord("CONSTRAINT"))
             && !w.Any(x => x.IsWord("ADD"))) return true;                                  // ALTER TABLE t [NO]CHECK CONSTRAINT x
+        if (w.Count > 3 && w[0].Up == "ALTER" && w[1].Up == "DATABASE" && w.Any(x => x.IsWord("SET"))) return true; // database options
         string proc = w.Count > 1 && w[0].Up is "EXEC" or "EXECUTE" ? w.Where(x => x.IsName).Skip(1).LastOrDefault()?.Name ?? "" : "";
         return proc.Equals("sp_addextendedproperty", StringComparison.OrdinalIgnoreCase) || proc.Equals("sp_updateextendedproperty", StringComparison.OrdinalIgnoreCase);
     }

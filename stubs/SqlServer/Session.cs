@@ -32,6 +32,7 @@ sealed class Session
     SqlError _lastError;
 
     sealed class ReturnSignal : Exception { }
+    sealed class AlreadyReported : Exception { }   // a nested batch failed and wrote its ERROR token
     sealed record RpcParam(string Name, byte Status, TdsType Type, object Value) { public bool Output => (Status & 1) != 0; }
     sealed record ProcArg(string Name, bool Output, string Expr, string Target);
 
@@ -418,6 +419,7 @@ sealed class Session
             return true;
         }
         catch (ReturnSignal) { return true; }
+        catch (AlreadyReported) { return false; }
         catch (SqlError e)
         {
             WriteError(w, e);
@@ -666,7 +668,7 @@ sealed class Session
             string dyn = Convert.ToString(EvalExpr(inner, s.Text), CultureInfo.InvariantCulture);
             var saved = new Dictionary<string, string>(_inputs, StringComparer.OrdinalIgnoreCase);
             _inputs.Clear();
-            try { if (!RunText(w, dyn, inProc)) throw new SqlError(50000, "Dynamic SQL failed."); }
+            try { if (!RunText(w, dyn, inProc)) throw new AlreadyReported(); }
             finally { foreach (var kv in saved) _inputs[kv.Key] = kv.Value; }
             return;
         }
@@ -674,6 +676,11 @@ sealed class Session
         if (i + 1 < toks.Count && toks[i].Kind == TK.Var && toks[i + 1].Text == "=") { rcVar = toks[i].Text; i += 2; }
         for (; i < toks.Count && (toks[i].IsName || toks[i].Kind == TK.Dot); i++) { }
         string procName = ProcNameText(toks, s);
+        if (procName.Split('.').Last().Equals("sp_executesql", StringComparison.OrdinalIgnoreCase))
+        {
+            ExecuteSql(w, s, toks.Skip(i).ToList(), inProc);
+            return;
+        }
         var args = new List<ProcArg>();
         foreach (var part in Split(toks.Skip(i).ToList()).Where(p => p.Count > 0))
         {
@@ -686,6 +693,29 @@ sealed class Session
         }
         CallProcedure(w, procName, args, inProc, s.Text);
         if (rcVar != null) Scalar($"SET {UserVar(rcVar)} = 0");
+    }
+
+    /// <summary>EXEC sp_executesql N'stmt' [, N'@p int, ...', @p = value [OUTPUT], ...] inside a batch.</summary>
+    void ExecuteSql(TokenWriter w, SimpleStmt s, List<Tok> argToks, bool inProc)
+    {
+        var parts = Split(argToks).Where(p => p.Count > 0).ToList();
+        if (parts.Count == 0) throw new SqlError(201, "Procedure or function 'sp_executesql' expects parameter '@statement', which was not supplied.");
+        string stmt = Convert.ToString(EvalExpr(parts[0].SkipWhile(t => t.Kind == TK.Var || t.Text == "=").ToList(), s.Text), CultureInfo.InvariantCulture);
+        var sets = new List<string>(); var outs = new List<string>();
+        foreach (var part in parts.Skip(2))
+        {
+            if (part.Count < 3 || part[0].Kind != TK.Var || part[1].Text != "=") throw new SqlError(102, $"Incorrect syntax near '{s.Text}'.");
+            var val = part.Skip(2).ToList();
+            bool output = val.Count > 1 && (val[^1].IsWord("OUTPUT") || val[^1].IsWord("OUT"));
+            if (output) { val = val.Take(val.Count - 1).ToList(); outs.Add($"{Rewrite(val)} = {UserVar(part[0].Text)}"); }
+            sets.Add($"{UserVar(part[0].Text)} = {Rewrite(val)}");
+        }
+        if (sets.Count > 0) Run(() => Scalar("SET " + string.Join(", ", sets)), s.Text, null);
+        var saved = new Dictionary<string, string>(_inputs, StringComparer.OrdinalIgnoreCase);
+        _inputs.Clear();
+        try { if (!RunText(w, stmt, inProc)) throw new AlreadyReported(); }
+        finally { foreach (var kv in saved) _inputs[kv.Key] = kv.Value; }
+        if (outs.Count > 0) Run(() => Scalar("SET " + string.Join(", ", outs)), s.Text, null);
     }
 
     static string ProcNameText(List<Tok> toks, SimpleStmt s)

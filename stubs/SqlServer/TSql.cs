@@ -271,7 +271,7 @@ sealed class Parser
             case "SELECT":
                 return p is "UNION" or "ALL" or "EXCEPT" or "INTERSECT" || (first == "INSERT" && !rowSourceSeen) || (first == "WITH" && !dmlSeen);
             case "SET":
-                return (first == "UPDATE" && !setSeen) || p is "DELETE" or "UPDATE";
+                return (first == "UPDATE" && !setSeen) || first == "ALTER" || p is "DELETE" or "UPDATE";
             case "INSERT": case "UPDATE": case "DELETE": case "MERGE":
                 return first == "WITH" && !dmlSeen;
             case "EXEC": case "EXECUTE":
