@@ -1,7 +1,10 @@
 Imports System.Data.SqlClient
+Imports Microsoft.Win32
 Imports SSPRSetupRegistry
 
 Public Class Form1Tests
+
+    Private Const GoodServer As String = "localhost\SQLEXPRESS"
 
     <Fact>
     Public Sub UpdateSQLConnStringChangesOnlyServerAndTimeout()
@@ -11,5 +14,71 @@ Public Class Form1Tests
         Assert.Equal("JalremexSSPR", cs.InitialCatalog)
         Assert.True(cs.IntegratedSecurity)
     End Sub
+
+    ''' <summary>The window's start (Load -> DoSetup) against the registry value, good and bad.</summary>
+    <Theory>
+    <InlineData(GoodServer, "Status: Success - DB connection OK")>
+    <InlineData("localhost,1", "Status: Error - Unable to connect to DB")>
+    <InlineData("", "Status: Error - Value Not Set")>
+    Public Sub StartTestsTheRegistryValue(dbServer As String, status As String)
+        EnsureCatalog()
+        Using New RegistryValue(dbServer)
+            Using f As New Form1()
+                f.Show()
+                Assert.Equal(status, f.tsslStatus.Text)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChangeRefusesAnEmptyValueThenWritesAndRetestsANewOne()
+        EnsureCatalog()
+        Using r As New RegistryValue(""), f As New Form1(), d As New Dialogs()
+            f.Show()
+            f.btnChange.PerformClick()
+            Assert.Equal({"Value Required"}, d.Captions)
+            Assert.Equal("", RegistryValue.Read())
+
+            f.tbCN.Text = "localhost,1"
+            f.btnChange.PerformClick()
+            Assert.Equal("localhost,1", RegistryValue.Read())
+            Assert.Equal("Status: Error - Unable to connect to DB", f.tsslStatus.Text)
+            Assert.Equal({"Value Required", "File Error"}, d.Captions)
+
+            f.tbCN.Text = GoodServer
+            f.btnChange.PerformClick()
+            Assert.Equal(GoodServer, RegistryValue.Read())
+            Assert.Equal("Status: Success - DB connection OK", f.tsslStatus.Text)
+        End Using
+    End Sub
+
+    Private Shared Sub EnsureCatalog()
+        Using c As New SqlConnection("Data Source=" & GoodServer & ";Initial Catalog=master;Integrated Security=True")
+            c.Open()
+            Using cmd As New SqlCommand("IF DB_ID('JalremexSSPR') IS NULL CREATE DATABASE JalremexSSPR", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>Sets HKLM\SOFTWARE\Jalremex AG\SSPR dbServer for a test and puts the old value back.</summary>
+    Private Class RegistryValue
+        Implements IDisposable
+        Private ReadOnly _old As Object
+
+        Public Sub New(value As String)
+            _old = Registry.LocalMachine.CreateSubKey(Form1.RegKey).GetValue(Form1.RegVal)
+            Registry.LocalMachine.CreateSubKey(Form1.RegKey).SetValue(Form1.RegVal, value)
+        End Sub
+
+        Public Shared Function Read() As String
+            Return CStr(Registry.LocalMachine.OpenSubKey(Form1.RegKey).GetValue(Form1.RegVal))
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Dim k = Registry.LocalMachine.CreateSubKey(Form1.RegKey)
+            If _old Is Nothing Then k.DeleteValue(Form1.RegVal, False) Else k.SetValue(Form1.RegVal, _old)
+        End Sub
+    End Class
 
 End Class
