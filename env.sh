@@ -42,3 +42,15 @@ if ! mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null 2>&1; th
   done
   mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null || { tail "$SSPR_WORK/mariadb.err" >&2; return 1; }
 fi
+
+# Active Directory stand-in (stubs/AccountManagement): a small directory for the programs, one
+# users file per context in SSPR_AD_DIR; this machine's, also named localhost, is made if missing.
+export SSPR_AD_DIR="$SSPR_WORK/directory"
+if [ ! -e "$SSPR_AD_DIR/$(hostname).users" ]; then
+  mkdir -p "$SSPR_AD_DIR"
+  printf '%s\t%s\t%s\t%s\t%s\t%s\n' '# name' password enabled locked-out e-mail created \
+    alice Alice-Pw1 1 0 alice@localhost '2020-01-15 09:30:00' \
+    bob Bob-Pw1 0 0 bob@localhost '2021-03-01 12:00:00' \
+    carol Carol-Pw1 1 1 carol@localhost '2022-06-30 08:00:00' >"$SSPR_AD_DIR/$(hostname).users"
+  [ "$(hostname)" = localhost ] || ln -sfn "$(hostname).users" "$SSPR_AD_DIR/localhost.users"
+fi
