@@ -7,11 +7,12 @@ Imports log4net
 ''' </summary>
 Public Class AppConfig
 
-    Protected Friend Shared CQuests As List(Of CannedQuestion)
-    Public Shared DomList As List(Of Domain)
+    Protected Friend Shared CQuestsFull As List(Of CannedQuestion)
+    Public Shared DomListFull As List(Of Domain)
+    Public Shared DomListActive As List(Of Domain)
     ''' <summary>
-    ''' Only this list is created up front. CQuests and DomList stay Nothing until something assigns
-    ''' them, so readers of those two must expect Nothing before setup.
+    ''' Only this list is created up front. CQuestsFull and DomListFull stay Nothing until something
+    ''' assigns them, so readers of those two must expect Nothing before setup.
     ''' </summary>
     Public Shared DomAliases As New List(Of DomAlias)
     ''' <summary>
@@ -63,27 +64,32 @@ Public Class AppConfig
     Public Shared Property CentralServerPurgeIdleMinutes As Integer = 5
     Public Shared Property DefaultDomainID As Integer
     Public Shared Property DomSepChars As String = "\"
-    Public Shared Property EmailFrom As String
-    Public Shared Property EmailHost As String
-    Public Shared Property EmailPassword As String
+    Public Shared Property EmailSmtpFrom As String
+    Public Shared Property EmailSmtpHost As String
+    Public Shared Property EmailSmtpPassword As String
     ''' <summary>
-    ''' This is the backing field for EmailPort. Assigning it directly skips the range check in the
+    ''' This is the backing field for EmailSmtpPort. Assigning it directly skips the range check in the
     ''' setter.
     ''' </summary>
     Private Shared _emailPort As Integer = 25
-    Public Shared Property EmailPort As Integer
+    Public Shared Property EmailSmtpPort As Integer
         Get
             Return _emailPort
         End Get
         Set(value As Integer)
             ' Ports outside 0–65535 throw here, so a bad value never gets stored. Zero is
             ' accepted, and the field keeps its previous value when the setter throws.
-            If value > 65535 OrElse value < 0 Then Throw New ArgumentException($"Attempted to set an out-of-range AppConfig EmailPort value: {value}")
+            If value > 65535 OrElse value < 0 Then Throw New ArgumentException($"Attempted to set an out-of-range AppConfig EmailSmtpPort value: {value}")
             _emailPort = value
         End Set
     End Property
     Public Shared Property EmailSepChars As String = ",;"
-    Public Shared Property EmailUserName As String
+    Public Shared Property EmailSmtpSendOptions As MailKit.Security.SecureSocketOptions
+    Public Shared Property EmailSmtpUserName As String
+    Public Shared EmailStrDict As New Dictionary(Of String, String())
+    Public Shared EmailStrings(7) As String
+    Public Shared Property EmailUserAlertBcc As String
+    Public Shared Property EmailUserAlertCc As String
     Public Shared Property EmailValidationRegex As String
     Public Shared Property ExpirationDate As Date = New Date(636668172000001011L)
     Public Shared Property LkoutResetSessDuration As Integer
@@ -256,4 +262,67 @@ Public Class AppConfig
     Public Shared Property L4SmtpBcc As String
     Public Shared Property L4SmtpCC As String
     Public Shared Property L4SmtpTo As String
+    Public Shared Property LicChecksum As String
+    Public Shared Property LicCreated As Date
+    Public Shared Property LicDBCnt As Integer
+    Public Shared Property LicExpiredWarnDays As Integer
+    Public Shared Property LicExpireWarnDays As Integer
+    Public Shared Property LicFormat As Integer
+    Public Shared Property LicIssuedBy As String
+    Public Shared Property LicMaintTerm As Date
+    Public Shared LicMPMD5a As String = String.Empty
+    Public Shared LicMPMD5b As String = String.Empty
+    Public Shared Property LicOptions As String
+    Public Shared Property LicProduct As String
+    Public Shared Property LicRel As String
+    Public Shared Property LicTerm As Date
+    Public Shared Property LicTo As String
+    Public Shared Property LicType As String
+    Public Shared Property LicUsers As Integer
+    Public Shared Property LicUserWarnThreshold As Integer
+    Public Shared LicVal0, LicVal1, LicVal2, LicVal3, LicVal4, LicVal5, LicVal6, LicVal7, LicVal8, LicVal9 As String
+    Public Shared Property LicValCnt As Integer
+    Public Shared Property SupportExpiredWarnDays As Integer
+    Public Shared Property SupportExpireWarnDays As Integer
+    Public Shared Property SuppressQAddAlert As Boolean
+    ''' <summary>
+    ''' A domain's ContextOptions value is stored as its index in this list, in one byte.
+    ''' </summary>
+    Public Shared COcvt() As Integer
+
+    ''' <summary>
+    ''' Slots of DBSettings. Each Settings row named after a member fills its slot and the next
+    ''' one (the value as loaded), so a saved value can be told from the loaded one.
+    ''' </summary>
+    Public Enum DBSettingIdx
+        ASPNETAppPath = 0
+        ASPNETAppPathUserOld = 1
+        Server = 2
+        Administrator = 4
+        CustomFilePath = 6
+        CustomFilePathUserOld = 7
+        CustomFileServer = 8
+        CustomFileAdmin = 10
+    End Enum
+    Public Shared DBSettings(15) As String
+
+    Public Shared Sub LoadAppConfigFromDB(cf As String, source As String, DB1Ents As Database1Entities, EL1 As System.Diagnostics.EventLog, OldDBVers As Integer)
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Shared Sub SaveDBSettings(idx As DBSettingIdx, idxOld As DBSettingIdx, DB1Ents As Database1Entities)
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Shared Sub GetActiveDoms()
+        DomListActive = DomListFull.Where(Function(d) Not d.Idisabled).ToList
+    End Sub
+
+    Public Shared Sub GetCQs(DB1Ents As Database1Entities)
+        CQuestsFull = DB1Ents.CannedQuestions.ToList
+    End Sub
+
+    Public Shared Sub GetDBEnabledUsers(DB1Ents As Database1Entities)
+        LicDBCnt = DB1Ents.Users.Count(Function(u) Not u.Idisabled)
+    End Sub
 End Class

@@ -3,7 +3,7 @@ Public Class CannedQuestion
     Public Property Iid As Integer Implements Ival.Iid
     Public Property Question As String
     Public Property Idisabled As Boolean Implements Ival.Idisabled
-    Public Property IdisplayOrder As Integer
+    Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     Public Property UsedCount As Integer
     Public Property ModQuest As Date
     Public Property ModDisab As Date

@@ -27,7 +27,7 @@ Public Class Config
     Public Property BValue As Byte()
     Public Property DType As String
     Public Property Description As String
-    Public Property IdisplayOrder As Integer
+    Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     Public Property ModifyTime As Date
     Public Property CreateTime As Date
 

@@ -16,12 +16,12 @@ Public Module ConfigIDs
         CentralServerPurgeIdleMinutes = 120
         DefaultDomainID = 0
         DomSepChrs = 77
-        EmailFrom = 12
-        EmailHost = 10
-        EmailPassword = 14
-        EmailPort = 11
+        EmailSmtpFrom = 12
+        EmailSmtpHost = 10
+        EmailSmtpPassword = 14
+        EmailSmtpPort = 11
         EmailSepChrs = 89
-        EmailUserName = 13
+        EmailSmtpUserName = 13
         EmailValidationRegex = 42
         L4DatePattern = 15
         L4EventApplicationName = 34
@@ -210,6 +210,16 @@ Public Module ConfigIDs
         ''' </summary>
         Count = 198
     End Enum
+    ''' <summary>
+    ''' The kinds of Config row, stored by name in Config.DType.
+    ''' </summary>
+    Public Enum DBDtypes
+        [Boolean]
+        Filespec
+        IntegCheck
+        [Integer]
+        InternalUse
+    End Enum
     '
     ' Configuration Item Values stored in database are encrypted and may need
     '   conversion to another primitive type before they can be used...
@@ -262,7 +272,7 @@ Public Module ConfigIDs
     ' Cfg Record field values may be bytes that need
     '   conversion...
     ' call with e.g. 
-    '   CfgCvtStr(ConfigID.EmailPassword, cfgs) 
+    '   CfgCvtStr(ConfigID.EmailSmtpPassword, cfgs) 
     Public Function CfgCvtStr(ByVal id As ConfigID,
                               ByVal cfgs As List(Of Config)) As String
 

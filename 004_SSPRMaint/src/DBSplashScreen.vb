@@ -18,9 +18,11 @@ Public Class DBSplashScreen
     Public Shared mreDBConnected As New Threading.ManualResetEvent(False)
     Private Shared AwaitingInit As Boolean
     Private Shared sqlConnStr As String
+    Private Shared minimized As Boolean
 
     Private Shared Sub ShowForm()
         frmSplash = New DBSplashScreen
+        If minimized Then frmSplash.WindowState = FormWindowState.Minimized
         ' Application.Run blocks this thread until the form closes. Closing the form ends the
         ' thread.
         Application.Run(frmSplash)
@@ -39,10 +41,10 @@ Public Class DBSplashScreen
         Return frmSplash
     End Function
 
-    Public Shared Sub ShowSplashScreen(ByVal cs As String)
+    Public Shared Sub ShowSplashScreen(ByVal cs As String, ByVal min As Boolean)
         'Make sure it is only launched once.
         If frmSplash IsNot Nothing Then Exit Sub
-        sqlConnStr = cs
+        sqlConnStr = cs : minimized = min
         oThread = New Threading.Thread(New Threading.ThreadStart(AddressOf ShowForm))
         ' Background, so a splash left open does not keep the process alive.
         oThread.IsBackground = True

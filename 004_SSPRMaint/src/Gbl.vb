@@ -324,7 +324,7 @@ Public Class Gbl
         ucD.ContainerDN = dm.ContainerDN
         ucD.ContextOptions = dm.ContextOptions
         ucD.ContextType = dm.ContextType
-        ucD.DisplayOrder = dm.IdisplayOrder
+        ucD.IdisplayOrder = dm.IdisplayOrder
         ucD.DomainName = dm.DomainName
         ucD.Password = dm.Password
         ucD.Port = dm.Port

@@ -7,4 +7,5 @@ Imports System.ComponentModel.DataAnnotations.Schema
 Public Interface Ival
     Property Iid As Integer
     Property Idisabled As Boolean
+    Property IdisplayOrder As Integer
 End Interface

@@ -221,6 +221,7 @@ Friend Module LicenseExtensionMethods
                               String.Empty, "License terminated on " & license.Termination.ToString)
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Function IsValid(ByVal lic As License) As String
         Dim str As String = CalculateChecksum(lic)
         Dim result As String = String.Empty
@@ -342,7 +343,7 @@ Friend Module LicenseExtensionMethods
         lst.Add(strOpt)
         lst.Add("")
 
-        astrs = From lv In license.Values Order By lv.Order Select lv.Name + ControlChars.Space + lv.Value
+        astrs = From lv In license.Values Order By lv.Order Select lv.Name + " "c + lv.Value
         Dim strValue As String
         Dim str As String
         For Each str In astrs
@@ -484,7 +485,7 @@ Friend Module LicenseExtensionMethods
         Dim strNav As String
         For iIndX = 0 To astrValues.Length - 1
             strNav = astrValues(iIndX)
-            iSpace = strNav.IndexOf(ControlChars.Space)
+            iSpace = strNav.IndexOf(" "c)
             Dim strK As String = strNav.Substring(0, iSpace).Trim()
             Dim strV As String = strNav.Substring(iSpace).Trim()
 

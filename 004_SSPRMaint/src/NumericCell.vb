@@ -43,3 +43,10 @@ Public Class NumericCell
     End Property
 
 End Class
+
+Public Class NumericColumn
+    Inherits DataGridViewColumn
+    Sub New()
+        MyBase.New(New NumericCell())
+    End Sub
+End Class

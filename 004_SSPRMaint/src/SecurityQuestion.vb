@@ -1,6 +1,6 @@
 Imports System.ComponentModel.DataAnnotations.Schema
 ''' <summary>
-''' Only Iid and Idisabled are members of Ival.
+''' Iid, Idisabled and IdisplayOrder are the members of Ival.
 ''' </summary>
 Public Class SecurityQuestion
     Implements Ival
@@ -26,7 +26,7 @@ Public Class SecurityQuestion
     ''' entity.
     ''' </summary>
     <NotMapped()>
-    Public Property IdisplayOrder As Integer
+    Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
         Get
             Return _DisplayOrder
         End Get

@@ -16,5 +16,5 @@ Public Class User
     Public Overridable Property ModifyTime As DateTime
     Public Overridable Property CreateTime As DateTime
     Public Overridable Property DomainID As Integer
-    Public Overridable Property IdisplayOrder As Integer
+    Public Overridable Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
 End Class

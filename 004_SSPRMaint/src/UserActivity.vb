@@ -14,7 +14,7 @@ Public Class UserActivity
     ''' NotMapped keeps these out of the table. Idisabled exists only to satisfy Ival, and its value
     ''' is never stored.
     ''' </summary>
-    <NotMapped()> Public Overridable Property IdisplayOrder As Integer
+    <NotMapped()> Public Overridable Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     <NotMapped()> Public Overridable Property Idisabled As Boolean Implements Ival.Idisabled
 
 End Class

@@ -100,6 +100,13 @@ Partial Public Class VersionManager
         Return newVersion
     End Function
 
+    Private Shared Function GetDuplicatedVersion(migrations As IReadOnlyList(Of Migration)) As Integer?
+        For i As Integer = 1 To migrations.Count - 1
+            If migrations(i).Version = migrations(i - 1).Version Then Return migrations(i).Version
+        Next
+        Return Nothing
+    End Function
+
     Private Shared Sub ExecuteMigration(commandText As String, connection As IDbConnection)
         ' GO is a client batch separator, not T-SQL, so each batch must be sent as a separate
         ' command.

@@ -49,15 +49,15 @@ Partial Public Class f1Maint
     End Structure
 
     ''' <summary>
-    ''' These value classes share Ival, so lists of them can be looked up by Iid and filtered by
-    ''' Idisabled.
+    ''' These value classes share Ival, so lists of them can be looked up by Iid, filtered by
+    ''' Idisabled and ordered by IdisplayOrder.
     ''' </summary>
     Protected Friend Class cqval : Implements Ival
         Public val As String
         Public deltim As DateTime?
         Property Iid As Integer Implements Ival.Iid
         Public Property Idisabled As Boolean Implements Ival.Idisabled
-        Public Property IdisplayOrder As Integer
+        Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     End Class
     Private Class cfgval : Implements Ival
         Public val As String
@@ -65,14 +65,14 @@ Partial Public Class f1Maint
         Public dflt As String
         Property Iid As Integer Implements Ival.Iid
         Public Property Idisabled As Boolean Implements Ival.Idisabled
-        Public Property IdisplayOrder As Integer
+        Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     End Class
     Private Class DAval : Implements Ival
         Public AliasName As String
         Public DID As Integer
         Property Iid As Integer Implements Ival.Iid
         Public Property Idisabled As Boolean Implements Ival.Idisabled
-        Public Property IdisplayOrder As Integer
+        Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     End Class
     Public Class domval : Implements Ival
         Public ContextType As Integer
@@ -85,7 +85,7 @@ Partial Public Class f1Maint
         Property Iid As Integer Implements Ival.Iid
         Public Property dnam As String
         Public Property Idisabled As Boolean Implements Ival.Idisabled
-        Public Property IdisplayOrder As Integer
+        Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
     End Class
 
     ''' <summary>

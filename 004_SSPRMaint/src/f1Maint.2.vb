@@ -41,6 +41,5 @@ Partial Public Class f1Maint
             v2file = v2Import
         End Get
     End Property
-    Public Property DBcurDoms As ComponentModel.BindingList(Of domval)
 
 End Class

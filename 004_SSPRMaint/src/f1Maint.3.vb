@@ -1,5 +1,4 @@
 Imports ExtensionMethods
-Imports Gbl = SSPRDB.Gbl
 Imports SelfSvcUserMaint
 Imports System.IO
 Imports System.Security.Permissions
@@ -14,7 +13,7 @@ Partial Public Class f1Maint
     ''' An empty value means no V2 import. When it is set and more than one instance exists, the
     ''' default instance is used and the chooser dialog is skipped.
     ''' </summary>
-    Private v2Import As String = String.Empty 'Supplied Filename for importing V2 files
+    Friend v2Import As String = String.Empty 'Supplied Filename for importing V2 files
 
     ''' <summary>
     ''' Array of allowed command line options, with the associated program variables or config record (internal) names
@@ -355,7 +354,7 @@ Partial Public Class f1Maint
     ''' Collection of Shared Custom Question details at start-of-program - used for updating changes to the DB
     ''' </summary>
     ''' <remarks>In descending order: ID, Question, Status</remarks>
-    Private DBcurCQvals As New List(Of cqval)
+    Friend DBcurCQvals As New List(Of cqval)
     ''' <summary>
     ''' Collection of Configuration Items at start-of-program - used for updating changes to the DB (especially deletions)
     ''' </summary>

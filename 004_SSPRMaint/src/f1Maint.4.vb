@@ -676,8 +676,8 @@ CloseMeOut:
         Dim msg As String = String.Empty
 
         Dim cl As BindingList(Of Config) = bsConfig.List
-        ' If several entries share the same cId, only the first is updated.
-        Dim cfg As Config = cl.FirstOrDefault(Function(f As Config) f.cId = id)
+        ' If several entries share the same Iid, only the first is updated.
+        Dim cfg As Config = cl.FirstOrDefault(Function(f As Config) f.Iid = id)
 
         If cfg Is Nothing Then
             msg = String.Format("ID {0} not found", id.ToString)

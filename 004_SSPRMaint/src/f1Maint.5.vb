@@ -363,7 +363,7 @@ Partial Public Class f1Maint
                     hc = cfgx
                     val = hc.val
                     cid = hc.Iid
-                    Dim cfg = cfgs.FirstOrDefault(Function(iid) iid.ID = cid)
+                    Dim cfg = cfgs.FirstOrDefault(Function(iid) iid.Iid = cid)
                     If cfg.StrValue <> val Then
                         'The field is configurable and has changed
 
@@ -416,7 +416,7 @@ Partial Public Class f1Maint
                 For Each hs In DBcurFSpecs
                     Dim fs As cfgval = hs
                     cid = fs.Iid
-                    Dim cfg = FsBL.FirstOrDefault(Function(i) i.ID = cid)
+                    Dim cfg = FsBL.FirstOrDefault(Function(i) i.Iid = cid)
                     ' File-spec values are encrypted as they stand, without the blank-to-empty
                     ' step used for the other settings.
                     If fs.val <> cfg.StrValue Then
@@ -434,7 +434,7 @@ Partial Public Class f1Maint
                 Dim blDom As BindingList(Of Domain) = bsDomain.List
                 For Each hd As Domain In blDom
 
-                    dv = DBcurDoms.FirstOrDefault(Function(i) i.Iid = hd.ID)
+                    dv = DBcurDoms.FirstOrDefault(Function(i) i.Iid = hd.Iid)
                     If CheckDom(dv, hd) Then
 
                         'The domain has changed - encrypt it and put it back in the DB
@@ -663,9 +663,8 @@ Partial Public Class f1Maint
         If DBcurCQvals.Count <> blCQs.Count Then Return True
 
         For Each cqv In DBcurCQvals
-            ' Rows are matched on their original display order, so that value must stay unique and
-            ' unchanged for each question.
-            cq = blCQs.FirstOrDefault(Function(i) i.IdispOrderOrig = cqv.iid)
+            ' Rows are matched by ID. A snapshot ID with no matching row in the list counts as dirty.
+            cq = blCQs.FirstOrDefault(Function(i) i.Iid = cqv.iid)
             If IsNothing(cq) Then Return True
             With cqv
                 If .Idisabled <> cq.Idisabled Then Return True
@@ -688,7 +687,7 @@ Partial Public Class f1Maint
         For Each dav In DBcurDAs
             ' Aliases are matched by ID. A snapshot ID with no matching row in the list counts as
             ' dirty.
-            da = blDAs.FirstOrDefault(Function(i) i.ID = dav.Iid)
+            da = blDAs.FirstOrDefault(Function(i) i.Iid = dav.Iid)
             If IsNothing(da) Then Return True
             With dav
                 If .Idisabled <> da.Idisabled Then Return True

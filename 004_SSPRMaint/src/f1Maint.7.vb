@@ -348,10 +348,10 @@ Partial Public Class f1Maint
             If dgv Is dgvDoms Then
                 Dim bs As BindingSource = dgv.DataSource
                 ' The domain comes from bs.Current, so this relies on the changed row being the
-                ' current row. Its disabled flag is copied to the entry with the same IDomainID in
+                ' current row. Its disabled flag is copied to the entry with the same Iid in
                 ' AppConfig.DomListFull, and nothing is copied when no entry matches.
                 Dim d As Domain = bs.Current
-                Dim f As Domain = (From dm In AppConfig.DomListFull Where dm.IDomainID = d.IDomainID).FirstOrDefault
+                Dim f As Domain = (From dm In AppConfig.DomListFull Where dm.Iid = d.Iid).FirstOrDefault
                 If Not IsNothing(f) Then
                     f.Idisabled = d.Idisabled
                 End If
@@ -519,7 +519,7 @@ Partial Public Class f1Maint
         cfd.lblIF.Text = "Path not valid"
 
         Dim fsd As FilespecData = cfd.Tag
-        Dim cIF As Config = (From cfg In bl Where cfg.Iid = fsd.InstFSID).FirstOrDefault
+        Dim cIF As Config = (From cfg In bl Where cfg.Iid = fsd.FilespecID).FirstOrDefault
         If cIF IsNot Nothing Then
             cfd.tbIF.Text = cIF.StrValue
 
@@ -685,7 +685,7 @@ Partial Public Class f1Maint
         ' "logo.png" with a configured "brand.jpg" becomes "logo.jpg". The change is stored on the
         ' Tag object and stays for later calls.
         If fsd.img Then
-            Dim cImgFSID As Config = (From cfg In bl Where cfg.Iid = fsd.InstFSID).FirstOrDefault
+            Dim cImgFSID As Config = (From cfg In bl Where cfg.Iid = fsd.FilespecID).FirstOrDefault
             If IsNothing(cImgFSID) Then
                 Throw New ArgumentException("Filespec ID not found for " & fsd.FilespecID.ToString)
             Else

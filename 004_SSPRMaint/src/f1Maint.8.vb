@@ -108,7 +108,7 @@ Partial Public Class f1Maint
         If Not String.IsNullOrWhiteSpace(imgi) AndAlso My.Computer.FileSystem.DirectoryExists(imgi) Then
             fd.InitialDirectory = imgi
         Else
-            Dim fip As String = AppConfig.DBSettings(DBSetIndex.FileImportPath)
+            Dim fip As String = AppConfig.DBSettings(DBSettingIdx.CustomFilePath)
             If String.IsNullOrWhiteSpace(fip) Then
                 fd.InitialDirectory = "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}"
             Else
@@ -119,7 +119,7 @@ Partial Public Class f1Maint
         If r = DialogResult.OK Then
             CustomTabCFDirty = True
             ' The folder is remembered as soon as a file is picked, even if the copy below fails.
-            AppConfig.DBSettings(DBSetIndex.FileImportPath) = My.Computer.FileSystem.GetParentPath(fd.FileName)
+            AppConfig.DBSettings(DBSettingIdx.CustomFilePath) = My.Computer.FileSystem.GetParentPath(fd.FileName)
             tb.Text = fd.FileName
             Dim invalImgi As String = cfd.tbSF.Text
             'Change the file extension of the secured-file if the extension isn't the same as the altered extension
@@ -171,8 +171,8 @@ Partial Public Class f1Maint
                 MessageBox.Show("The secured file has been updated but the new integrity verfication won't take effect until the Asp.net Application Pool has been restarted." & vbCrLf & vbCrLf & "A default message will appear, not the new or old custom messasge, until the restart is done.", "Restart required")
 
                 'Update audit context info
-                AppConfig.DBSettings(DBSetIndex.UserClientName) = My.Computer.Name
-                AppConfig.DBSettings(DBSetIndex.UserClientNet) = My.User.Name
+                AppConfig.DBSettings(DBSettingIdx.CustomFileServer) = My.Computer.Name
+                AppConfig.DBSettings(DBSettingIdx.CustomFileAdmin) = My.User.Name
             Catch ex As Exception
                 Dim msg As String = String.Format("Error processing {1}{0}{2}", vbCrLf, fd.FileName, ex.ToString)
                 mLog4.Log4.Warn(msg, ex)
@@ -220,7 +220,7 @@ Partial Public Class f1Maint
     End Sub
     Private Sub tsmiDomTest_Click(sender As Object, e As EventArgs) Handles tsmiDomTest.Click
         Dim tsmi As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-        Dim f2 As New f2DomTest With {.Tag = tsmi.Tag}
+        Dim f2 As New ucAMCfg.F3TestDom(New ucAMCfg.ucAMCfg, Gbl.Dom2ucDom(DirectCast(tsmi.Tag, Domain)))
         f2.ShowDialog()
     End Sub
     Private Sub tsmiDomEdit_Click(sender As Object, e As EventArgs) Handles tsmiDomEdit.Click

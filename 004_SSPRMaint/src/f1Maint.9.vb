@@ -1,5 +1,4 @@
 Imports MaintClassLibrary.Email
-Imports Gbl = MaintClassLibrary.Common
 Imports SSPRMaint.TraceHelper          'just used for member name
 Imports System.ComponentModel
 Imports System.Data.Entity.Core.Objects

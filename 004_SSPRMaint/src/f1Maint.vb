@@ -51,6 +51,7 @@ Partial Public Class f1Maint
     ''' multiplied by 1000, so 3 becomes 3000.
     ''' </summary>
     Private Const SplashSeconds As Integer = 3
+    Friend Const STS_EMAIL_SENT As String = "Email sent"
     ''' <summary>
     ''' Protected Friend makes this context reachable from other forms in the assembly and from
     ''' derived classes. Code that reads this field works against the same tracked, unsaved changes

@@ -99,7 +99,7 @@ Partial Class f2AddDA
         Me.ddDomain.Name = "ddDomain"
         Me.ddDomain.Size = New System.Drawing.Size(504, 21)
         Me.ddDomain.TabIndex = 45
-        Me.ddDomain.ValueMember = "ID"
+        Me.ddDomain.ValueMember = "Iid"
         '
         'DomainBindingSource
         '

@@ -23,7 +23,7 @@ Partial Class f2AddDomain
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim Domain1 As SSPRMaint.Domain = New SSPRMaint.Domain()
+        Dim Domain1 As ucAMCfg.Domain = New ucAMCfg.Domain()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(f2AddDomain))
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.UcAMCfg1 = New ucAMCfg.ucAMCfg()
@@ -130,7 +130,7 @@ Partial Class f2AddDomain
         Domain1.Port = CType(0, UShort)
         Domain1.Server = ""
         Domain1.Username = ""
-        Me.UcAMCfg1.ActiveDomain = Domain1
+        Me.UcAMCfg1.Dom = Domain1
         Me.UcAMCfg1.Location = New System.Drawing.Point(10, 13)
         Me.UcAMCfg1.Name = "UcAMCfg1"
         Me.UcAMCfg1.Size = New System.Drawing.Size(750, 507)

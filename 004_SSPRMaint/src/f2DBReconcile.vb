@@ -866,6 +866,9 @@ Public Class f2DBReconcile
         Loop
     End Sub
 
+    Private Sub btnReconcile_Click(sender As System.Object, e As System.EventArgs)
+    End Sub
+
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
         btnCancel.Enabled = False
         ' This only requests a stop. The worker notices before its next user, and completion then

@@ -126,10 +126,10 @@ Partial Class f2DomEdit
         conf1.ContextOptions = CType(0US, UShort)
         conf1.ContextType = CType(0US, UShort)
         conf1.CreateTime = New Date(CType(0, Long))
-        conf1.Disabled = False
-        conf1.DisplayOrder = 0
+        conf1.Idisabled = False
+        conf1.IdisplayOrder = 0
         conf1.DomainName = Nothing
-        conf1.ID = 0
+        conf1.Iid = 0
         conf1.ModifyTime = New Date(CType(0, Long))
         conf1.Password = ""
         conf1.Port = CType(0US, UShort)

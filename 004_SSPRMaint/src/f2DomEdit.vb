@@ -26,7 +26,7 @@ Public Class f2DomEdit
         cf.ContainerDN = _dm.ContainerDN
         cf.ContextOptions = _dm.ContextOptions
         cf.ContextType = _dm.ContextType
-        cf.DisplayOrder = _dm.IdisplayOrder
+        cf.IdisplayOrder = _dm.IdisplayOrder
         cf.DomainName = _dm.DomainName
         cf.Password = _dm.Password
         cf.Port = _dm.Port

@@ -121,10 +121,10 @@ Partial Class f2DomSetup
     Domain1.ContextOptions = CType(0US, UInt16)
     Domain1.ContextType = CType(0US, UInt16)
     Domain1.CreateTime = New Date(CType(0, Long))
-    Domain1.Disabled = False
-    Domain1.DisplayOrder = 0
+    Domain1.Idisabled = False
+    Domain1.IdisplayOrder = 0
     Domain1.DomainName = Nothing
-    Domain1.ID = 0
+    Domain1.Iid = 0
     Domain1.ModifyTime = New Date(CType(0, Long))
     Domain1.Password = ""
     Domain1.Port = CType(0US, UInt16)

@@ -20,6 +20,7 @@ Module mPaging
     ''' Returns one page of query, sorted by orderByProperty; the query stays deferred until
     ''' enumerated.
     ''' </summary>
+    <Runtime.CompilerServices.Extension()>
     Public Function Paged(Of T, TResult)(query As System.Linq.IQueryable(Of T), pageNum As Integer, pageSize As Integer, orderByProperty As System.Linq.Expressions.Expression(Of Func(Of T, TResult)), Optional isAscendingOrder As Boolean = True) As System.Linq.IQueryable(Of T)
         query = query.OrderBy(orderByProperty)
         ' A zero or negative page size falls back to 20 rows.

@@ -520,7 +520,7 @@ Public Class Domain
             _Disabled = value
         End Set
     End Property
-    Public Property IdisplayOrder As Integer
+    Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
         Get
             Return _DisplayOrder
         End Get
@@ -591,7 +591,7 @@ Public Class Domain
         ContainerDN = ucdm.ContainerDN
         ContextOptions = ucdm.ContextOptions
         ContextType = ucdm.ContextType
-        IdisplayOrder = ucdm.DisplayOrder
+        IdisplayOrder = ucdm.IdisplayOrder
         DomainName = ucdm.DomainName
         Password = ucdm.Password
         Port = ucdm.Port
@@ -625,7 +625,7 @@ Public Class DomainAlias
             _Disabled = value
         End Set
     End Property
-    Public Property IdisplayOrder As Integer
+    Public Property IdisplayOrder As Integer Implements Ival.IdisplayOrder
         Get
             Return _DisplayOrder
         End Get
