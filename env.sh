@@ -42,3 +42,15 @@ if ! mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null 2>&1; th
   done
   mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null || { tail "$SSPR_WORK/mariadb.err" >&2; return 1; }
 fi
+
+# The token certificate that Crypto.GetMasterKeys reads: CN=Jalremex-SSPR-Token in Mono's
+# LocalMachine\My store. Self-signed and made once; only the certificate is stored, its key is
+# thrown away.
+sspr_apt openssl || return 1
+sspr_certs="$(certmgr -list -c -m My 2>/dev/null)"
+if [[ "$sspr_certs" != *"Subject Name:  CN=Jalremex-SSPR-Token"* ]]; then
+  openssl req -x509 -newkey rsa:2048 -nodes -keyout /dev/null -subj "/CN=Jalremex-SSPR-Token" \
+    -days 3650 -outform DER -out "$SSPR_WORK/token.cer" 2>"$SSPR_WORK/token.log" &&
+    certmgr -add -c -m My "$SSPR_WORK/token.cer" >>"$SSPR_WORK/token.log" 2>&1 ||
+    { cat "$SSPR_WORK/token.log" >&2; return 1; }
+fi
