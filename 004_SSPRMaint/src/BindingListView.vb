@@ -2,7 +2,7 @@ Imports System.ComponentModel
 
 ''' <summary>
 ''' A BindingList that sorts, so a BindingSource bound to it takes a Sort such as
-''' "DisplayOrder ASC" and a bound grid sorts on a column header click.
+''' "IdisplayOrder ASC" and a bound grid sorts on a column header click.
 ''' </summary>
 Public Class BindingListView(Of T)
     Inherits BindingList(Of T)

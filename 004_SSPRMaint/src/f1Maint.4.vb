@@ -228,13 +228,13 @@ Partial Public Class f1Maint
             End With
             ' The sort is applied after the rows are loaded, so the grid shows them in
             ' DisplayOrder.
-            bsCQs.Sort = "DisplayOrder ASC"
+            bsCQs.Sort = "IdisplayOrder ASC"
 
             'Config Page
             With dgvConfig
                 LoadDataConfig()
             End With
-            bsConfig.Sort = "DisplayOrder ASC"
+            bsConfig.Sort = "IdisplayOrder ASC"
             dgvConfig.AllowUserToResizeColumns = True
 
             'Domains Page
@@ -247,7 +247,7 @@ Partial Public Class f1Maint
 
                 AddHandler .CurrentCellDirtyStateChanged, AddressOf dgv_CurrentCellDirtyStateChanged
             End With
-            bsDomain.Sort = "DisplayOrder ASC"
+            bsDomain.Sort = "IdisplayOrder ASC"
 
             'DomAliases Page
             With dgvDomAlias
@@ -259,7 +259,7 @@ Partial Public Class f1Maint
 
                 AddHandler .CurrentCellDirtyStateChanged, AddressOf dgv_CurrentCellDirtyStateChanged
             End With
-            bsDomAlias.Sort = "DisplayOrder ASC"
+            bsDomAlias.Sort = "IdisplayOrder ASC"
 
             'Added without prejudice by request
             SetupDGVsColumnOrder()

@@ -523,14 +523,14 @@ Partial Class f1Maint
         Me.DataGridViewTextBoxColumn31.Width = 79
         'DataGridViewCheckBoxColumn5
         Me.DataGridViewCheckBoxColumn5.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewCheckBoxColumn5.DataPropertyName = "Disabled"
+        Me.DataGridViewCheckBoxColumn5.DataPropertyName = "Idisabled"
         Me.DataGridViewCheckBoxColumn5.HeaderText = "Disabled"
         Me.DataGridViewCheckBoxColumn5.Name = "DataGridViewCheckBoxColumn5"
         Me.DataGridViewCheckBoxColumn5.ToolTipText = "Disabled"
         Me.DataGridViewCheckBoxColumn5.Width = 54
         'DataGridViewTextBoxColumn25
         Me.DataGridViewTextBoxColumn25.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn25.DataPropertyName = "DisplayOrder"
+        Me.DataGridViewTextBoxColumn25.DataPropertyName = "IdisplayOrder"
         Me.DataGridViewTextBoxColumn25.HeaderText = "Display order"
         Me.DataGridViewTextBoxColumn25.Name = "DataGridViewTextBoxColumn25"
         Me.DataGridViewTextBoxColumn25.ToolTipText = "Display order"
@@ -588,7 +588,7 @@ Partial Class f1Maint
         Me.DataGridViewTextBoxColumn30.Width = 102
         'DataGridViewTextBoxColumn24
         Me.DataGridViewTextBoxColumn24.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn24.DataPropertyName = "ID"
+        Me.DataGridViewTextBoxColumn24.DataPropertyName = "Iid"
         Me.DataGridViewTextBoxColumn24.HeaderText = "ID"
         Me.DataGridViewTextBoxColumn24.MinimumWidth = 20
         Me.DataGridViewTextBoxColumn24.Name = "DataGridViewTextBoxColumn24"
@@ -675,7 +675,7 @@ Partial Class f1Maint
         Me.BindingNavigatorSeparator2.Size = New System.Drawing.Size(6, 25)
         'Disabled
         Me.Disabled.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.Disabled.DataPropertyName = "Disabled"
+        Me.Disabled.DataPropertyName = "Idisabled"
         Me.Disabled.HeaderText = "Disabled"
         Me.Disabled.Name = "Disabled"
         Me.Disabled.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
@@ -988,21 +988,21 @@ Partial Class f1Maint
         Me.dgvConfig.TabIndex = 0
         'DataGridViewCheckBoxColumn2
         Me.DataGridViewCheckBoxColumn2.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewCheckBoxColumn2.DataPropertyName = "Disabled"
+        Me.DataGridViewCheckBoxColumn2.DataPropertyName = "Idisabled"
         Me.DataGridViewCheckBoxColumn2.HeaderText = "Disabled"
         Me.DataGridViewCheckBoxColumn2.Name = "DataGridViewCheckBoxColumn2"
         Me.DataGridViewCheckBoxColumn2.ReadOnly = True
         Me.DataGridViewCheckBoxColumn2.Visible = False
         'DataGridViewTextBoxColumn4
         Me.DataGridViewTextBoxColumn4.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn4.DataPropertyName = "ID"
+        Me.DataGridViewTextBoxColumn4.DataPropertyName = "Iid"
         Me.DataGridViewTextBoxColumn4.HeaderText = "ID"
         Me.DataGridViewTextBoxColumn4.Name = "DataGridViewTextBoxColumn4"
         Me.DataGridViewTextBoxColumn4.ReadOnly = True
         Me.DataGridViewTextBoxColumn4.Width = 43
         'DataGridViewTextBoxColumn9
         Me.DataGridViewTextBoxColumn9.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn9.DataPropertyName = "DisplayOrder"
+        Me.DataGridViewTextBoxColumn9.DataPropertyName = "IdisplayOrder"
         Me.DataGridViewTextBoxColumn9.HeaderText = "Display order"
         Me.DataGridViewTextBoxColumn9.Name = "DataGridViewTextBoxColumn9"
         Me.DataGridViewTextBoxColumn9.Width = 93
@@ -1228,7 +1228,7 @@ Partial Class f1Maint
         Me.dgvDoms.TabIndex = 4
         'DataGridViewTextBoxColumn12
         Me.DataGridViewTextBoxColumn12.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn12.DataPropertyName = "ID"
+        Me.DataGridViewTextBoxColumn12.DataPropertyName = "Iid"
         Me.DataGridViewTextBoxColumn12.HeaderText = "ID"
         Me.DataGridViewTextBoxColumn12.Name = "DataGridViewTextBoxColumn12"
         Me.DataGridViewTextBoxColumn12.ReadOnly = True
@@ -1236,7 +1236,7 @@ Partial Class f1Maint
         Me.DataGridViewTextBoxColumn12.Width = 43
         'DataGridViewCheckBoxColumn4
         Me.DataGridViewCheckBoxColumn4.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.ColumnHeader
-        Me.DataGridViewCheckBoxColumn4.DataPropertyName = "Disabled"
+        Me.DataGridViewCheckBoxColumn4.DataPropertyName = "Idisabled"
         Me.DataGridViewCheckBoxColumn4.HeaderText = "Disabled"
         Me.DataGridViewCheckBoxColumn4.MinimumWidth = 20
         Me.DataGridViewCheckBoxColumn4.Name = "DataGridViewCheckBoxColumn4"
@@ -1244,7 +1244,7 @@ Partial Class f1Maint
         Me.DataGridViewCheckBoxColumn4.Width = 54
         'DataGridViewTextBoxColumn13
         Me.DataGridViewTextBoxColumn13.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.ColumnHeader
-        Me.DataGridViewTextBoxColumn13.DataPropertyName = "DisplayOrder"
+        Me.DataGridViewTextBoxColumn13.DataPropertyName = "IdisplayOrder"
         Me.DataGridViewTextBoxColumn13.HeaderText = "Display order"
         Me.DataGridViewTextBoxColumn13.MinimumWidth = 20
         Me.DataGridViewTextBoxColumn13.Name = "DataGridViewTextBoxColumn13"
@@ -1474,7 +1474,7 @@ Partial Class f1Maint
         Me.dgvDomAlias.TabIndex = 4
         'DataGridViewCheckBoxColumn3
         Me.DataGridViewCheckBoxColumn3.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewCheckBoxColumn3.DataPropertyName = "Disabled"
+        Me.DataGridViewCheckBoxColumn3.DataPropertyName = "Idisabled"
         Me.DataGridViewCheckBoxColumn3.HeaderText = "Disabled"
         Me.DataGridViewCheckBoxColumn3.Name = "DataGridViewCheckBoxColumn3"
         Me.DataGridViewCheckBoxColumn3.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
@@ -1491,14 +1491,14 @@ Partial Class f1Maint
         Me.DataGridViewTextBoxColumn7.Width = 81
         'DataGridViewTextBoxColumn33
         Me.DataGridViewTextBoxColumn33.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn33.DataPropertyName = "ID"
+        Me.DataGridViewTextBoxColumn33.DataPropertyName = "Iid"
         Me.DataGridViewTextBoxColumn33.HeaderText = "ID"
         Me.DataGridViewTextBoxColumn33.Name = "DataGridViewTextBoxColumn33"
         Me.DataGridViewTextBoxColumn33.ReadOnly = True
         Me.DataGridViewTextBoxColumn33.Width = 43
         'DisplayOrder
         Me.DisplayOrder.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DisplayOrder.DataPropertyName = "DisplayOrder"
+        Me.DisplayOrder.DataPropertyName = "IdisplayOrder"
         Me.DisplayOrder.HeaderText = "Search order"
         Me.DisplayOrder.Name = "DisplayOrder"
         Me.DisplayOrder.ReadOnly = True
@@ -2519,7 +2519,7 @@ Partial Class f1Maint
         Me.btnSelect.UseVisualStyleBackColor = True
         'DataGridViewCheckBoxColumn1
         Me.DataGridViewCheckBoxColumn1.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewCheckBoxColumn1.DataPropertyName = "Disabled"
+        Me.DataGridViewCheckBoxColumn1.DataPropertyName = "Idisabled"
         Me.DataGridViewCheckBoxColumn1.HeaderText = "Disabled"
         Me.DataGridViewCheckBoxColumn1.Name = "DataGridViewCheckBoxColumn1"
         Me.DataGridViewCheckBoxColumn1.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
@@ -2585,7 +2585,7 @@ Partial Class f1Maint
         Me.DataGridViewTextBoxColumn1.ReadOnly = True
         'DataGridViewTextBoxColumn2
         Me.DataGridViewTextBoxColumn2.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
-        Me.DataGridViewTextBoxColumn2.DataPropertyName = "ID"
+        Me.DataGridViewTextBoxColumn2.DataPropertyName = "Iid"
         Me.DataGridViewTextBoxColumn2.HeaderText = "ID"
         Me.DataGridViewTextBoxColumn2.MinimumWidth = 20
         Me.DataGridViewTextBoxColumn2.Name = "DataGridViewTextBoxColumn2"
