@@ -78,3 +78,15 @@ if [ ! -e "$SSPR_AD_DIR/$(hostname).users" ]; then
     carol Carol-Pw1 1 1 carol@localhost '2022-06-30 08:00:00' >"$SSPR_AD_DIR/$(hostname).users"
   [ "$(hostname)" = localhost ] || ln -sfn "$(hostname).users" "$SSPR_AD_DIR/localhost.users"
 fi
+
+# The token certificate that Crypto.GetMasterKeys reads: CN=Jalremex-SSPR-Token in Mono's
+# LocalMachine\My store. Self-signed and made once; only the certificate is stored, its key is
+# thrown away.
+sspr_apt openssl || return 1
+sspr_certs="$(certmgr -list -c -m My 2>/dev/null)"
+if [[ "$sspr_certs" != *"Subject Name:  CN=Jalremex-SSPR-Token"* ]]; then
+  openssl req -x509 -newkey rsa:2048 -nodes -keyout /dev/null -subj "/CN=Jalremex-SSPR-Token" \
+    -days 3650 -outform DER -out "$SSPR_WORK/token.cer" 2>"$SSPR_WORK/token.log" &&
+    certmgr -add -c -m My "$SSPR_WORK/token.cer" >>"$SSPR_WORK/token.log" 2>&1 ||
+    { cat "$SSPR_WORK/token.log" >&2; return 1; }
+fi
