@@ -207,7 +207,7 @@ Public Class Gbl
 #Region "License Upload Processing"
 
     Private Shared Function SecurityDescriptorEveryoneFullControl() As System.Management.ManagementBaseObject
-        Dim NtAccount As New System.Security.Principal.NTAccount("NT Authority", "Everyone")
+        Dim NtAccount As New System.Security.Principal.NTAccount("Everyone")
         Dim EveryoneSid As System.Security.Principal.SecurityIdentifier  'memoized 
         EveryoneSid = CType(NtAccount.Translate(GetType(System.Security.Principal.SecurityIdentifier)), System.Security.Principal.SecurityIdentifier)
         Return Gbl.SecurityDescriptorSetup(EveryoneSid)
