@@ -42,3 +42,51 @@ if ! mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null 2>&1; th
   done
   mariadb-admin --socket="$SSPR_MARIADB_SOCK" -uroot ping >/dev/null || { tail "$SSPR_WORK/mariadb.err" >&2; return 1; }
 fi
+
+# SQL Server stand-in (stubs/SqlServer): TDS on 127.0.0.1:1433 and SSRP on UDP 127.0.0.1:1434
+# (instance SQLEXPRESS), every statement handed on to the MariaDB above. Built with the dotnet
+# SDK into the work folder and started when nothing answers on 1433; log in .work/sqlserver.log,
+# failed or ignored statements in .work/sqlserver-failed.log.
+# Integrated Security: Mono's SqlClient needs a GSSAPI mechanism (gss-ntlmssp) and a user file.
+sspr_apt gss-ntlmssp || return 1
+export NTLM_USER_FILE="$SSPR_WORK/ntlm-user"
+[ -s "$NTLM_USER_FILE" ] || echo "SSPR:sspr:sspr" >"$NTLM_USER_FILE"
+sspr_sql_up() { (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; }
+if ! sspr_sql_up; then
+  dotnet build "$SSPR_ROOT/stubs/SqlServer/SqlServer.csproj" -o "$SSPR_WORK/sqlserver" \
+    >"$SSPR_WORK/sqlserver-build.log" 2>&1 || { tail -20 "$SSPR_WORK/sqlserver-build.log" >&2; return 1; }
+  setsid dotnet "$SSPR_WORK/sqlserver/SqlServerStandIn.dll" --socket "$SSPR_MARIADB_SOCK" \
+    --log-dir "$SSPR_WORK" </dev/null >>"$SSPR_WORK/sqlserver.log" 2>&1 &
+  for _ in $(seq 60); do sspr_sql_up && break; sleep 0.5; done
+  sspr_sql_up || { tail "$SSPR_WORK/sqlserver.log" >&2; return 1; }
+fi
+
+# The programs find the database server in Mono's registry (HKLM\SOFTWARE\Jalremex AG\SSPR).
+if ! grep -qs 'name="dbServer"' "/etc/mono/registry/LocalMachine/software/jalremex ag/sspr/values.xml"; then
+  csharp -e 'var k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(@"SOFTWARE\Jalremex AG\SSPR");
+    if (k.GetValue("dbServer") == null) k.SetValue("dbServer", @"localhost\SQLEXPRESS"); k.Close();' >/dev/null || return 1
+fi
+
+# Active Directory stand-in (stubs/AccountManagement): a small directory for the programs, one
+# users file per context in SSPR_AD_DIR; this machine's, also named localhost, is made if missing.
+export SSPR_AD_DIR="$SSPR_WORK/directory"
+if [ ! -e "$SSPR_AD_DIR/$(hostname).users" ]; then
+  mkdir -p "$SSPR_AD_DIR"
+  printf '%s\t%s\t%s\t%s\t%s\t%s\n' '# name' password enabled locked-out e-mail created \
+    alice Alice-Pw1 1 0 alice@localhost '2020-01-15 09:30:00' \
+    bob Bob-Pw1 0 0 bob@localhost '2021-03-01 12:00:00' \
+    carol Carol-Pw1 1 1 carol@localhost '2022-06-30 08:00:00' >"$SSPR_AD_DIR/$(hostname).users"
+  [ "$(hostname)" = localhost ] || ln -sfn "$(hostname).users" "$SSPR_AD_DIR/localhost.users"
+fi
+
+# The token certificate that Crypto.GetMasterKeys reads: CN=Jalremex-SSPR-Token in Mono's
+# LocalMachine\My store. Self-signed and made once; only the certificate is stored, its key is
+# thrown away.
+sspr_apt openssl || return 1
+sspr_certs="$(certmgr -list -c -m My 2>/dev/null)"
+if [[ "$sspr_certs" != *"Subject Name:  CN=Jalremex-SSPR-Token"* ]]; then
+  openssl req -x509 -newkey rsa:2048 -nodes -keyout /dev/null -subj "/CN=Jalremex-SSPR-Token" \
+    -days 3650 -outform DER -out "$SSPR_WORK/token.cer" 2>"$SSPR_WORK/token.log" &&
+    certmgr -add -c -m My "$SSPR_WORK/token.cer" >>"$SSPR_WORK/token.log" 2>&1 ||
+    { cat "$SSPR_WORK/token.log" >&2; return 1; }
+fi

@@ -228,13 +228,13 @@ Partial Public Class f1Maint
             End With
             ' The sort is applied after the rows are loaded, so the grid shows them in
             ' DisplayOrder.
-            bsCQs.Sort = "DisplayOrder ASC"
+            bsCQs.Sort = "IdisplayOrder ASC"
 
             'Config Page
             With dgvConfig
                 LoadDataConfig()
             End With
-            bsConfig.Sort = "DisplayOrder ASC"
+            bsConfig.Sort = "IdisplayOrder ASC"
             dgvConfig.AllowUserToResizeColumns = True
 
             'Domains Page
@@ -247,7 +247,7 @@ Partial Public Class f1Maint
 
                 AddHandler .CurrentCellDirtyStateChanged, AddressOf dgv_CurrentCellDirtyStateChanged
             End With
-            bsDomain.Sort = "DisplayOrder ASC"
+            bsDomain.Sort = "IdisplayOrder ASC"
 
             'DomAliases Page
             With dgvDomAlias
@@ -259,7 +259,7 @@ Partial Public Class f1Maint
 
                 AddHandler .CurrentCellDirtyStateChanged, AddressOf dgv_CurrentCellDirtyStateChanged
             End With
-            bsDomAlias.Sort = "DisplayOrder ASC"
+            bsDomAlias.Sort = "IdisplayOrder ASC"
 
             'Added without prejudice by request
             SetupDGVsColumnOrder()
@@ -676,8 +676,8 @@ CloseMeOut:
         Dim msg As String = String.Empty
 
         Dim cl As BindingList(Of Config) = bsConfig.List
-        ' If several entries share the same cId, only the first is updated.
-        Dim cfg As Config = cl.FirstOrDefault(Function(f As Config) f.cId = id)
+        ' If several entries share the same Iid, only the first is updated.
+        Dim cfg As Config = cl.FirstOrDefault(Function(f As Config) f.Iid = id)
 
         If cfg Is Nothing Then
             msg = String.Format("ID {0} not found", id.ToString)
