@@ -5,7 +5,7 @@ Imports System.DirectoryServices.AccountManagement
 Partial Public Class f1Maint
     Inherits Form
 
-    Private Sub f1Maint_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub f1Maint_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         ' Each checkbox tag holds its file dialog and the text boxes it controls.
         CkbEMDelQs.Tag = New ckbTag(ofdEMDelQs, tbEMDelQsSubj, tbEMDelQFN)
         ckbEMRemove.Tag = New ckbTag(ofdEMRemove, tbEMRemoveSubj, tbEMRemFN)
@@ -694,7 +694,7 @@ CloseMeOut:
         Return msg
     End Function
 
-    Private Sub f1Maint_Shown(sender As Object, e As EventArgs)
+    Private Sub f1Maint_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         mLog4.Log4.Debug("At Shown")
         f1Shown = True
         DBSplashScreen.CloseSplashScreen()

@@ -11,7 +11,7 @@ Partial Public Class f1Maint
 
 
     Private Sub f1Maint_FormClosing(sender As Object,
-                                    e As System.Windows.Forms.FormClosingEventArgs)
+                                    e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         'If formLoadedOK = False, the Close was already handled successfully in OnActivated, possibly no events raised
         If formLoadedOK = False Then Exit Sub
@@ -144,7 +144,7 @@ Partial Public Class f1Maint
     End Function
 
 
-    Private Sub f1Maint_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub f1Maint_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' The process exit code is whatever _exitCode holds when the form closes.
         Environment.ExitCode = _exitCode
