@@ -286,9 +286,12 @@ Public Class AppConfig
     Public Shared Property SupportExpireWarnDays As Integer
     Public Shared Property SuppressQAddAlert As Boolean
     ''' <summary>
-    ''' A domain's ContextOptions value is stored as its index in this list, in one byte.
+    ''' A domain's ContextOptions value is stored as its index in this list, in one byte: the 64
+    ''' combinations of the six lookup flags (COMask) with each of the four validate-credentials
+    ''' settings (none, Negotiate, SimpleBind, SimpleBind with SSL).
     ''' </summary>
-    Public Shared COcvt() As Integer
+    Public Shared COcvt() As Integer = Enumerable.Range(0, 256).Select(Function(i) (i And Gbl.ssprContextOptions.COMask) Or
+        {0, Gbl.ssprContextOptions.VCNegotiate, Gbl.ssprContextOptions.VCSimpleBind, Gbl.ssprContextOptions.VCSimpleBind Or Gbl.ssprContextOptions.VCSSL}(i >> Gbl.ssprContextOptions.VCShift)).ToArray
 
     ''' <summary>
     ''' Slots of DBSettings. Each Settings row named after a member fills its slot and the next
@@ -306,12 +309,63 @@ Public Class AppConfig
     End Enum
     Public Shared DBSettings(15) As String
 
+    ''' <summary>
+    ''' Fills the settings from the Config rows, decrypted with the master keys: each member named
+    ''' after a ConfigID takes the value of that row (a blank value keeps the member as it is), the
+    ''' Lic* members the rows LicToAppConfig writes. Then the domains, the canned questions, the
+    ''' count of enabled users and the e-mail texts, and log4net from the file cf.
+    ''' </summary>
     Public Shared Sub LoadAppConfigFromDB(cf As String, source As String, DB1Ents As Database1Entities, EL1 As System.Diagnostics.EventLog, OldDBVers As Integer)
-        Throw New NotImplementedException()
+        ' ConfigIDs.CfgCvt* read a row by its list position, which is its Iid.
+        Dim cfgs As List(Of Config) = DB1Ents.Configs.OrderBy(Function(c) c.Iid).ToList
+        Dim cfgStr = Function(id As Integer) ConfigIDs.CfgCvtStr(CType(id, ConfigIDs.ConfigID), cfgs)
+        ' A licence date as LicToAppConfig writes it; "None" (no end) is Date.MaxValue.
+        Dim licDate = Function(s As String) As Date
+                          Dim d As Date
+                          If s = "None" Then Return Date.MaxValue
+                          Date.TryParseExact(s, "dd-MMM-yyyy", Globalization.DateTimeFormatInfo.InvariantInfo, Globalization.DateTimeStyles.AssumeLocal, d)
+                          Return d
+                      End Function
+        Try
+            Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, ConfigIDs.InstanceName)
+            For Each id As ConfigIDs.ConfigID In [Enum].GetValues(GetType(ConfigIDs.ConfigID))
+                Dim p = GetType(AppConfig).GetProperty(id.ToString, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.IgnoreCase)
+                Dim v As String = If(p Is Nothing, Nothing, cfgStr(id))
+                If Not String.IsNullOrWhiteSpace(v) Then p.SetValue(Nothing, Convert.ChangeType(v, p.PropertyType))
+            Next
+            DomSepChrs = ConfigIDs.CfgCvtStr(ConfigIDs.ConfigID.DomSepChrs, cfgs, New String(DomSepChrs)).ToCharArray
+            EmailSepChrs = ConfigIDs.CfgCvtStr(ConfigIDs.ConfigID.EmailSepChrs, cfgs, New String(EmailSepChrs)).ToCharArray
+
+            LicType = cfgStr(198) : LicFormat = CInt(Val(cfgStr(201))) : LicProduct = cfgStr(202) : LicIssuedBy = cfgStr(203)
+            LicCreated = licDate(cfgStr(204)) : LicTerm = licDate(cfgStr(205)) : LicMaintTerm = licDate(cfgStr(206)) : LicUsers = CInt(Val(cfgStr(207)))
+            LicTo = cfgStr(208) : LicOptions = cfgStr(209) : LicChecksum = cfgStr(220) : LicValCnt = CInt(Val(cfgStr(221)))
+            LicVal0 = cfgStr(210) : LicVal1 = cfgStr(211) : LicVal2 = cfgStr(212) : LicVal3 = cfgStr(213) : LicVal4 = cfgStr(214)
+            LicVal5 = cfgStr(215) : LicVal6 = cfgStr(216) : LicVal7 = cfgStr(217) : LicVal8 = cfgStr(218) : LicVal9 = cfgStr(219)
+
+            DomListFull = DB1Ents.Domains.ToList
+            GetActiveDoms()
+            GetCQs(DB1Ents)
+            GetDBEnabledUsers(DB1Ents)
+            EmailStrDict.Clear()
+            Dim emErr As String = Gbl.GetSettingsEmails(DB1Ents)
+            If Not String.IsNullOrWhiteSpace(emErr) Then EL1.WriteEntry(emErr, EventLogEntryType.Warning)
+
+            mLog4.ConfigureLog4Net(cfgs, cf, source, EL1)
+        Finally
+            'Clear the keys from memory
+            For i As Integer = 0 To Crypto.k1.Length - 1 : Crypto.k1(i) = 0 : Next
+            For i As Integer = 0 To Crypto.k2.Length - 1 : Crypto.k2(i) = 0 : Next
+        End Try
     End Sub
 
+    ''' <summary>
+    ''' Stores a folder setting (idx), the machine and user that chose it (the slots two and four
+    ''' after it) and the folder as it was loaded (idxOld) in the Settings rows of those names.
+    ''' </summary>
     Public Shared Sub SaveDBSettings(idx As DBSettingIdx, idxOld As DBSettingIdx, DB1Ents As Database1Entities)
-        Throw New NotImplementedException()
+        For Each i As DBSettingIdx In {idx, idxOld, idx + 2, idx + 4}
+            DB1Ents.Database.ExecuteSqlCommand("UPDATE dbo.Settings SET Value = @p0 WHERE Name = @p1", If(DBSettings(i), String.Empty), i.ToString)
+        Next
     End Sub
 
     Public Shared Sub GetActiveDoms()

@@ -82,8 +82,7 @@ Partial Public Class f1Maint
                 Dim bld As Domain = blDom(inx)
                 If Not IsNothing(bld.BData) Then
                     Try
-                        ' Domains pass their Iid as the record id, while config rows pass their
-                        ' list position.
+                        ' Domains pass their Iid as the record id, as config rows do.
                         Crypto.DecryptRecord(bld.Iid, bld.BData, Crypto.k1, Crypto.k2, keys)
                         Dim UIDlen, PWlen, DNlen, Svrlen, indx As Integer
                         bld.ContextType = keys(0)
@@ -176,14 +175,12 @@ Partial Public Class f1Maint
                 Dim cfg As Config = blDBcurConfig(inx) ' DBs
                 If Not IsNothing(cfg.BValue) Then
                     Try
-                        ' Rows at list positions 224 to 227 and 234 are decrypted with the app
-                        ' keys and all others with the master keys. The list position inx, not
-                        ' cfg.Iid, is passed as the record id, so these positions depend on the
-                        ' order in which Configs loads.
-                        If (inx >= 224 AndAlso inx <= 227) OrElse (inx = 234) Then ' encrypted with appkeys
-                            Crypto.DecryptRecord(inx, cfg.BValue, Crypto.ak1, Crypto.ak2, keys)
+                        ' Rows 224 to 227 and 234 are decrypted with the app keys and all others
+                        ' with the master keys. The record id is cfg.Iid, as encryptCfg uses.
+                        If (cfg.Iid >= 224 AndAlso cfg.Iid <= 227) OrElse (cfg.Iid = 234) Then ' encrypted with appkeys
+                            Crypto.DecryptRecord(cfg.Iid, cfg.BValue, Crypto.ak1, Crypto.ak2, keys)
                         Else
-                            Crypto.DecryptRecord(inx, cfg.BValue, Crypto.k1, Crypto.k2, keys)
+                            Crypto.DecryptRecord(cfg.Iid, cfg.BValue, Crypto.k1, Crypto.k2, keys)
                         End If
                         If cfg.DType <> ConfigIDs.DBDtypes.InternalUse.ToString Then
                             cfg.StrValue = Encoding.Unicode.GetString(keys)
