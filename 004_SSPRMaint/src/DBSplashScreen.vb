@@ -22,6 +22,10 @@ Public Class DBSplashScreen
 
     Private Shared Sub ShowForm()
         frmSplash = New DBSplashScreen
+        ' Mono's WindowsFormsSynchronizationContext posts to the thread that first made a control
+        ' (the main thread, which waits for this check), so the worker reports back through this
+        ' form's own thread instead.
+        Threading.SynchronizationContext.SetSynchronizationContext(New SplashContext)
         If minimized Then frmSplash.WindowState = FormWindowState.Minimized
         ' Application.Run blocks this thread until the form closes. Closing the form ends the
         ' thread.
@@ -93,6 +97,13 @@ Public Class DBSplashScreen
     Private Sub CloseSplash()
         Me.Close()
     End Sub
+
+    Private Class SplashContext
+        Inherits Threading.SynchronizationContext
+        Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+            frmSplash.BeginInvoke(d, state)
+        End Sub
+    End Class
 
 #End Region
 

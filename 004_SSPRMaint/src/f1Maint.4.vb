@@ -695,6 +695,8 @@ CloseMeOut:
     End Function
 
     Private Sub f1Maint_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Mono raises Shown also for a form that Load has closed; Windows does not.
+        If IsDisposed Then Exit Sub
         mLog4.Log4.Debug("At Shown")
         f1Shown = True
         DBSplashScreen.CloseSplashScreen()
