@@ -90,3 +90,17 @@ if [[ "$sspr_certs" != *"Subject Name:  CN=Jalremex-SSPR-Token"* ]]; then
     certmgr -add -c -m My "$SSPR_WORK/token.cer" >>"$SSPR_WORK/token.log" 2>&1 ||
     { cat "$SSPR_WORK/token.log" >&2; return 1; }
 fi
+
+# The DB share \\<this machine>\JalremexSSPRDB$ where SSPRMaint finds its database file and its
+# instance lock file: the folder .work/dbshare, shared as the WMI stand-in shares a folder (the
+# link /<machine name>/JalremexSSPRDB$; /localhost links to /<machine name>), made when missing.
+# It holds the empty database as JalremexSSPR.mdf, the default catalog's file that
+# `SSPRMaint.exe -AttachDB True` attaches.
+sspr_share="/$(hostname)/JalremexSSPRDB\$"
+if [ ! -d "$sspr_share" ]; then
+  mkdir -p "$SSPR_WORK/dbshare" "/$(hostname)"
+  ln -sfn "$SSPR_WORK/dbshare" "$sspr_share"
+fi
+[ -e /localhost ] || ln -sfn "/$(hostname)" /localhost
+[ -e "$sspr_share/JalremexSSPR.mdf" ] ||
+  cp "$SSPR_ROOT/004_SSPRMaint/src/Database/JalremexSSPREmptyDB.mdf" "$sspr_share/JalremexSSPR.mdf"
