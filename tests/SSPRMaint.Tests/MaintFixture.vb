@@ -1,0 +1,103 @@
+Imports System.Collections.ObjectModel
+Imports System.Data.SqlClient
+Imports Microsoft.Win32
+Imports SSPRMaint
+
+''' <summary>
+''' A fresh catalog made from the empty database the program ships, reached as an Additional
+''' Instance of the registry (so test runs of other worktrees do not share it), and f1Maint started
+''' in this process as the program starts it: New, then Show (Load, Shown), with the command line
+''' a test gives.
+''' </summary>
+Public Class MaintFixture
+    Implements IDisposable
+
+    ''' <summary>The -AI name. Mono's registry gives subkey names in lower case, and -AI is
+    ''' compared with them exactly.</summary>
+    Public ReadOnly Instance As String = "test-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Public ReadOnly Catalog As String = "SSPR" & Instance.Replace("-", "")
+    ''' <summary>The instance's own server (the SQL Server stand-in), not the default instance's.</summary>
+    Public ReadOnly DbServer As String = "localhost\SQLEXPRESS"
+    Private ReadOnly _dbFile As String = $"\\localhost\{Gbl.DBShareName}\{Catalog}.mdf"
+
+    Public Sub New()
+        ' As DBSetupWiz puts the empty database on the DB share; a login that attaches it makes
+        ' the stand-in create the catalog.
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database", Gbl.EmptyDBFileName), _dbFile)
+        Using c As New SqlConnection(New SqlConnectionStringBuilder With {.DataSource = DbServer, .InitialCatalog = Catalog,
+                                     .IntegratedSecurity = True, .AttachDBFilename = _dbFile}.ConnectionString)
+            c.Open()
+        End Using
+        ' The (empty) migrations folder the build puts beside the exe, where Load looks for it: in
+        ' this process beside the runner's shadow copy of the program.
+        IO.Directory.CreateDirectory(IO.Path.Combine(Global.SSPRMaint.My.MyProject.Application.Info.DirectoryPath, "DBMigrations"))
+        Using k = Registry.LocalMachine.CreateSubKey(Gbl.RegKeyAddlInst & "\" & Instance)
+            k.SetValue(Gbl.RegValdbServer, DbServer)
+            k.SetValue(Gbl.RegValdbInitCat, Catalog)
+            k.SetValue(Gbl.RegValWebsite, "/SSPR" & Instance)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Creates f1Maint with these command-line arguments and shows it; the caller answers the
+    ''' dialogs it opens (tests/Shared/Dialogs.vb) and disposes it. A form whose start failed is
+    ''' already closed.
+    ''' </summary>
+    Public Function Start(ParamArray args As String()) As f1Maint
+        ' My.Application.CommandLineArgs would be the test runner's own; InternalCommandLine is the
+        ' VB runtime's setter for the arguments it hands out.
+        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .SetValue(Global.SSPRMaint.My.MyProject.Application, New ReadOnlyCollection(Of String)(args))
+        ' What New changes once per process: the instance list, the default catalog names, the
+        ' attach flag; and the splash's connection signal, which is never reset.
+        Gbl.AIs.Clear()
+        Gbl.dbInitCat = "JalremexSSPR" : Gbl.DBFileName = Gbl.dfltDBFileName
+        f1Maint._attachDB = False
+        DBSplashScreen.mreDBConnected.Reset()
+        Dim f As New f1Maint()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Closes a started form (unless its start closed it) as a user does, answering Yes to "No
+    ''' domain configured" and OK to the rest, and ends its hold on the instance as the end of its
+    ''' process would (the lock file); gives the exit code it set.
+    ''' </summary>
+    Public Function Close(f As f1Maint) As f1Maint.ExitCode
+        If Not f.IsDisposed Then
+            Using New Dialogs(Function(d) If(d.Text = "No domain configured", DialogResult.Yes, DialogResult.OK))
+                f.Close()
+            End Using
+        End If
+        Dim lockField = GetType(Gbl).GetField("lockFileStream", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        CType(lockField.GetValue(Nothing), IO.FileStream)?.Dispose()
+        lockField.SetValue(Nothing, Nothing)
+        Return ExitCode()
+    End Function
+
+    ''' <summary>The exit code the last closed form set (FormClosed), put back to 0 for the runner.</summary>
+    Public Function ExitCode() As f1Maint.ExitCode
+        ExitCode = CType(Environment.ExitCode, f1Maint.ExitCode)
+        Environment.ExitCode = 0
+    End Function
+
+    ''' <summary>A new context on the fixture's catalog, as the program builds its connection.</summary>
+    Public Function Entities() As Database1Entities
+        Gbl.dbInitCat = Catalog
+        Gbl.FixConnString(DbServer)
+        Return New Database1Entities(Gbl.DB1EConnectionString)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Registry.LocalMachine.DeleteSubKeyTree(Gbl.RegKeyAddlInst & "\" & Instance, False)
+        Using c As New SqlConnection($"Data Source={DbServer};Initial Catalog=master;Integrated Security=True"), cmd = c.CreateCommand
+            c.Open()
+            cmd.CommandText = $"DROP DATABASE [{Catalog}]"
+            cmd.ExecuteNonQuery()
+        End Using
+        IO.File.Delete(_dbFile)
+        If EventLog.SourceExists("SSPRMaint" & Instance) Then EventLog.DeleteEventSource("SSPRMaint" & Instance)
+    End Sub
+End Class
