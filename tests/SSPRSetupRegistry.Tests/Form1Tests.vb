@@ -52,12 +52,11 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ''' <summary>The default catalog, made when missing as `SSPRMaint.exe -AttachDB True` makes it:
+    ''' from the empty database that env.sh puts on the DB share.</summary>
     Private Shared Sub EnsureCatalog()
-        Using c As New SqlConnection("Data Source=" & GoodServer & ";Initial Catalog=master;Integrated Security=True")
+        Using c As New SqlConnection("Data Source=" & GoodServer & ";Initial Catalog=JalremexSSPR;Integrated Security=True;AttachDBFilename=\\localhost\JalremexSSPRDB$\JalremexSSPR.mdf")
             c.Open()
-            Using cmd As New SqlCommand("IF DB_ID('JalremexSSPR') IS NULL CREATE DATABASE JalremexSSPR", c)
-                cmd.ExecuteNonQuery()
-            End Using
         End Using
     End Sub
 
