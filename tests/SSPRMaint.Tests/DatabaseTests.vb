@@ -1,0 +1,237 @@
+Imports System.Data.Entity
+Imports System.Data.Entity.Core.Objects
+Imports SSPRMaint
+
+''' <summary>
+''' A catalog made fresh from the empty database the program ships (Database\JalremexSSPREmptyDB.mdf
+''' beside the exe) by a login that attaches it, on the SQL Server stand-in the registry's dbServer
+''' names; Gbl.FixConnString then builds the Database1Entities connection string from the exe config
+''' as the program does.
+''' </summary>
+Public Class FreshCatalog
+    Implements IDisposable
+
+    Public ReadOnly Catalog As String = "SSPRTest" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly _dbServer As String
+
+    Public Sub New()
+        _dbServer = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Jalremex AG\SSPR", "dbServer", Nothing))
+        Dim sb As New SqlClient.SqlConnectionStringBuilder With {.DataSource = _dbServer, .InitialCatalog = Catalog,
+            .IntegratedSecurity = True, .AttachDBFilename = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database", Gbl.EmptyDBFileName)}
+        Using c As New SqlClient.SqlConnection(sb.ConnectionString)
+            c.Open()
+        End Using
+        Gbl.dbInitCat = Catalog
+        Gbl.FixConnString(_dbServer)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using c As New SqlClient.SqlConnection($"Data Source={_dbServer};Initial Catalog=master;Integrated Security=True"), cmd = c.CreateCommand
+            c.Open()
+            cmd.CommandText = $"DROP DATABASE [{Catalog}]"
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+End Class
+
+Public Class DatabaseTests
+    Implements IClassFixture(Of FreshCatalog)
+
+    Private Shared Function NewDomain(db As Database1Entities, name As String, aliasName As String) As Domain
+        Dim d As New Domain With {.DomainName = name, .IdisplayOrder = 1}
+        db.Domains.Add(d)
+        db.SaveChanges()
+        db.DomainAliases.Add(New DomainAlias With {.Alias = aliasName, .DomainID = d.Iid, .IdisplayOrder = 1})
+        db.SaveChanges()
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub FreshCatalogIsAtVersion37AndEveryDbSetIsReadAndWritten()
+        Dim dom As Domain, cq As New CannedQuestion With {.Question = "First pet?", .IdisplayOrder = 1}, usr As User
+        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
+            ' As f1Maint_Load checks the schema version on the context's own connection.
+            Dim conn As IDbConnection = DB1Ents.Database.Connection
+            conn.Open()
+            Using cmd As IDbCommand = conn.CreateCommand
+                Assert.True(VersionManager.SettingsTableExists(cmd))
+                cmd.CommandText = "SELECT Value FROM dbo.Settings WHERE Name = 'Version'"
+                Assert.Equal("37", CStr(cmd.ExecuteScalar()))
+            End Using
+            ' LoadDataConfig and CfgCvt* read a Config by its list position, which must be its Iid.
+            DB1Ents.Configs.Load()
+            Dim cfgs As List(Of Config) = DB1Ents.Configs.Local.ToList
+            Assert.Equal(256, cfgs.Count)
+            Assert.Equal(Enumerable.Range(0, 256), cfgs.Select(Function(c) c.Iid))
+            Assert.Equal("Filespec", cfgs(ConfigIDs.ConfigID.MotdAU).DType)
+            Assert.Equal("IntegCheck", cfgs(207).DType)
+
+            dom = NewDomain(DB1Ents, "CORP", "corp.example")
+            DB1Ents.CannedQuestions.Add(cq)
+            usr = New User With {.UserName = "jdoe", .DomainID = dom.Iid, .Email = "jdoe@corp.example"}
+            DB1Ents.Users.Add(usr)
+            cfgs(6).IdisplayOrder = 40
+            DB1Ents.SaveChanges()
+            ' Keys and the times the database sets come back into the entities.
+            Assert.True(cq.Iid > 0 AndAlso usr.Iid > 0)
+            Assert.True(cq.CreateTime > Date.Now.AddMinutes(-5) AndAlso usr.ModifyTime > Date.Now.AddMinutes(-5))
+            DB1Ents.SecurityQuestions.Add(New SecurityQuestion With {.UserID = usr.Iid, .BData = {1, 2, 3}})
+            DB1Ents.UserActivities.Add(New UserActivity With {.UserID = usr.Iid, .Code = 5, .Refnum = 9})
+            ' As f2DelQ marks a canned question deleted.
+            cq.Idisabled = True
+            cq.DeleteTime = Date.Now
+            DB1Ents.SaveChanges()
+        End Using
+
+        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
+            Assert.Equal(40, DB1Ents.Configs.Find(6).IdisplayOrder)
+            Dim cq2 As CannedQuestion = DB1Ents.CannedQuestions.Single(Function(q) q.Iid = cq.Iid)
+            Assert.True(cq2.Idisabled AndAlso cq2.DeleteTime.HasValue)
+            Assert.True(cq2.ModDisab >= cq2.CreateTime)
+            Assert.Equal("corp.example", DB1Ents.DomainAliases.Single(Function(a) a.DomainID = dom.Iid).Alias)
+            Assert.Equal("jdoe@corp.example", DB1Ents.Users.Single(Function(u) u.Iid = usr.Iid).Email)
+            Assert.Equal(New Byte() {1, 2, 3}, DB1Ents.SecurityQuestions.Single(Function(q) q.UserID = usr.Iid).BData)
+            Assert.Equal(9, DB1Ents.UserActivities.Single(Function(a) a.UserID = usr.Iid).Refnum)
+            ' The views join them as GetUQsFromDB and GetUAV read them.
+            Dim qv As QView = DB1Ents.QViews.Single(Function(q) q.UID = usr.Iid)
+            Assert.Equal({"CORP", "jdoe"}, {qv.DNam, qv.UNam})
+            Dim uav As BindingListView(Of UAV) = Gbl.GetUAV(DB1Ents, usr.Iid)
+            Assert.Equal(5, uav.Single().Code)
+            Assert.Equal(String.Empty, Gbl.GetSettingsEmails(DB1Ents))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CannedQuestionAndConfigProceduresChangeTheirRows()
+        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
+            Dim rowsAfftd As New ObjectParameter("rowsAfftd", GetType(Integer))
+            Dim ins As udpCQInsert_Result = DB1Ents.udpCQInsert("Favourite book?", False, 2, rowsAfftd).Single
+            Assert.Equal(1, rowsAfftd.Value)
+            Dim upd As udpCQUpdate_Result = DB1Ents.udpCQUpdate(ins.newID, Nothing, Nothing, Nothing, 3, rowsAfftd).Single
+            Assert.Equal(3, upd.newUsedCount)
+            Assert.Null(upd.newDeleteTime)
+            ' QInsert counts each new answer with udpCQUsageUpdate and reads rowsAfftd.
+            Dim usage As New ObjectParameter("rowsAfftd", GetType(Integer))
+            DB1Ents.udpCQUsageUpdate(ins.newID, 1, usage)
+            Assert.Equal(1, usage.Value)
+            DB1Ents.udpCQDelete(ins.newID, usage)
+            Dim cq As CannedQuestion = DB1Ents.CannedQuestions.AsNoTracking.Single(Function(q) q.Iid = ins.newID)
+            Assert.Equal({"Favourite book?", "4", "True", "True"}, {cq.Question, CStr(cq.UsedCount), CStr(cq.Idisabled), CStr(cq.DeleteTime.HasValue)})
+
+            ' encryptCfg stores an encrypted value in its Config row.
+            Dim id As Integer = ConfigIDs.ConfigID.EmailSmtpHost
+            Dim cs As udpConfigSet_Result = DB1Ents.udpConfigSet(id, {7, 8}).Single
+            Assert.Equal({"False", "1", "0"}, {CStr(cs.retNewFlag), CStr(cs.retRowsAfftd), CStr(cs.retStatus1)})
+            Assert.Equal(New Byte() {7, 8}, DB1Ents.Configs.AsNoTracking.Single(Function(c) c.Iid = id).BValue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DomainAndAliasUpsertsAddOnceThenUpdate()
+        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
+            Dim rowsAffected As New ObjectParameter("RowsAffected", GetType(Integer))
+            ' encryptDom gets the key of a new domain from udpDomainUpsert.
+            Dim d1 As udpDomainUpsert_Result = DB1Ents.udpDomainUpsert("SALES", False, 2, Nothing, rowsAffected).Single
+            Assert.Equal({1, 0, 1}, {d1.retNewFlag.Value, d1.retStsValue1.Value, CInt(rowsAffected.Value)})
+            Dim d2 As udpDomainUpsert_Result = DB1Ents.udpDomainUpsert("sales", True, 2, {5}, rowsAffected).Single
+            Assert.Equal({0, d1.retDomID.Value}, {d2.retNewFlag.Value, d2.retDomID.Value})
+            Assert.Equal(0, DB1Ents.udpDomainUpdate(d1.retDomID, "SALES2", Nothing, Nothing, Nothing, rowsAffected).Single.retStsValue1)
+            Assert.NotEqual(0, DB1Ents.udpDomainUpdate(-1, "X", Nothing, Nothing, Nothing, rowsAffected).Single.retStsValue1)
+            Dim dom As Domain = DB1Ents.Domains.AsNoTracking.Single(Function(d) d.Iid = d1.retDomID)
+            Assert.Equal({"SALES2", "True", "5"}, {dom.DomainName, CStr(dom.Idisabled), CStr(dom.BData.Single)})
+
+            ' AddNewDA2Grid adds an alias with udpDomainAliasUpsert; an unknown domain is refused.
+            Dim a1 As udpDomainAliasUpsert_Result = DB1Ents.udpDomainAliasUpsert(d1.retDomID, "sales.example", 1, False, rowsAffected).Single
+            Assert.Equal({0, 1, 1}, {a1.retStsValue1.Value, a1.retNewFlag.Value, CInt(rowsAffected.Value)})
+            Assert.Equal(a1.retIDVal, DB1Ents.udpDomainAliasUpsert(d1.retDomID, "sales.example", 3, False, rowsAffected).Single.retIDVal)
+            Assert.Equal(3, DB1Ents.DomainAliases.AsNoTracking.Single(Function(a) a.Iid = a1.retIDVal).IdisplayOrder)
+            Assert.NotEqual(0, DB1Ents.udpDomainAliasUpsert(-1, "nowhere.example", 1, False, rowsAffected).Single.retStsValue1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserIsAddedOnceFoundDisabledAndUnlocked()
+        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
+            Dim dom As Domain = NewDomain(DB1Ents, "HR", "hr.example")
+            ' The V2 import adds users by domain name and counts the new ones.
+            Dim cnt As Integer = AppConfig.LicDBCnt
+            Dim ur As DB.UserRec = Gbl.UserRecGetOrAddNoEmailNoActivity("HR", "asmith")
+            Assert.Equal(dom.Iid, ur.domId)
+            Assert.Equal(ur.UserID, Gbl.UserRecGetOrAddNoEmailNoActivity("hr.example", "ASMITH").UserID)
+            Assert.Equal(cnt + 1, AppConfig.LicDBCnt)
+            Assert.Null(Gbl.UserRecGetOrAddNoEmailNoActivity("nowhere.example", "asmith"))
+
+            ' The Users tab selects by name in a domain of the list LoadDataDoms makes.
+            AppConfig.DomListFull = DB1Ents.Domains.ToList
+            Dim acnt, qcnt As Integer
+            Dim byName As DB.UserRec = Gbl.UserRecGetByNameQcnt(dom.Iid, "asmith", DB1Ents, acnt, qcnt)
+            Assert.Equal({ur.UserID, 0, 0}, {byName.UserID, acnt, qcnt})
+            Assert.Equal("asmith", Gbl.UserRecGetByIDqcnt(ur.UserID, DB1Ents, qcnt).Name)
+            Assert.Equal(0, Gbl.UserRecGetByNameQcnt(dom.Iid, "nobody", DB1Ents, acnt, qcnt).UserID)
+
+            Dim udr As New udpUserDisable_Result, uer As New udpUserEnable_Result
+            Assert.Equal(String.Empty, Gbl.UserDisable(ur.UserID, DB1Ents, udr, "WS1"))
+            Assert.True(DB1Ents.Users.AsNoTracking.Single(Function(u) u.Iid = ur.UserID).Idisabled)
+            Assert.Equal(String.Empty, Gbl.UserEnable(ur.UserID, DB1Ents, uer, "WS1"))
+            Assert.False(DB1Ents.Users.AsNoTracking.Single(Function(u) u.Iid = ur.UserID).Idisabled)
+            Assert.NotEqual(String.Empty, Gbl.UserDisable(-1, DB1Ents, udr, "WS1"))
+
+            ' Locked out until later; the Clear buttons end each lockout at the cut-off they pass.
+            Dim usr As User = DB1Ents.Users.Single(Function(u) u.Iid = ur.UserID)
+            usr.LockoutTimeReset = Date.Now.AddHours(1)
+            usr.LockoutTimeSetup = Date.Now.AddHours(1)
+            DB1Ents.SaveChanges()
+            Dim cutoff As Date = Date.Now.AddMinutes(-30)
+            Dim r As udpClearUserLockoutReset_Result = DB1Ents.udpClearUserLockoutReset(ur.UserID, cutoff, "WS1").Single
+            Assert.Equal({0, 0, 0, 1}, {r.RetStsValue.Value, r.RetStsValue2.Value, r.RetStsValue3.Value, r.RetRowCnt.Value})
+            Dim s As udpClearUserLockoutSetup_Result = DB1Ents.udpClearUserLockoutSetup(ur.UserID, cutoff, "WS1").Single
+            Assert.Equal({0, 0, 0, 1}, {s.RetStsValue.Value, s.RetStsValue2.Value, s.RetStsValue3.Value, s.RetRowCnt.Value})
+            Dim byId As DB.UserRec = Gbl.UserRecGetByIDqcnt(ur.UserID, DB1Ents, qcnt)
+            Assert.True(byId.LockoutTimeReset < Date.Now AndAlso byId.LockoutTimeSetup < Date.Now)
+            Assert.Equal(4, Gbl.GetUAV(DB1Ents, ur.UserID).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuestionsAndActivitiesAreRecordedAndDeletedWithTheUser()
+        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
+            NewDomain(DB1Ents, "OPS", "ops.example")
+            Dim ur As DB.UserRec = Gbl.UserRecGetOrAddNoEmailNoActivity("OPS", "bjones")
+            Dim rowsAfftd As New ObjectParameter("rowsAfftd", GetType(Integer))
+            Dim cqid As Integer = DB1Ents.udpCQInsert("Town of birth?", False, 1, rowsAfftd).Single.newID
+            ' QInsert adds the encrypted answer in two udpQUpsert calls and counts its question.
+            Dim q1, q2 As Integer
+            Assert.Equal(String.Empty, Gbl.QInsert(ur, cqid, "Town of birth?", {1, 2, 3, 4}, "north", "WS2", q1))
+            Assert.Equal(String.Empty, Gbl.QInsert(ur, cqid, "Town of birth?", {5, 6, 7, 8}, "south", "WS2", q2))
+            Assert.Equal(2, DB1Ents.CannedQuestions.AsNoTracking.Single(Function(q) q.Iid = cqid).UsedCount)
+            Dim check As New DB.UserRec With {.UserID = ur.UserID}
+            Gbl.GetUQsFromDB(DB1Ents, check)
+            Assert.Equal({"north", "south"}, check.UQs.OrderBy(Function(q) q.QID).Select(Function(q) q.QHint))
+            Assert.Equal(2, DB1Ents.udpUsersEmailsQs(ur.UserID).Single.RetQCnt)
+
+            Assert.Equal(String.Empty, Gbl.QDelete(q1, ur.UserID, cqid, DB1Ents, "WS2"))
+            Assert.NotEqual(String.Empty, Gbl.QDelete(q1, ur.UserID, cqid, DB1Ents, "WS2"))
+            Assert.Equal(1, DB1Ents.CannedQuestions.AsNoTracking.Single(Function(q) q.Iid = cqid).UsedCount)
+            Dim sqdr As New udpSQsDelete_Result
+            Assert.Equal(String.Empty, Gbl.UserSQsDelete(ur.UserID, DB1Ents, sqdr, "WS2"))
+            Assert.Equal(1, sqdr.RetRowAfftd1)
+            Assert.False(DB1Ents.QViews.Any(Function(q) q.UID = ur.UserID))
+
+            ' Each answer added then changed (two entries each), one deleted, then the rest: six activities.
+            Dim acts As BindingListView(Of UAV) = Gbl.GetUAV(DB1Ents, ur.UserID)
+            Assert.Equal(6, acts.Count)
+            Assert.All(acts, Sub(a) Assert.Equal("WS2", a.IPAddr))
+            Dim udr As New udpUserDelete_Result
+            Assert.Equal(String.Empty, Gbl.UserDelete(ur.UserID, DB1Ents, udr))
+            Assert.Equal(6, udr.RetRowAfftd2)
+            Assert.False(DB1Ents.Users.Any(Function(u) u.Iid = ur.UserID))
+            Assert.Empty(Gbl.GetUAV(DB1Ents, ur.UserID))
+
+            Dim other As DB.UserRec = Gbl.UserRecGetOrAddNoEmailNoActivity("OPS", "cwhite")
+            Gbl.UserDisable(other.UserID, DB1Ents, New udpUserDisable_Result, "WS2")
+            Assert.Equal(String.Empty, Gbl.UserActivityDelete(other.UserID, DB1Ents))
+            Assert.Empty(Gbl.GetUAV(DB1Ents, other.UserID))
+        End Using
+    End Sub
+
+End Class
