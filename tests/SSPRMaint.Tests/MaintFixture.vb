@@ -40,8 +40,8 @@ Public Class MaintFixture
 
     ''' <summary>
     ''' Creates f1Maint with these command-line arguments and shows it; the caller answers the
-    ''' dialogs it opens (tests/Shared/Dialogs.vb) and disposes it. A form whose start failed is
-    ''' already closed.
+    ''' dialogs it opens (tests/Shared/Dialogs.vb) and ends it with Close. "-AI", Instance start
+    ''' it on the fixture's catalog. A form whose start failed is already closed.
     ''' </summary>
     Public Function Start(ParamArray args As String()) As f1Maint
         ' My.Application.CommandLineArgs would be the test runner's own; InternalCommandLine is the
@@ -83,7 +83,10 @@ Public Class MaintFixture
         Environment.ExitCode = 0
     End Function
 
-    ''' <summary>A new context on the fixture's catalog, as the program builds its connection.</summary>
+    ''' <summary>
+    ''' A new context on the fixture's catalog, as the program builds its connection. The program
+    ''' encrypts this instance's data with Crypto.GetMasterKeys(k1, k2, Instance).
+    ''' </summary>
     Public Function Entities() As Database1Entities
         Gbl.dbInitCat = Catalog
         Gbl.FixConnString(DbServer)
