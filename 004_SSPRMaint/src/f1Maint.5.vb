@@ -549,6 +549,10 @@ Partial Public Class f1Maint
             ' retDomID stays 0 when the upsert returns no rows, so an empty result also throws
             ' here.
             If (Stat1 <> 0) OrElse (retDomID <= 0) Then Throw New ApplicationException(String.Format("Error 1 adding domain NewFlag {0} Sts1 {1} DomID {2}", retNewFlag.ToString, Stat1.ToString, retDomID.ToString))
+            ' The row exists now: the entity takes its ID and is no longer Added, so SaveChanges
+            ' stores the BData below in that row instead of inserting the domain a second time.
+            nd.Iid = retDomID
+            dbes.Entry(nd).State = EntityState.Unchanged
         Else
             retDomID = nd.Iid
         End If
