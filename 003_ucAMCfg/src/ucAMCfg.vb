@@ -70,9 +70,9 @@ Public Class ucAMCfg
 
     ' Methods
     Private Sub AcntMgmtCfg_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        ' This runs on first load, so a Dom assigned before then has its context type reset to
-        ' Domain (1).
-        ddContextType.SelectedIndex = 1
+        ' A new domain (none, or the unnamed one the forms' designers assign) starts as Domain (1);
+        ' a named Dom, being edited or tested, keeps the context type its setter showed.
+        If IsNothing(_dm) OrElse String.IsNullOrEmpty(_dm.DomainName) Then ddContextType.SelectedIndex = 1
     End Sub
 
     Private Sub rbVCSimpleBind_CheckedChanged(sender As Object, e As EventArgs) Handles rbVCSimpleBind.CheckedChanged
