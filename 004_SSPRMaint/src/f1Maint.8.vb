@@ -220,7 +220,7 @@ Partial Public Class f1Maint
     End Sub
     Private Sub tsmiDomTest_Click(sender As Object, e As EventArgs) Handles tsmiDomTest.Click
         Dim tsmi As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-        Dim f2 As New ucAMCfg.F3TestDom(New ucAMCfg.ucAMCfg, Gbl.Dom2ucDom(DirectCast(tsmi.Tag, Domain)))
+        Dim f2 As New f2DomTest With {.Tag = tsmi.Tag}
         f2.ShowDialog()
     End Sub
     Private Sub tsmiDomEdit_Click(sender As Object, e As EventArgs) Handles tsmiDomEdit.Click
