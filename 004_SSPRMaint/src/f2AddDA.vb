@@ -11,7 +11,7 @@ Public Class f2AddDA
         AppConfig.GetActiveDoms()
         ddDomain.DataSource = AppConfig.DomListActive
         ' FindIndex gives -1 when nothing matches, which leaves no domain selected.
-        i = AppConfig.DomListFull.FindIndex(Function(tv) tv.Iid = AppConfig.DefaultDomainID)
+        i = AppConfig.DomListActive.FindIndex(Function(tv) tv.Iid = AppConfig.DefaultDomainID)
         ddDomain.SelectedIndex = i
     End Sub
     Private Sub f2AddDA_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
