@@ -548,6 +548,8 @@ NextOpt:
                 Dim ADMAC As New Domain
                 DB1Ents.Domains.Add(ADMAC)
                 Call DomSetup(ADMAC)
+                ' Done without Save leaves ADMAC without a name: no domain to store.
+                If ADMAC.DomainName Is Nothing Then DB1Ents.Domains.Remove(ADMAC)
             End If
 
             If doDomEdit Then

@@ -28,6 +28,7 @@ Partial Class f2DomSetup
     Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
     Me.UcAMCfg1 = New ucAMCfg.ucAMCfg()
     Me.btnSave = New System.Windows.Forms.Button()
+    Me.btnQuit = New System.Windows.Forms.Button()
     Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
     Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
     Me.NewToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -108,6 +109,7 @@ Partial Class f2DomSetup
     'SplitContainer1.Panel2
     '
     Me.SplitContainer1.Panel2.Controls.Add(Me.btnSave)
+    Me.SplitContainer1.Panel2.Controls.Add(Me.btnQuit)
     Me.SplitContainer1.Size = New System.Drawing.Size(745, 583)
     Me.SplitContainer1.SplitterDistance = 525
     Me.SplitContainer1.TabIndex = 0
@@ -147,6 +149,19 @@ Partial Class f2DomSetup
     Me.btnSave.TabIndex = 0
     Me.btnSave.Text = "Save"
     Me.btnSave.UseVisualStyleBackColor = True
+    '
+    'btnQuit
+    '
+    Me.btnQuit.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+    Me.btnQuit.AutoSize = True
+    Me.btnQuit.DialogResult = System.Windows.Forms.DialogResult.Cancel
+    Me.btnQuit.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.btnQuit.Location = New System.Drawing.Point(537, 15)
+    Me.btnQuit.Name = "btnQuit"
+    Me.btnQuit.Size = New System.Drawing.Size(75, 27)
+    Me.btnQuit.TabIndex = 1
+    Me.btnQuit.Text = "Done"
+    Me.btnQuit.UseVisualStyleBackColor = True
     '
     'MenuStrip1
     '
@@ -375,6 +390,7 @@ Partial Class f2DomSetup
   Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
   Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
   Friend WithEvents btnSave As System.Windows.Forms.Button
+  Friend WithEvents btnQuit As System.Windows.Forms.Button
   Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
   Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents NewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -26,7 +26,7 @@ Public Class f2DomSetup
     UcAMCfg1.Dom = Dom2ucDom(_dm)
   End Sub
 
-  Private Sub btnQuit_Click(sender As Object, e As EventArgs)
+  Private Sub btnQuit_Click(sender As Object, e As EventArgs) Handles btnQuit.Click
     Me.Close()
 
   End Sub
