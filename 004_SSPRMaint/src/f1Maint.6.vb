@@ -386,7 +386,9 @@ Partial Public Class f1Maint
         '        requires  dgv has binding source and columns have DataPropertyName
         '       ensures   sort is in place if colidx has a value
         Dim bs As BindingSource = CType(dgv.DataSource, BindingSource)
-        Dim dir = dgv.SortOrder, sort As String = dgv.SortedColumn.DataPropertyName
+        ' Mono's grid names no SortedColumn for a sort its BindingSource was given (Load's
+        ' "IdisplayOrder ASC"), so then that sort is the one kept.
+        Dim dir = dgv.SortOrder, sort As String = If(dgv.SortedColumn Is Nothing, bs.Sort, dgv.SortedColumn.DataPropertyName)
 
         If dir <> SortOrder.None Then ' append either ASC or DESC to sort
             If dir = SortOrder.Ascending Then sort &= " ASC" Else sort &= " DESC"
@@ -465,7 +467,10 @@ Partial Public Class f1Maint
     ' Discard changes - reload data from DB
     Private Sub btnDiscard_Click(sender As Object, e As EventArgs) Handles btnCQsDiscard.Click, btnCfgDiscard.Click, btnDomDiscard.Click, btnAddDA.Click
         ' Disposing the context drops unsaved edits on every tab, not just the tab whose button
-        ' was clicked. LoadDataConfig runs first and creates the new context.
+        ' was clicked. LoadDataConfig runs first and creates the new context. Add New Domain Alias
+        ' runs it too (its tab has no edits of its own: Disabled saves at once, the alias dialog
+        ' writes to the DB): what it drops are edits whose tab was left with "No" to AskSave's
+        ' "Unsaved changes will be discarded".
         DB1Ents.Dispose()
         DB1Ents = Nothing
         LoadDataConfig()

@@ -52,7 +52,9 @@ Partial Public Class f1Maint
         Dim dgv As DataGridView = sender
         ' The trim applies to the current cell, which is the cell whose edit just ended.
         Dim c As DataGridViewCell = dgv.CurrentCell
-        If c.Value IsNot Nothing Then
+        ' Only text is trimmed: Mono's grid stores the trimmed text as it stands, which a Boolean
+        ' (Disabled) or Integer (display order) property does not take.
+        If TypeOf c.Value Is String Then
             c.Value = c.Value.ToString.Trim
         End If
     End Sub
@@ -179,7 +181,7 @@ Partial Public Class f1Maint
         Dim bs As BindingSource = dgv.DataSource
         Dim c As DataGridViewCell = dgv.CurrentCell
 
-        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.DisplayOrder.ToString Then
+        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.IdisplayOrder.ToString Then
             If Not IsNumeric(e.FormattedValue) Then
                 dgv.CancelEdit()
                 e.Cancel = True
@@ -330,7 +332,7 @@ Partial Public Class f1Maint
         ' Committing at once makes a Disabled checkbox raise CellValueChanged on the click itself,
         ' not only when the cell is left.
         Dim c As DataGridViewCell = dgv.CurrentCell
-        If dgv.Columns(c.ColumnIndex).DataPropertyName = DgvPropNames.Disabled.ToString Then
+        If dgv.Columns(c.ColumnIndex).DataPropertyName = DgvPropNames.Idisabled.ToString Then
             dgv.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End If
     End Sub
@@ -338,11 +340,13 @@ Partial Public Class f1Maint
     Private Sub dgv_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
         Dim dgv As DataGridView = sender
 
-        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.Disabled.ToString Then
+        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.Idisabled.ToString Then
             ' Redrawing the row lets RowPrePaint pick up the new disabled colour.
             dgv.InvalidateRow(e.RowIndex)
+            ' Posted, so that the save, which rebinds the grid, runs after the grid has ended the
+            ' edit that raised this event (Mono's grid commits that edit again on the rebinding).
             If dgv Is dgvDomAlias Then
-                SaveChangesToDB()
+                BeginInvoke(New MethodInvoker(AddressOf SaveChangesToDB))
             End If
 
             If dgv Is dgvDoms Then
@@ -509,6 +513,17 @@ Partial Public Class f1Maint
         tsmiDomEdit.Tag = d
         tsmiDomTest.Tag = d
         e.ContextMenuStrip = cmsDomain
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid raises no RowContextMenuStripNeeded (Windows does on a right click), so there a
+    ''' right click on a row asks for the row's menu the same way and shows it.
+    ''' </summary>
+    Private Sub dgvDoms_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvDoms.CellMouseClick
+        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 OrElse Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        Dim a As New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex)
+        dgvDoms_RowContextMenuStripNeeded(dgvDoms, a)
+        a.ContextMenuStrip.Show(Cursor.Position)
     End Sub
 
 #End Region ' General
