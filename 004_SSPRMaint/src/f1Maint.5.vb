@@ -642,7 +642,9 @@ Partial Public Class f1Maint
         Else
             ba = Convert.FromBase64String(fv)
         End If
-        Crypto.EncryptRecord(id, ba, Crypto.k1, Crypto.k2, bytes)
+        ' Rows 224 to 227 and 234 take the app keys, as LoadDataConfig decrypts them.
+        Dim ak As Boolean = (id >= 224 AndAlso id <= 227) OrElse (id = 234)
+        Crypto.EncryptRecord(id, ba, If(ak, Crypto.ak1, Crypto.k1), If(ak, Crypto.ak2, Crypto.k2), bytes)
 
         'Save the changes
         rs = DB1Ents.udpConfigSet(id, bytes)
