@@ -75,6 +75,7 @@ Partial Public Class f1Maint
                 If DirtyCQ() Then e.Cancel = AskSave()
             End If
         End With
+        If e.Cancel Then Exit Sub
 
         'If no domain is active, hint to user that they should add a domain.
         AppConfig.GetActiveDoms()
