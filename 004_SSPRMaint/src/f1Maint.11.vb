@@ -146,8 +146,8 @@ Partial Public Class f1Maint
 
     Private Enum DgvPropNames
         ID
-        Disabled
-        DisplayOrder
+        Idisabled
+        IdisplayOrder
     End Enum
     'These exit codes are listed here in the same order as they are documented in the help file!
     Public Enum ExitCode

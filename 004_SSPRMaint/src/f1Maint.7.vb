@@ -179,7 +179,7 @@ Partial Public Class f1Maint
         Dim bs As BindingSource = dgv.DataSource
         Dim c As DataGridViewCell = dgv.CurrentCell
 
-        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.DisplayOrder.ToString Then
+        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.IdisplayOrder.ToString Then
             If Not IsNumeric(e.FormattedValue) Then
                 dgv.CancelEdit()
                 e.Cancel = True
@@ -330,7 +330,7 @@ Partial Public Class f1Maint
         ' Committing at once makes a Disabled checkbox raise CellValueChanged on the click itself,
         ' not only when the cell is left.
         Dim c As DataGridViewCell = dgv.CurrentCell
-        If dgv.Columns(c.ColumnIndex).DataPropertyName = DgvPropNames.Disabled.ToString Then
+        If dgv.Columns(c.ColumnIndex).DataPropertyName = DgvPropNames.Idisabled.ToString Then
             dgv.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End If
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class f1Maint
     Private Sub dgv_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
         Dim dgv As DataGridView = sender
 
-        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.Disabled.ToString Then
+        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.Idisabled.ToString Then
             ' Redrawing the row lets RowPrePaint pick up the new disabled colour.
             dgv.InvalidateRow(e.RowIndex)
             If dgv Is dgvDomAlias Then
