@@ -38,6 +38,14 @@ Partial Public Class f1Maint
         Next
     End Sub
 
+    Private Sub dgvConfig_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvConfig.CellMouseClick
+        ' Mono's grid never raises CellContextMenuStripNeeded: there a right click asks for the menu.
+        If e.Button <> MouseButtons.Right OrElse Type.GetType("Mono.Runtime") Is Nothing Then Return
+        Dim a As New DataGridViewCellContextMenuStripNeededEventArgs(e.ColumnIndex, e.RowIndex)
+        dgvConfig_CellContextMenuStripNeeded(sender, a)
+        a.ContextMenuStrip?.Show(Cursor.Position)
+    End Sub
+
 #Region " CellEndEdit "
 
     Private Sub dgv_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) _

@@ -597,7 +597,8 @@ Partial Public Class f1Maint
             MessageBox.Show("Please select the single top-left cell where pasting should start", "Select a single cell")
             Return
         End If
-        Dim rows() As String = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None)
+        ' Rows end in CR LF, or LF alone as Mono's grids copy them.
+        Dim rows() As String = Clipboard.GetText().Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Dim j As Integer = 0, i As Integer = 0
         For Each r As String In rows
             Dim cols() As String = r.Split({vbTab}, StringSplitOptions.None)
