@@ -102,7 +102,7 @@ Public Class AcntMgmt
         Dim pc As PrincipalContext = Nothing
         ' Single throws when the record's domId matches no active domain or more than one. This
         ' runs before the Try, so the exception reaches the caller.
-        Dim dm = (From tv In AppConfig.DomListActive Where tv.ID = ur.domId).Single
+        Dim dm = (From tv In AppConfig.DomListActive Where tv.Iid = ur.domId).Single
         Dim uservalid As String = String.Empty
         Dim co As ContextOptions = dm.ContextOptions 'use the bind options (securesocketlayer and/or negotiate) as set in server config app, since the returned principal is also used to set passwords and unlock accounts
         asc.ReportProgress($"At GetUP dm={dm.DomainName} co={co.ToString}", mLog4.L4Level.Debug)

@@ -1,7 +1,7 @@
 Imports MimeKit
 
 Partial Public Class Email
-    Private Shared Async Sub SendQueuedMail()
+    Public Shared Async Sub SendQueuedMail()
 
         Dim InvalidOperationExcept As InvalidOperationException
         Dim Excpt As Exception

@@ -7,7 +7,7 @@ Imports MailKit.Net.Smtp
 Imports MimeKit
 Imports MimeKit.Text
 
-Public Class Email
+Partial Public Class Email
     Protected Friend Shared EmailSepChrs As Char() = {","c, ";"c}
     ''' <summary>
     ''' Unbounded queue shared by QueueMail (producer) and SendQueuedMail (single consumer).
@@ -66,48 +66,8 @@ Public Class Email
         End Try
         Return SentAlertResult.Success
     End Function
-    ''' <summary>
-    ''' Async Sub, so callers cannot await it and its exceptions are not observed.
-    ''' GetConsumingEnumerable blocks until a message arrives and ends only after CompleteAdding
-    ''' once the queue is empty.
-    ''' </summary>
-    Public Shared Async Sub SendQueuedMail() ' Function to run as Task, sending mail as it is added to the collection MMs
-        Await Task.Run(Sub()
-                           For Each m In MMs.GetConsumingEnumerable()
-First_Try:
-                               Try
-                                   SendMail(m.To.ToString, m.Subject, m.GetTextBody(TextFormat.Plain), String.Empty, String.Empty, m.From.ToString, AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword)
-                               Catch ex As Exception
-                                   Log4.Error("Email SendQueuedMails to """ & m.To.ToString & """ post to appserver failed with error: " & ex.ToString &
-                                       ", will try again in 10 minutes")
-                                   ' The GoTo re-enters the Try for the same message, so a failing
-                                   ' message is retried until it sends or shutdown begins, and
-                                   ' every message behind it waits. The inner loop is 60
-                                   ' one-second sleeps, about one minute per attempt.
-                                   Do
-                                       Dim c = 60
-                                       Do
-                                           Thread.Sleep(1000)
-                                           c -= 1
-                                           ' Checking every second lets shutdown stop the wait
-                                           ' within about a second. Exit Sub leaves the task, and
-                                           ' anything still queued is not sent.
-                                           If EMShuttingDown Then
-                                               Exit Sub
-                                           End If
-                                       Loop While c > 0
-                                       ' Timestamps record each retry for status monitoring.
-                                       Status.EmailThreadLastRunStarted = DateTime.Now
-                                       Status.LastEmailInnerThreadLastRunStarted = Status.EmailThreadLastRunStarted.Value
-                                       Log4.Info("EmailThread - trying to send emails again.")
-                                       GoTo First_Try
-                                   Loop
-                               End Try
-                           Next
-                       End Sub)
-    End Sub
     Public Shared Sub EmailQueueShutdown()
-        ' The flag is set before CompleteAdding so a consumer stuck in the retry wait exits too.
+        ' The flag is set before CompleteAdding so SendQueuedMail logs the end of Take as a shutdown.
         EMShuttingDown = True
         MMs.CompleteAdding()
     End Sub
