@@ -90,3 +90,19 @@ if [[ "$sspr_certs" != *"Subject Name:  CN=Jalremex-SSPR-Token"* ]]; then
     certmgr -add -c -m My "$SSPR_WORK/token.cer" >>"$SSPR_WORK/token.log" 2>&1 ||
     { cat "$SSPR_WORK/token.log" >&2; return 1; }
 fi
+
+# SMTP server: Debian's aiosmtpd on 127.0.0.1:25, started when nothing answers there. Every mail
+# it receives is saved as one file in the Maildir /tmp/sspr-mail (new mails in its new/), one
+# place for every checkout on this machine like the MariaDB socket; .work/mail links to it. Its
+# log is .work/smtp.log of the checkout that started it. Debian's own python3 is used (a python3
+# earlier on PATH may lack aiosmtpd).
+sspr_apt python3-aiosmtpd || return 1
+export SSPR_MAILDIR=/tmp/sspr-mail
+ln -sfn "$SSPR_MAILDIR" "$SSPR_WORK/mail"
+sspr_smtp_up() { (exec 3<>/dev/tcp/127.0.0.1/25) 2>/dev/null; }
+if ! sspr_smtp_up; then
+  setsid /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$SSPR_MAILDIR" \
+    </dev/null >>"$SSPR_WORK/smtp.log" 2>&1 &
+  for _ in $(seq 40); do sspr_smtp_up && break; sleep 0.25; done
+  sspr_smtp_up || { tail "$SSPR_WORK/smtp.log" >&2; return 1; }
+fi
