@@ -55,7 +55,13 @@ Public Class DBSetupWiz
 
    Private Shared Sub ShowForm()
       frmDBSetupWiz = New DBSetupWiz()
+      ' As on the splash's thread: the connection check's worker reports back on this thread, not
+      ' on the main thread that waits for the wizard (Mono's context posts to the main thread).
+      ' Without AutoInstall the check's wait window, made on this thread, keeps this context.
+      WindowsFormsSynchronizationContext.AutoInstall = False
+      SynchronizationContext.SetSynchronizationContext(New DBSplashScreen.SplashContext(frmDBSetupWiz))
       Application.Run(frmDBSetupWiz)
+      WindowsFormsSynchronizationContext.AutoInstall = True
    End Sub
 
    Public Shared Sub ShowSplashScreen(f1 As f1Maint)
@@ -600,7 +606,7 @@ Public Class DBSetupWiz
       If My.Computer.FileSystem.FileExists(EmptyMDF) Then
          Try
             MessageBox.Show(String.Format("Copying {0} to {1}", EmptyMDF, Me._DBFile))
-            My.Computer.FileSystem.CopyFile(EmptyMDF, Me._DBFile, FileIO.UIOption.OnlyErrorDialogs)
+            FileIO.FileSystem.CopyFile(EmptyMDF, Me._DBFile, FileIO.UIOption.OnlyErrorDialogs)
          Catch ex As Exception
             MessageBox.Show(String.Format("Please correct the following exception and try again:{0}{1}", vbCrLf, ex.ToString),
                          "Exception Copying File",

@@ -25,7 +25,7 @@ Public Class DBSplashScreen
         ' Mono's WindowsFormsSynchronizationContext posts to the thread that first made a control
         ' (the main thread, which waits for this check), so the worker reports back through this
         ' form's own thread instead.
-        Threading.SynchronizationContext.SetSynchronizationContext(New SplashContext)
+        Threading.SynchronizationContext.SetSynchronizationContext(New SplashContext(frmSplash))
         If minimized Then frmSplash.WindowState = FormWindowState.Minimized
         ' Application.Run blocks this thread until the form closes. Closing the form ends the
         ' thread.
@@ -98,10 +98,14 @@ Public Class DBSplashScreen
         Me.Close()
     End Sub
 
-    Private Class SplashContext
+    Friend Class SplashContext
         Inherits Threading.SynchronizationContext
+        Private ReadOnly frm As Form
+        Public Sub New(frm As Form)
+            Me.frm = frm
+        End Sub
         Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
-            frmSplash.BeginInvoke(d, state)
+            frm.BeginInvoke(d, state)
         End Sub
     End Class
 

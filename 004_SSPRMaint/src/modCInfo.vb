@@ -465,7 +465,7 @@ Public Class Disp
             Try
                 ' The target is whatever path the last DBFileExists call stored in _DBFile.
                 MessageBox.Show(String.Format("Copying {0} to {1}", FullSourcePath, _DBFile))
-                My.Computer.FileSystem.CopyFile(FullSourcePath,
+                Microsoft.VisualBasic.FileIO.FileSystem.CopyFile(FullSourcePath,
                                                 _DBFile,
                                                 Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs)
             Catch ex As Exception
