@@ -1249,7 +1249,9 @@ Public Class Gbl
                 If ioex.HResult = -2147024816 Then 'can't find this in header files anywhere - had to try it out with various "fixed-behaviors"
                     lockExists = True
                     errstr = "Maintenance program already in use for " & inst.Name
-                ElseIf ioex.HResult = -2147024829 Then 'file already there and creating it failed
+                ' Mono gives a share missing on a server that is there (on Windows this HResult,
+                ' "network name not found") as a missing directory.
+                ElseIf ioex.HResult = -2147024829 OrElse (TypeOf ioex Is DirectoryNotFoundException AndAlso Directory.Exists("\\" & rawdbServer & "\")) Then 'file already there and creating it failed
                     'nothing to do because SET error system access is denied and we've lost control when this happens
 
 
