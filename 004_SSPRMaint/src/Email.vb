@@ -22,6 +22,8 @@ Public Class Email
     Protected Friend Shared EmailSepChrs() As Char = {","c, ";"c}
 
     Private Shared MMs As New BlockingCollection(Of MimeKit.MimeMessage)
+    ' The single consumer of MMs, started on a pool thread (Take blocks) by the first message queued.
+    Private Shared ReadOnly MMsSender As New Lazy(Of Tasks.Task)(Function() Tasks.Task.Run(AddressOf SendQueuedMail))
     Public Shared Function QueueMail(ByVal mTo As String _
                                 , ByVal mSub As String _
                                 , ByVal mBod As String _
@@ -63,6 +65,7 @@ Public Class Email
             ' Add throws InvalidOperationException once EmailQueueShutdown has called
             ' CompleteAdding, so mail queued after shutdown returns Send_Error.
             MMs.Add(mimeMsg)
+            Dim sender As Tasks.Task = MMsSender.Value
         Catch ex As Exception
             Log4.Error("QueueMail exception: " & ex.ToString)
             Return SentAlertResult.Send_Error
