@@ -356,7 +356,7 @@ Public Class Gbl
         emailMain = String.Empty
         enabled = False
         Dim pc As System.DirectoryServices.AccountManagement.PrincipalContext = Nothing
-        Dim Dom = AppConfig.DomListActive.Single(Function(tv) tv.Iid = domId)
+        Dim Dom = AppConfig.DomListFull.Single(Function(tv) tv.Iid = domId)
         Dim ctxtopt As System.DirectoryServices.AccountManagement.ContextOptions = CType(Dom.ContextOptions And ssprContextOptions.COMask, System.DirectoryServices.AccountManagement.ContextOptions)
         Try
             Dim cont As String

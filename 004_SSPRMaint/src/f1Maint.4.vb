@@ -9,6 +9,8 @@ Partial Public Class f1Maint
         ' Each checkbox tag holds its file dialog and the text boxes it controls.
         CkbEMDelQs.Tag = New ckbTag(ofdEMDelQs, tbEMDelQsSubj, tbEMDelQFN)
         ckbEMRemove.Tag = New ckbTag(ofdEMRemove, tbEMRemoveSubj, tbEMRemFN)
+        ' Mono gives every TextBox a ContextMenu of its own, shown instead of its ContextMenuStrip.
+        tbEMDelQsSubj.ContextMenu = Nothing : tbEMRemoveSubj.ContextMenu = Nothing
 
         Gbl.EL1.WriteEntry("Starting Load with newFailed=" & _newFailed.ToString)
         If _newFailed Then

@@ -246,7 +246,7 @@ Partial Class f2UserActivity
         'bsUAView
         '
         Me.bsUAView.AllowNew = False
-        Me.bsUAView.DataSource = GetType(SSPRMaint.UAView)
+        Me.bsUAView.DataSource = GetType(SSPRMaint.UAV)
         '
         'sfdResults
         '
