@@ -36,6 +36,9 @@ Public Class MaintFixture
             k.SetValue(Gbl.RegValdbInitCat, Catalog)
             k.SetValue(Gbl.RegValWebsite, "/SSPR" & Instance)
         End Using
+        ' The program's end (My.Application's Shutdown) ends the e-mail queue; here the end of the
+        ' tests' app domain does, which otherwise waits for the queue's sender forever.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) Email.EmailQueueShutdown()
     End Sub
 
     ''' <summary>
