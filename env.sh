@@ -94,7 +94,7 @@ fi
 # The DB share \\<this machine>\JalremexSSPRDB$ where SSPRMaint finds its database file and its
 # instance lock file: the folder .work/dbshare, shared as the WMI stand-in shares a folder (the
 # link /<machine name>/JalremexSSPRDB$; /localhost links to /<machine name>), made when missing.
-# It holds the empty database as JalremexSSPR.mdf, the default catalog's file that
+# It holds the empty database (a copy no older than the shipped one) as JalremexSSPR.mdf, the default catalog's file that
 # `SSPRMaint.exe -AttachDB True` attaches.
 sspr_share="/$(hostname)/JalremexSSPRDB\$"
 if [ ! -d "$sspr_share" ]; then
@@ -102,7 +102,7 @@ if [ ! -d "$sspr_share" ]; then
   ln -sfn "$SSPR_WORK/dbshare" "$sspr_share"
 fi
 [ -e /localhost ] || ln -sfn "/$(hostname)" /localhost
-[ -e "$sspr_share/JalremexSSPR.mdf" ] ||
+[ "$sspr_share/JalremexSSPR.mdf" -nt "$SSPR_ROOT/004_SSPRMaint/src/Database/JalremexSSPREmptyDB.mdf" ] ||
   cp "$SSPR_ROOT/004_SSPRMaint/src/Database/JalremexSSPREmptyDB.mdf" "$sspr_share/JalremexSSPR.mdf"
 
 # SMTP server: Debian's aiosmtpd on 127.0.0.1:25, started when nothing answers there. Every mail
