@@ -94,8 +94,8 @@ fi
 # The DB share \\<this machine>\JalremexSSPRDB$ where SSPRMaint finds its database file and its
 # instance lock file: the folder .work/dbshare, shared as the WMI stand-in shares a folder (the
 # link /<machine name>/JalremexSSPRDB$; /localhost links to /<machine name>), made when missing.
-# It holds the empty database (a copy no older than the shipped one) as JalremexSSPR.mdf, the default catalog's file that
-# `SSPRMaint.exe -AttachDB True` attaches.
+# It holds the empty database (a copy no older than the shipped one) as JalremexSSPR.mdf, the
+# default catalog's file that `SSPRMaint.exe -AttachDB True` attaches.
 sspr_share="/$(hostname)/JalremexSSPRDB\$"
 if [ ! -d "$sspr_share" ]; then
   mkdir -p "$SSPR_WORK/dbshare" "/$(hostname)"
