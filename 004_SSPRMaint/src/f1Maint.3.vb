@@ -343,7 +343,6 @@ Partial Public Class f1Maint
         New cfdData("cfdMPHdrImg6", 133, 134, "MPHdrImg6_secured.jpg", "MPHdr Image 6", True),
         New cfdData("cfdMPHdrImg7", 135, 136, "MPHdrImg7_secured.jpg", "MPHdr Image 7", True),
         New cfdData("cfdMPHdrImg8", 137, 138, "MPHdrImg8_secured.jpg", "MPHdr Image 8", True),
-        New cfdData("cfdMPHdrImg9", 139, 140, "MPHdrImg9_secured.jpg", "MPHdr Image 9", True),
         New cfdData("cfdMPHdrImg9", 139, 140, "MPHdrImg9_secured.jpg", "MPHdr Image 9", True)}
     ''' <summary>
     ''' Collection of Domains from the database (at start-up)

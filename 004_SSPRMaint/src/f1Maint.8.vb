@@ -132,6 +132,7 @@ Partial Public Class f1Maint
                 invalImgi = invalImgi.Replace(orgExt, defExt)
                 cfd.tbSF.Text = invalImgi
                 fsd.SFName = invalImgi
+                cfd.Tag = fsd
             End If
 
             'copy the file, compute the file's md5, enable the preview button
