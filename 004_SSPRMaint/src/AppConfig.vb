@@ -319,11 +319,11 @@ Public Class AppConfig
         ' ConfigIDs.CfgCvt* read a row by its list position, which is its Iid.
         Dim cfgs As List(Of Config) = DB1Ents.Configs.OrderBy(Function(c) c.Iid).ToList
         Dim cfgStr = Function(id As Integer) ConfigIDs.CfgCvtStr(CType(id, ConfigIDs.ConfigID), cfgs)
-        ' A licence date as LicToAppConfig writes it; "None" (no end) is Date.MaxValue.
+        ' A licence date as LicToAppConfig writes it (Created in this culture); "None" is Date.MaxValue.
         Dim licDate = Function(s As String) As Date
                           Dim d As Date
                           If s = "None" Then Return Date.MaxValue
-                          Date.TryParseExact(s, "dd-MMM-yyyy", Globalization.DateTimeFormatInfo.InvariantInfo, Globalization.DateTimeStyles.AssumeLocal, d)
+                          If Not Date.TryParseExact(s, "dd-MMM-yyyy", Globalization.DateTimeFormatInfo.InvariantInfo, Globalization.DateTimeStyles.AssumeLocal, d) Then Date.TryParseExact(s, "dd-MMM-yyyy", Nothing, Globalization.DateTimeStyles.AssumeLocal, d)
                           Return d
                       End Function
         Try

@@ -405,7 +405,7 @@ Friend Module LicenseExtensionMethods
                 license.Options = strTok
                 Continue For
             End If
-            strTok = GetTok(strLine, TOKEN_LICENSED_TO)
+            strTok = GetTok(strLine, TOKEN_LICENSED_TO) & GetTok(strLine, TOKEN_LICENCED_TO)
             If (Not String.IsNullOrWhiteSpace(strTok)) Then
                 license.LicensedTo = strTok
                 Continue For
