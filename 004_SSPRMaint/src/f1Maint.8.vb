@@ -132,6 +132,7 @@ Partial Public Class f1Maint
                 invalImgi = invalImgi.Replace(orgExt, defExt)
                 cfd.tbSF.Text = invalImgi
                 fsd.SFName = invalImgi
+                cfd.Tag = fsd
             End If
 
             'copy the file, compute the file's md5, enable the preview button
@@ -597,7 +598,8 @@ Partial Public Class f1Maint
             MessageBox.Show("Please select the single top-left cell where pasting should start", "Select a single cell")
             Return
         End If
-        Dim rows() As String = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None)
+        ' Rows end in CR LF, or LF alone as Mono's grids copy them.
+        Dim rows() As String = Clipboard.GetText().Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Dim j As Integer = 0, i As Integer = 0
         For Each r As String In rows
             Dim cols() As String = r.Split({vbTab}, StringSplitOptions.None)
