@@ -91,8 +91,11 @@ Partial Public Class f1Maint
                 If ndo <> 0 Then
                     UpdateDisplayOrder(bs, cdo, ndo)
                 End If
-                UpdateSort(dgv)
-                bs.ResetBindings(False)
+                ' Posted: Mono's grid fails on a re-sort while it is still moving its current cell.
+                BeginInvoke(Sub()
+                                UpdateSort(dgv)
+                                bs.ResetBindings(False)
+                            End Sub)
             End If
         End If
     End Sub
