@@ -15,6 +15,8 @@ Public Class f3RemQResults
     Private _f2 As f2DelQ
 
     Private dr As DialogResult = DialogResult.Abort
+    ' The subjects are read from f2DelQ's boxes here, on the UI thread, for the worker.
+    Private _subjSetup, _subjQDel As String
 
     Public Sub New(cq As CannedQuestion, cqText As String, f2 As f2DelQ)
 
@@ -25,6 +27,7 @@ Public Class f3RemQResults
         _cqText = cqText
         _f1 = f2._f1
         _f2 = f2
+        _subjSetup = f2.tbSetupSubj.Text : _subjQDel = f2.tbAffectedSubj.Text
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
@@ -79,9 +82,10 @@ Public Class f3RemQResults
 
             Using DB1Ents As New Database1Entities(DB1EConnectionString)
                 With DB1Ents.SecurityQuestions
-                    ' Rows are read without change tracking. Answers are removed through QDelete,
-                    ' not by changing these entities.
-                    For Each sq In .AsNoTracking
+                    ' Rows are read without change tracking, and all of them before the loop: the
+                    ' connection carries one command at a time, and QDelete and udpUsersEmailsQs use
+                    ' it too. Answers are removed through QDelete, not by changing these entities.
+                    For Each sq In .AsNoTracking.ToList
                         ' Stop is checked once per row, before the row is counted, so tqcnt covers
                         ' only rows that were started.
                         If bw.CancellationPending() Then
@@ -186,7 +190,7 @@ Public Class f3RemQResults
                             bw.ReportProgress(0, "Sending email 2 to " & AllAddrsConcat)
                             Try
                                 Dim strReply As String = SendMail(AllAddrsConcat,
-                                    _f2.tbAffectedSubj.Text,
+                                    _subjQDel,
                                     _f2._EMBodyQDel,
                                     AppConfig.EmailUserAlertCc,
                                     AppConfig.EmailUserAlertBcc,
@@ -216,7 +220,7 @@ Public Class f3RemQResults
                             bw.ReportProgress(0, "Sending email 1 to " & AllAddrsConcat)
                             Try
                                 Dim strReply As String = SendMail(AllAddrsConcat,
-                                    _f2.tbSetupSubj.Text,
+                                    _subjSetup,
                                     _f2._EMBodySetupNeeded,
                                     AppConfig.EmailUserAlertCc,
                                     AppConfig.EmailUserAlertBcc,
@@ -287,6 +291,14 @@ Public Class f3RemQResults
             tsbStop.Text = "Exit"
             tsbStop.Enabled = True
         End If
+    End Sub
+
+    ''' <summary>
+    ''' However the window is closed (Exit, or its close box after a stop or failure), the caller
+    ''' gets the outcome: OK only after a completed run.
+    ''' </summary>
+    Private Sub f3RemQResults_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Me.DialogResult = dr
     End Sub
 
     Private Sub tsbStop_Click(sender As Object, e As EventArgs) Handles tsbStop.Click
