@@ -15,9 +15,8 @@ Public Class f2UpdateCQUC
 
         ' Add any initialization after the InitializeComponent() call.
         _f1 = f1
-        ' There is one counter per entry in bsCQs. A question's position in bsCQs is treated as
-        ' its CQ ID when the counts are applied.
-        ReDim cqCnts(f1.bsCQs.Count - 1)
+        ' There is one counter per CQ ID, from 0 to the highest ID in bsCQs.
+        ReDim cqCnts(f1.bsCQs.List.Cast(Of CannedQuestion).Select(Function(q) q.Iid).DefaultIfEmpty().Max())
     End Sub
 
     Private Sub f3RemQResults_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -107,9 +106,9 @@ Public Class f2UpdateCQUC
             ' The first four bytes of the decrypted data hold the CQ ID.
             Dim cqID As Integer = BitConverter.ToInt32(FB_PublicData, 0)
             s = "CQ ID=" & cqID.ToString
-            ' The decrypted CQ ID is used directly as the index, so an ID outside 0 to bsCQs.Count
-            ' - 1 throws here. That failure is logged and returned as text below, so it is not
-            ' added to ecnt.
+            ' The decrypted CQ ID is used directly as the index, so an ID above every question's ID
+            ' throws here. That failure is logged and returned as text below, so it is not added to
+            ' ecnt.
             cqCnts(cqID) += 1   'update the count
         Catch ex As Exception
             Dim ae As New ApplicationException("Exception decrypting SQ ID=" & sq.Iid.ToString & " from database: ", ex)
@@ -142,8 +141,8 @@ Public Class f2UpdateCQUC
                                                              vbCrLf, bwr.tqcnt, bwr.ecnt)
         WriteLine(finalMessage & vbCrLf & "Corrected UsedCounts are:" & vbCrLf & "ID" & vbTab & "New" & vbTab & " Old")
         'Now check the cqUsedCnt values
-        For i As Integer = 0 To cqCnts.GetUpperBound(0)
-            Dim cq As CannedQuestion = CType(_f1.bsCQs(i), CannedQuestion)
+        For Each cq As CannedQuestion In _f1.bsCQs
+            Dim i As Integer = cq.Iid
             Dim n As Integer = cqCnts(i)
             Dim csv As Integer = cq.UsedCount
             ' Only the bound object is changed; nothing in this method saves it.
