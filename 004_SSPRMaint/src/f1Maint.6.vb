@@ -264,6 +264,8 @@ Partial Public Class f1Maint
         Next
         bsCQs.DataSource = blCQs
         bsCQs.ResetBindings(False)
+        ' Under Mono a new data source drops the sort.
+        UpdateSort(dgvCQs)
     End Sub
     Private Sub LoadDataDomAliases()
         ' reload the Domain Aliases binding source.
@@ -386,7 +388,9 @@ Partial Public Class f1Maint
         '        requires  dgv has binding source and columns have DataPropertyName
         '       ensures   sort is in place if colidx has a value
         Dim bs As BindingSource = CType(dgv.DataSource, BindingSource)
-        Dim dir = dgv.SortOrder, sort As String = dgv.SortedColumn.DataPropertyName
+        ' With no column sorted in the grid (Mono sets none for a sort the binding source applies),
+        ' the binding source's own sort is applied again.
+        Dim dir = dgv.SortOrder, sort As String = If(dgv.SortedColumn?.DataPropertyName, bs.Sort)
 
         If dir <> SortOrder.None Then ' append either ASC or DESC to sort
             If dir = SortOrder.Ascending Then sort &= " ASC" Else sort &= " DESC"

@@ -50,9 +50,10 @@ Partial Public Class f1Maint
         ' make question, answer and domain name more user-friendly by eliminating extra leading or trailing spaces
         '
         Dim dgv As DataGridView = sender
-        ' The trim applies to the current cell, which is the cell whose edit just ended.
+        ' The trim applies to the current cell, which is the cell whose edit just ended, when it
+        ' holds text (Mono does not convert a string set on a bound number cell).
         Dim c As DataGridViewCell = dgv.CurrentCell
-        If c.Value IsNot Nothing Then
+        If TypeOf c.Value Is String Then
             c.Value = c.Value.ToString.Trim
         End If
     End Sub
@@ -81,8 +82,13 @@ Partial Public Class f1Maint
                 If ndo <> 0 Then
                     UpdateDisplayOrder(bs, cdo, ndo)
                 End If
-                UpdateSort(dgv)
-                bs.ResetBindings(False)
+                ' Mono raises CellValidated while the cell is still in edit, and a re-sort then
+                ' validates the edit again against the row that moved in; so it waits for the edit
+                ' to end.
+                BeginInvoke(Sub()
+                                UpdateSort(dgv)
+                                bs.ResetBindings(False)
+                            End Sub)
             End If
         End If
     End Sub

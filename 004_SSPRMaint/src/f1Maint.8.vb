@@ -637,6 +637,14 @@ Partial Public Class f1Maint
         tsmiCQDel.Tag = cqItem
         e.ContextMenuStrip = cmsCQ
     End Sub
+    ' Mono's grid never raises RowContextMenuStripNeeded: a right click on a row raises it here and
+    ' shows the menu it gives.
+    Private Sub dgvCQs_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvCQs.CellMouseClick
+        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 Then Exit Sub
+        Dim a As New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex)
+        dgvCQs_RowContextMenuStripNeeded(dgvCQs, a)
+        a.ContextMenuStrip.Show(dgvCQs, dgvCQs.PointToClient(Cursor.Position))
+    End Sub
 
     Private Sub btnUpdaeUC_Click(sender As Object, e As EventArgs) Handles btnUpdaeUC.Click
         Dim f2 As New f2UpdateCQUC(Me)
