@@ -638,13 +638,12 @@ Partial Public Class f1Maint
         tsmiCQDel.Tag = cqItem
         e.ContextMenuStrip = cmsCQ
     End Sub
-    ' Mono's grid never raises RowContextMenuStripNeeded: a right click on a row raises it here and
-    ' shows the menu it gives.
     Private Sub dgvCQs_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvCQs.CellMouseClick
-        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 Then Exit Sub
+        ' Mono's grid never raises RowContextMenuStripNeeded: there a right click on a row asks for the menu.
+        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 OrElse Type.GetType("Mono.Runtime") Is Nothing Then Return
         Dim a As New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex)
-        dgvCQs_RowContextMenuStripNeeded(dgvCQs, a)
-        a.ContextMenuStrip.Show(dgvCQs, dgvCQs.PointToClient(Cursor.Position))
+        dgvCQs_RowContextMenuStripNeeded(sender, a)
+        a.ContextMenuStrip?.Show(Cursor.Position)
     End Sub
 
     Private Sub btnUpdaeUC_Click(sender As Object, e As EventArgs) Handles btnUpdaeUC.Click
