@@ -176,7 +176,7 @@ Public Class Email
         Dim mBody As New MimeKit.TextPart(MimeKit.Text.TextFormat.Plain)
         mBody.SetText(Encoding.Unicode, mBod)
         mimeMsg.Body = mBody
-        mimeMsg.From.Add(MailboxAddress.Parse(AppConfig.EmailSmtpFrom))
+        mimeMsg.From.Add(MailboxAddress.Parse(eFrm))
 
         ' create an instance of the SmtpTransport
         mySMTPClient = New SmtpClient()
@@ -184,8 +184,8 @@ Public Class Email
         Try
             AddHandler mySMTPClient.MessageSent, New EventHandler(Of MailKit.MessageSentEventArgs)(AddressOf MsgSent)
 
-            ' Host, port, options and From come from AppConfig, as in the queued path.
-            mySMTPClient.Connect(AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, AppConfig.EmailSmtpSendOptions, cancel)
+            ' Host, port, From and account are the caller's; the send options come from AppConfig.
+            mySMTPClient.Connect(eHst, ePrt, AppConfig.EmailSmtpSendOptions, cancel)
 
             ' note:  since we don't have an OAuth2 token, disable
             ' the XOAUTH2 authentication mechanism.
@@ -193,8 +193,8 @@ Public Class Email
 
             ' Note: only needed if the smtp server requires authentication
             ' Authenticate with an empty EmailSmtpUserName string to bypass smtp authentication
-            If Not String.IsNullOrWhiteSpace(AppConfig.EmailSmtpUserName) Then
-                mySMTPClient.Authenticate(AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword, cancel)
+            If Not String.IsNullOrWhiteSpace(eUnm) Then
+                mySMTPClient.Authenticate(eUnm, ePwd, cancel)
             End If
             mySMTPClient.Capabilities = mySMTPClient.Capabilities And Not (MailKit.Net.Smtp.SmtpCapabilities.BinaryMime Or MailKit.Net.Smtp.SmtpCapabilities.Chunking)
             mySMTPClient.Send(mimeMsg, cancel)
