@@ -866,7 +866,32 @@ Public Class f2DBReconcile
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Asks for the user e-mails of the chosen actions (f3REM), then pages the default domain's
+    ''' SSPR users (all, or From-To by name) through the worker with a fresh context.
+    ''' </summary>
     Private Sub btnReconcile_Click(sender As System.Object, e As System.EventArgs)
+        Dim acts = {gbWinDel, gbWinDis, gbWinNew}.Select(Function(g) CType(g.Controls.OfType(Of RadioButton).First(Function(r) r.Checked).Tag, rbVals)).ToList()
+        f3REM = New f3ReconcileEmails With {.Delval = acts.Contains(rbVals.DelQ), .Disval = acts.Contains(rbVals.Disab), .Remval = acts.Contains(rbVals.DelU)}
+        If f3REM.ShowDialog(Me) <> DialogResult.OK Then Return
+        _reconcileClicked = True
+        _savedResults = False
+        blvResults.Clear()
+        initStsMsg()
+        DB1Ents = New Database1Entities(Gbl.DB1EConnectionString)
+        Dim domId As Integer = AppConfig.DefaultDomainID
+        Dim users As IQueryable(Of User) = DB1Ents.Users.Where(Function(u) u.DomainID = domId)
+        Dim fromName As String = tbFrom.Text.Trim, toName As String = tbTo.Text.Trim
+        If Not ckbAll.Checked AndAlso fromName.Length > 0 Then users = users.Where(Function(u) String.Compare(u.UserName, fromName) >= 0)
+        If Not ckbAll.Checked AndAlso toName.Length > 0 Then users = users.Where(Function(u) String.Compare(u.UserName, toName) <= 0)
+        Dim qry As IQueryable(Of uInfo) = users.Select(Function(u) New uInfo With {.UID = u.Iid, .UserName = u.UserName, .DomainID = u.DomainID,
+            .EmailMain = u.Email, .EmailAddl = u.EmailAddl, .SSPRCreated = u.CreateTime, .SSPRDisabled = u.Idisabled})
+        btnReconcile.Enabled = False
+        btnSave.Enabled = False
+        btnCancel.Enabled = True
+        tspb1.Style = ProgressBarStyle.Marquee
+        tspb1.MarqueeAnimationSpeed = 100
+        bwResults.RunWorkerAsync(New bw1Args With {.qry = qry, .takeCnt = CInt(NumericUpDown1.Value), .DB1Ents = DB1Ents})
     End Sub
 
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
