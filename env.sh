@@ -24,6 +24,8 @@ sspr_apt mono-complete xvfb xauth || return 1
 export MONO_IOMAP=all
 export MONO_EVENTLOG_TYPE="local:$SSPR_WORK/eventlog"
 mkdir -p "$SSPR_WORK/eventlog"
+# cmd.exe stand-in (stubs/cmd): runs the batch file of SSPRMaint's V2-import sort.
+case ":$PATH:" in *":$SSPR_ROOT/stubs/cmd:"*) ;; *) export PATH="$SSPR_ROOT/stubs/cmd:$PATH" ;; esac
 
 # MariaDB: the engine behind the SQL Server stand-in. Data directory in the work folder, run as
 # root, on 127.0.0.1:3306 and the socket below; a server already answering there is used as is.

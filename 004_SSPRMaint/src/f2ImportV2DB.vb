@@ -173,8 +173,9 @@ Public Class f2ImportV2DB
             Dim tfn As String = tfn0.Replace(".tmp", ".bat")
             My.Computer.FileSystem.RenameFile(tfn0, My.Computer.FileSystem.GetName(tfn))
 
-            Dim psi As New ProcessStartInfo
-            psi.FileName = tfn
+            ' The batch file runs through cmd /c, as the Windows shell runs one (Mono's shell opens
+            ' no batch file).
+            Dim psi As New ProcessStartInfo("cmd", $"/c ""{tfn}""")
             psi.ErrorDialog = True
             Dim resultInt As Integer
             Using useProc As Process = Process.Start(psi)
