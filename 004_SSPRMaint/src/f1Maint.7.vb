@@ -38,6 +38,14 @@ Partial Public Class f1Maint
         Next
     End Sub
 
+    Private Sub dgvConfig_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvConfig.CellMouseClick
+        ' Mono's grid never raises CellContextMenuStripNeeded: there a right click asks for the menu.
+        If e.Button <> MouseButtons.Right OrElse Type.GetType("Mono.Runtime") Is Nothing Then Return
+        Dim a As New DataGridViewCellContextMenuStripNeededEventArgs(e.ColumnIndex, e.RowIndex)
+        dgvConfig_CellContextMenuStripNeeded(sender, a)
+        a.ContextMenuStrip?.Show(Cursor.Position)
+    End Sub
+
 #Region " CellEndEdit "
 
     Private Sub dgv_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) _
@@ -179,7 +187,7 @@ Partial Public Class f1Maint
         Dim bs As BindingSource = dgv.DataSource
         Dim c As DataGridViewCell = dgv.CurrentCell
 
-        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.DisplayOrder.ToString Then
+        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.IdisplayOrder.ToString Then
             If Not IsNumeric(e.FormattedValue) Then
                 dgv.CancelEdit()
                 e.Cancel = True
@@ -330,7 +338,7 @@ Partial Public Class f1Maint
         ' Committing at once makes a Disabled checkbox raise CellValueChanged on the click itself,
         ' not only when the cell is left.
         Dim c As DataGridViewCell = dgv.CurrentCell
-        If dgv.Columns(c.ColumnIndex).DataPropertyName = DgvPropNames.Disabled.ToString Then
+        If dgv.Columns(c.ColumnIndex).DataPropertyName = DgvPropNames.Idisabled.ToString Then
             dgv.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End If
     End Sub
@@ -338,7 +346,7 @@ Partial Public Class f1Maint
     Private Sub dgv_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
         Dim dgv As DataGridView = sender
 
-        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.Disabled.ToString Then
+        If dgv.Columns(e.ColumnIndex).DataPropertyName = DgvPropNames.Idisabled.ToString Then
             ' Redrawing the row lets RowPrePaint pick up the new disabled colour.
             dgv.InvalidateRow(e.RowIndex)
             If dgv Is dgvDomAlias Then
