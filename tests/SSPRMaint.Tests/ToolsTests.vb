@@ -64,9 +64,9 @@ Public Class ToolsTests
 
     ''' <summary>
     ''' -V2ImportFile runs the import from Shown: the known domain's users and answers are stored,
-    ''' a line in the wrong format and a line of an unknown domain are logged as errors, the log is
-    ''' saved beside the file and the result mailed to the log4net recipient and -V2ImportEmail;
-    ''' then the program closes.
+    ''' a user with an address is alerted, a line in the wrong format and a line of an unknown
+    ''' domain are logged as errors, the log is saved beside the file and the result mailed to the
+    ''' log4net recipient and -V2ImportEmail; then the program closes.
     ''' </summary>
     <Fact>
     Public Sub V2ImportStoresUsersAndAnswers()
@@ -80,6 +80,15 @@ Public Class ToolsTests
                                 "TOOLS\ivy" & vbTab & "First pet?" & vbTab & "Felix"})
         Dim rcpt = $"v2-{_fx.Instance}@localhost"
         Try
+            ' hank is in SSPR already, with an e-mail address: each answer the import adds for him
+            ' is an alert to him.
+            Dim hankMail = $"hank-{_fx.Instance}@localhost"
+            _fx.Entities().Dispose()
+            Dim hank = Gbl.UserRecGetOrAddNoEmailNoActivity("TOOLS", "hank")
+            Using db = _fx.Entities()
+                db.Users.Find(hank.UserID).Email = hankMail
+                db.SaveChanges()
+            End Using
             Dim f As f1Maint
             Using d As New Dialogs(Function(x) If(TypeOf x Is f2NewLic, DialogResult.Cancel, If(TypeOf x Is f2ImportV2DB, DialogResult.None, DialogResult.OK)))
                 f = _fx.Start("-V2ImportFile", v2, "-AI", _fx.Instance, "-V2ImportEmail", rcpt)
@@ -101,6 +110,7 @@ Public Class ToolsTests
             Dim m = MailTo(rcpt, done)
             Assert.Equal("SSPR V2Import Results", m?.Subject)
             Assert.Contains(_logTo, m.To.Mailboxes.Select(Function(a) a.Address))
+            Assert.NotNull(MailTo(hankMail))
         Finally
             Directory.Delete(dir, True)
         End Try
