@@ -24,6 +24,8 @@ sspr_apt mono-complete xvfb xauth || return 1
 export MONO_IOMAP=all
 export MONO_EVENTLOG_TYPE="local:$SSPR_WORK/eventlog"
 mkdir -p "$SSPR_WORK/eventlog"
+# cmd.exe stand-in (stubs/cmd): runs the batch file of SSPRMaint's V2-import sort.
+case ":$PATH:" in *":$SSPR_ROOT/stubs/cmd:"*) ;; *) export PATH="$SSPR_ROOT/stubs/cmd:$PATH" ;; esac
 
 # MariaDB: the engine behind the SQL Server stand-in. Data directory in the work folder, run as
 # root, on 127.0.0.1:3306 and the socket below; a server already answering there is used as is.
@@ -94,15 +96,15 @@ fi
 # The DB share \\<this machine>\JalremexSSPRDB$ where SSPRMaint finds its database file and its
 # instance lock file: the folder .work/dbshare, shared as the WMI stand-in shares a folder (the
 # link /<machine name>/JalremexSSPRDB$; /localhost links to /<machine name>), made when missing.
-# It holds the empty database as JalremexSSPR.mdf, the default catalog's file that
-# `SSPRMaint.exe -AttachDB True` attaches.
+# It holds the empty database (a copy no older than the shipped one) as JalremexSSPR.mdf, the
+# default catalog's file that `SSPRMaint.exe -AttachDB True` attaches.
 sspr_share="/$(hostname)/JalremexSSPRDB\$"
 if [ ! -d "$sspr_share" ]; then
   mkdir -p "$SSPR_WORK/dbshare" "/$(hostname)"
   ln -sfn "$SSPR_WORK/dbshare" "$sspr_share"
 fi
 [ -e /localhost ] || ln -sfn "/$(hostname)" /localhost
-[ -e "$sspr_share/JalremexSSPR.mdf" ] ||
+[ "$sspr_share/JalremexSSPR.mdf" -nt "$SSPR_ROOT/004_SSPRMaint/src/Database/JalremexSSPREmptyDB.mdf" ] ||
   cp "$SSPR_ROOT/004_SSPRMaint/src/Database/JalremexSSPREmptyDB.mdf" "$sspr_share/JalremexSSPR.mdf"
 
 # SMTP server: Debian's aiosmtpd on 127.0.0.1:25, started when nothing answers there. Every mail

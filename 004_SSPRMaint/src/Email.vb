@@ -22,6 +22,8 @@ Public Class Email
     Protected Friend Shared EmailSepChrs() As Char = {","c, ";"c}
 
     Private Shared MMs As New BlockingCollection(Of MimeKit.MimeMessage)
+    ' The single consumer of MMs, started on a pool thread (Take blocks) by the first message queued.
+    Private Shared ReadOnly MMsSender As New Lazy(Of Tasks.Task)(Function() Tasks.Task.Run(AddressOf SendQueuedMail))
     Public Shared Function QueueMail(ByVal mTo As String _
                                 , ByVal mSub As String _
                                 , ByVal mBod As String _
@@ -63,6 +65,7 @@ Public Class Email
             ' Add throws InvalidOperationException once EmailQueueShutdown has called
             ' CompleteAdding, so mail queued after shutdown returns Send_Error.
             MMs.Add(mimeMsg)
+            Dim sender As Tasks.Task = MMsSender.Value
         Catch ex As Exception
             Log4.Error("QueueMail exception: " & ex.ToString)
             Return SentAlertResult.Send_Error
@@ -176,7 +179,7 @@ Public Class Email
         Dim mBody As New MimeKit.TextPart(MimeKit.Text.TextFormat.Plain)
         mBody.SetText(Encoding.Unicode, mBod)
         mimeMsg.Body = mBody
-        mimeMsg.From.Add(MailboxAddress.Parse(AppConfig.EmailSmtpFrom))
+        mimeMsg.From.Add(MailboxAddress.Parse(eFrm))
 
         ' create an instance of the SmtpTransport
         mySMTPClient = New SmtpClient()
@@ -184,8 +187,8 @@ Public Class Email
         Try
             AddHandler mySMTPClient.MessageSent, New EventHandler(Of MailKit.MessageSentEventArgs)(AddressOf MsgSent)
 
-            ' Host, port, options and From come from AppConfig, as in the queued path.
-            mySMTPClient.Connect(AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, AppConfig.EmailSmtpSendOptions, cancel)
+            ' Host, port, From and account are the caller's; the send options come from AppConfig.
+            mySMTPClient.Connect(eHst, ePrt, AppConfig.EmailSmtpSendOptions, cancel)
 
             ' note:  since we don't have an OAuth2 token, disable
             ' the XOAUTH2 authentication mechanism.
@@ -193,8 +196,8 @@ Public Class Email
 
             ' Note: only needed if the smtp server requires authentication
             ' Authenticate with an empty EmailSmtpUserName string to bypass smtp authentication
-            If Not String.IsNullOrWhiteSpace(AppConfig.EmailSmtpUserName) Then
-                mySMTPClient.Authenticate(AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword, cancel)
+            If Not String.IsNullOrWhiteSpace(eUnm) Then
+                mySMTPClient.Authenticate(eUnm, ePwd, cancel)
             End If
             mySMTPClient.Capabilities = mySMTPClient.Capabilities And Not (MailKit.Net.Smtp.SmtpCapabilities.BinaryMime Or MailKit.Net.Smtp.SmtpCapabilities.Chunking)
             mySMTPClient.Send(mimeMsg, cancel)
