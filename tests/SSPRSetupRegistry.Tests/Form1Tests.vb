@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports Microsoft.Win32
 Imports SSPRSetupRegistry
 
 Public Class Form1Tests
@@ -22,7 +21,7 @@ Public Class Form1Tests
     <InlineData("", "Status: Error - Value Not Set")>
     Public Sub StartTestsTheRegistryValue(dbServer As String, status As String)
         EnsureCatalog()
-        Using New RegistryValue(dbServer)
+        Using New DbServerValue(dbServer)
             Using f As New Form1()
                 f.Show()
                 Assert.Equal(status, f.tsslStatus.Text)
@@ -33,21 +32,21 @@ Public Class Form1Tests
     <Fact>
     Public Sub ChangeRefusesAnEmptyValueThenWritesAndRetestsANewOne()
         EnsureCatalog()
-        Using r As New RegistryValue(""), f As New Form1(), d As New Dialogs()
+        Using r As New DbServerValue(""), f As New Form1(), d As New Dialogs()
             f.Show()
             f.btnChange.PerformClick()
             Assert.Equal({"Value Required"}, d.Captions)
-            Assert.Equal("", RegistryValue.Read())
+            Assert.Equal("", r.Read())
 
             f.tbCN.Text = "localhost,1"
             f.btnChange.PerformClick()
-            Assert.Equal("localhost,1", RegistryValue.Read())
+            Assert.Equal("localhost,1", r.Read())
             Assert.Equal("Status: Error - Unable to connect to DB", f.tsslStatus.Text)
             Assert.Equal({"Value Required", "File Error"}, d.Captions)
 
             f.tbCN.Text = GoodServer
             f.btnChange.PerformClick()
-            Assert.Equal(GoodServer, RegistryValue.Read())
+            Assert.Equal(GoodServer, r.Read())
             Assert.Equal("Status: Success - DB connection OK", f.tsslStatus.Text)
         End Using
     End Sub
@@ -59,25 +58,5 @@ Public Class Form1Tests
             c.Open()
         End Using
     End Sub
-
-    ''' <summary>Sets HKLM\SOFTWARE\Jalremex AG\SSPR dbServer for a test and puts the old value back.</summary>
-    Private Class RegistryValue
-        Implements IDisposable
-        Private ReadOnly _old As Object
-
-        Public Sub New(value As String)
-            _old = Registry.LocalMachine.CreateSubKey(Form1.RegKey).GetValue(Form1.RegVal)
-            Registry.LocalMachine.CreateSubKey(Form1.RegKey).SetValue(Form1.RegVal, value)
-        End Sub
-
-        Public Shared Function Read() As String
-            Return CStr(Registry.LocalMachine.OpenSubKey(Form1.RegKey).GetValue(Form1.RegVal))
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Dim k = Registry.LocalMachine.CreateSubKey(Form1.RegKey)
-            If _old Is Nothing Then k.DeleteValue(Form1.RegVal, False) Else k.SetValue(Form1.RegVal, _old)
-        End Sub
-    End Class
 
 End Class
