@@ -58,10 +58,9 @@ Partial Public Class f1Maint
         ' make question, answer and domain name more user-friendly by eliminating extra leading or trailing spaces
         '
         Dim dgv As DataGridView = sender
-        ' The trim applies to the current cell, which is the cell whose edit just ended.
+        ' The trim applies to the current cell, which is the cell whose edit just ended, when it
+        ' holds text (Mono does not convert a string set on a bound number cell).
         Dim c As DataGridViewCell = dgv.CurrentCell
-        ' Only text is trimmed: Mono's grid stores the trimmed text as it stands, which a Boolean
-        ' (Disabled) or Integer (display order) property does not take.
         If TypeOf c.Value Is String Then
             c.Value = c.Value.ToString.Trim
         End If
@@ -91,7 +90,9 @@ Partial Public Class f1Maint
                 If ndo <> 0 Then
                     UpdateDisplayOrder(bs, cdo, ndo)
                 End If
-                ' Posted: Mono's grid fails on a re-sort while it is still moving its current cell.
+                ' Mono raises CellValidated while the cell is still in edit, and a re-sort then
+                ' validates the edit again against the row that moved in; so it waits for the edit
+                ' to end.
                 BeginInvoke(Sub()
                                 UpdateSort(dgv)
                                 bs.ResetBindings(False)
@@ -524,17 +525,6 @@ Partial Public Class f1Maint
         tsmiDomEdit.Tag = d
         tsmiDomTest.Tag = d
         e.ContextMenuStrip = cmsDomain
-    End Sub
-
-    ''' <summary>
-    ''' Mono's grid raises no RowContextMenuStripNeeded (Windows does on a right click), so there a
-    ''' right click on a row asks for the row's menu the same way and shows it.
-    ''' </summary>
-    Private Sub dgvDoms_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvDoms.CellMouseClick
-        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 OrElse Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
-        Dim a As New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex)
-        dgvDoms_RowContextMenuStripNeeded(dgvDoms, a)
-        a.ContextMenuStrip.Show(Cursor.Position)
     End Sub
 
 #End Region ' General

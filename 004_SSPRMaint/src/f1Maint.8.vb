@@ -639,6 +639,13 @@ Partial Public Class f1Maint
         tsmiCQDel.Tag = cqItem
         e.ContextMenuStrip = cmsCQ
     End Sub
+    Private Sub dgvCQs_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvCQs.CellMouseClick, dgvDoms.CellMouseClick
+        ' Mono's grid never raises RowContextMenuStripNeeded: there a right click on a row asks for the menu.
+        If e.Button <> MouseButtons.Right OrElse e.RowIndex < 0 OrElse Type.GetType("Mono.Runtime") Is Nothing Then Return
+        Dim a As New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex)
+        If sender Is dgvDoms Then dgvDoms_RowContextMenuStripNeeded(sender, a) Else dgvCQs_RowContextMenuStripNeeded(sender, a)
+        a.ContextMenuStrip?.Show(Cursor.Position)
+    End Sub
 
     Private Sub btnUpdaeUC_Click(sender As Object, e As EventArgs) Handles btnUpdaeUC.Click
         Dim f2 As New f2UpdateCQUC(Me)

@@ -75,6 +75,10 @@ Public Class DBSetupWizTests
         Dim doOnWizard = Sub(act As Action) w.Invoke(act)
         Dim d As Dialogs = Nothing
         Try
+            ' Mono may run a call invoked on the new handle before the wizard's Load: wait for Load's text.
+            Do While onWizard(Function() {w.tbRegVal.Text})(0).Length = 0 AndAlso Date.Now < giveUp
+                Thread.Sleep(100)
+            Loop
             doOnWizard(Sub()
                            d = New Dialogs(Function(x) If(TypeOf x Is f3DBPleaseWait, DialogResult.None,
                                                        If(x.Text = "New Registry Value Not Yet Saved", DialogResult.Yes, DialogResult.OK)))

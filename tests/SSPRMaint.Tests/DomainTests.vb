@@ -24,6 +24,8 @@ Public Class DomainTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The domain test's flags are Shared, once per process in the program: no later start may see them.
+        Global.ucAMCfg.ucAMCfg.TestFlags = 0
         Environment.SetEnvironmentVariable("SSPR_AD_DIR", _oldDir)
         IO.Directory.Delete(_dir, True)
     End Sub
