@@ -63,10 +63,11 @@ if ! sspr_sql_up; then
   sspr_sql_up || { tail "$SSPR_WORK/sqlserver.log" >&2; return 1; }
 fi
 
-# The programs find the database server in Mono's registry (HKLM\SOFTWARE\Jalremex AG\SSPR).
-if ! grep -qs 'name="dbServer"' "/etc/mono/registry/LocalMachine/software/jalremex ag/sspr/values.xml"; then
+# The programs find the database server in Mono's registry (HKLM\SOFTWARE\Jalremex AG\SSPR); an
+# empty value (a test run that was killed leaves one) counts as missing.
+if ! grep -qsz 'name="dbServer"\s*type="string">' "/etc/mono/registry/LocalMachine/software/jalremex ag/sspr/values.xml"; then
   csharp -e 'var k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(@"SOFTWARE\Jalremex AG\SSPR");
-    if (k.GetValue("dbServer") == null) k.SetValue("dbServer", @"localhost\SQLEXPRESS"); k.Close();' >/dev/null || return 1
+    if (string.IsNullOrEmpty(k.GetValue("dbServer") as string)) k.SetValue("dbServer", @"localhost\SQLEXPRESS"); k.Close();' >/dev/null || return 1
 fi
 
 # Active Directory stand-in (stubs/AccountManagement): a small directory for the programs, one
