@@ -53,14 +53,15 @@ fi
 sspr_apt gss-ntlmssp || return 1
 export NTLM_USER_FILE="$SSPR_WORK/ntlm-user"
 [ -s "$NTLM_USER_FILE" ] || echo "SSPR:sspr:sspr" >"$NTLM_USER_FILE"
-sspr_sql_up() { (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; }
-if ! sspr_sql_up; then
+# Whether a server answers on 127.0.0.1 at the port given.
+sspr_port_up() { (exec 3<>/dev/tcp/127.0.0.1/"$1") 2>/dev/null; }
+if ! sspr_port_up 1433; then
   dotnet build "$SSPR_ROOT/stubs/SqlServer/SqlServer.csproj" -o "$SSPR_WORK/sqlserver" \
     >"$SSPR_WORK/sqlserver-build.log" 2>&1 || { tail -20 "$SSPR_WORK/sqlserver-build.log" >&2; return 1; }
   setsid dotnet "$SSPR_WORK/sqlserver/SqlServerStandIn.dll" --socket "$SSPR_MARIADB_SOCK" \
     --log-dir "$SSPR_WORK" </dev/null >>"$SSPR_WORK/sqlserver.log" 2>&1 &
-  for _ in $(seq 60); do sspr_sql_up && break; sleep 0.5; done
-  sspr_sql_up || { tail "$SSPR_WORK/sqlserver.log" >&2; return 1; }
+  for _ in $(seq 60); do sspr_port_up 1433 && break; sleep 0.5; done
+  sspr_port_up 1433 || { tail "$SSPR_WORK/sqlserver.log" >&2; return 1; }
 fi
 
 # The programs find the database server in Mono's registry (HKLM\SOFTWARE\Jalremex AG\SSPR); an
@@ -116,10 +117,9 @@ fi
 sspr_apt python3-aiosmtpd || return 1
 export SSPR_MAILDIR=/tmp/sspr-mail
 ln -sfn "$SSPR_MAILDIR" "$SSPR_WORK/mail"
-sspr_smtp_up() { (exec 3<>/dev/tcp/127.0.0.1/25) 2>/dev/null; }
-if ! sspr_smtp_up; then
+if ! sspr_port_up 25; then
   setsid /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox "$SSPR_MAILDIR" \
     </dev/null >>"$SSPR_WORK/smtp.log" 2>&1 &
-  for _ in $(seq 40); do sspr_smtp_up && break; sleep 0.25; done
-  sspr_smtp_up || { tail "$SSPR_WORK/smtp.log" >&2; return 1; }
+  for _ in $(seq 40); do sspr_port_up 25 && break; sleep 0.25; done
+  sspr_port_up 25 || { tail "$SSPR_WORK/smtp.log" >&2; return 1; }
 fi

@@ -629,6 +629,14 @@ Partial Public Class f1Maint
 
     End Sub
 
+    ''' <summary>
+    ''' Config rows 224 to 227 and 234 are encrypted with the app keys, all others with the master
+    ''' keys: encryptCfg and LoadDataConfig both ask here.
+    ''' </summary>
+    Private Shared Function UsesAppKeys(id As Integer) As Boolean
+        Return (id >= 224 AndAlso id <= 227) OrElse (id = 234)
+    End Function
+
     Private Sub encryptCfg(ByRef DB1Ents As Database1Entities, cfg As Config)
         Dim id = cfg.Iid
         Dim fv = cfg.StrValue
@@ -647,8 +655,7 @@ Partial Public Class f1Maint
         Else
             ba = Convert.FromBase64String(fv)
         End If
-        ' Rows 224 to 227 and 234 take the app keys, as LoadDataConfig decrypts them.
-        Dim ak As Boolean = (id >= 224 AndAlso id <= 227) OrElse (id = 234)
+        Dim ak As Boolean = UsesAppKeys(id)
         Crypto.EncryptRecord(id, ba, If(ak, Crypto.ak1, Crypto.k1), If(ak, Crypto.ak2, Crypto.k2), bytes)
 
         'Save the changes

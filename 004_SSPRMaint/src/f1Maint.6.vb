@@ -177,7 +177,7 @@ Partial Public Class f1Maint
                     Try
                         ' Rows 224 to 227 and 234 are decrypted with the app keys and all others
                         ' with the master keys. The record id is cfg.Iid, as encryptCfg uses.
-                        If (cfg.Iid >= 224 AndAlso cfg.Iid <= 227) OrElse (cfg.Iid = 234) Then ' encrypted with appkeys
+                        If UsesAppKeys(cfg.Iid) Then ' encrypted with appkeys
                             Crypto.DecryptRecord(cfg.Iid, cfg.BValue, Crypto.ak1, Crypto.ak2, keys)
                         Else
                             Crypto.DecryptRecord(cfg.Iid, cfg.BValue, Crypto.k1, Crypto.k2, keys)

@@ -26,9 +26,8 @@ Public Class RalviNo
         End If
         Gbl.EL1 = New EventLog("JalremexAG", ".", ServiceName)
         Gbl.EL1.WriteEntry("Starting " & ServiceName, EventLogEntryType.Information)
-        Dim dbServer As String = My.Computer.Name & "\SQLExpress"
-        Dim rkSSPR = My.Computer.Registry.LocalMachine.OpenSubKey(Gbl.RegKeySSPR)
-        If rkSSPR IsNot Nothing Then dbServer = CStr(rkSSPR.GetValue(Gbl.RegValdbServer, dbServer))
+        Dim dbServer As String = Gbl.ReadRegistryValue()
+        If dbServer.Length = 0 Then dbServer = My.Computer.Name & "\SQLExpress"
         Gbl.FixConnString(dbServer)
         Try
             Using DB1Ents As New SSPRMaint.Database1Entities(Gbl.DB1EConnectionString)
