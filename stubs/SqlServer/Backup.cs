@@ -18,7 +18,7 @@ static class Backup
         }
         string db = toks[2].Kind == TK.Var ? Value(s, toks[2]) : toks[2].Name;
         string disk = toks[6].Kind == TK.Var ? Value(s, toks[6]) : toks[6].Value ?? toks[6].Text;
-        if (!s.DbExists(db)) throw new SqlError(911, $"Database '{db}' does not exist. Make sure that the name is entered correctly.");
+        s.RequireDatabase(db);
         string path = PathMap.ToLocal(disk, true);
         var sw = Stopwatch.StartNew();
         var (code, err) = Tool.Run("mariadb-dump", new[] { $"--socket={s.Opt.MariaDbSocket}", "-uroot", "--single-transaction", "--routines", "--triggers", $"--result-file={path}", db });

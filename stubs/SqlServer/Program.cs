@@ -57,7 +57,7 @@ static class Program
 
     static IEnumerable<string> Translate(IEnumerable<Stmt> stmts)
     {
-        var rw = new Rewriter(v => "@" + Rewriter.Quote(v.TrimStart('@')), 1);
+        var rw = new Rewriter(Session.UserVar, 1);
         foreach (var s in stmts)
         {
             switch (s)

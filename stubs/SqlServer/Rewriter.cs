@@ -453,7 +453,7 @@ sealed class Rewriter
         if (prev != null && prev.IsName && !prev.IsWord("TABLE") && !prev.IsWord("ON") && ColumnTypes.TryGetValue(k.Name, out var map))
         {
             string arg = null; int end = i;
-            if (call) { int c = Match(t, nx, e); arg = string.Concat(t.Skip(nx + 1).Take(c - nx - 1).Select(x => x.Text)).Trim(); end = c; }
+            if (call) { int c = Match(t, nx, e); arg = Lexer.Text(t.Skip(nx + 1).Take(c - nx - 1)); end = c; }
             sb.Append(map(arg));
             return end;
         }
@@ -550,7 +550,7 @@ sealed class Rewriter
             case "date": return $"CAST({expr} AS DATE)";
             case "time": return $"CAST({expr} AS TIME({Math.Min(6, int.Parse(a0 ?? "6"))}))";
             case "uniqueidentifier": return $"CAST({expr} AS CHAR(36))";
-            default: return $"CAST({expr} AS {string.Concat(type.Select(x => x.Text)).Trim()})";
+            default: return $"CAST({expr} AS {Lexer.Text(type)})";
         }
     }
 

@@ -93,7 +93,6 @@ sealed class Session
 
     bool Login(byte[] b)
     {
-        var r = new TdsReader(b);
         uint packetSize = BitConverter.ToUInt32(b, 8);
         string Field(int at) { int off = BitConverter.ToUInt16(b, at), len = BitConverter.ToUInt16(b, at + 2); return len == 0 ? "" : Encoding.Unicode.GetString(b, off, len * 2); }
         string host = Field(36), app = Field(48), catalog = Field(68), attach = Field(82);
@@ -164,6 +163,14 @@ sealed class Session
         return Convert.ToInt64(cmd.ExecuteScalar()) > 0;
     }
 
+    void AdminExec(string sql)
+    {
+        using var c = new MySqlConnection(ConnectionString(null));
+        c.Open();
+        using var cmd = new MySqlCommand(sql, c);
+        cmd.ExecuteNonQuery();
+    }
+
     void Attach(string catalog, string file)
     {
         lock (AttachLock)
@@ -172,12 +179,7 @@ sealed class Session
             string path = PathMap.ToLocal(file, false);
             if (!File.Exists(path))
                 throw new SqlError(5120, $"Unable to open the physical file \"{file}\". Operating system error 2: \"2(The system cannot find the file specified.)\".", 16);
-            using (var c = new MySqlConnection(ConnectionString(null)))
-            {
-                c.Open();
-                using var cmd = new MySqlCommand($"CREATE DATABASE {Rewriter.Quote(catalog)}", c);
-                cmd.ExecuteNonQuery();
-            }
+            AdminExec($"CREATE DATABASE {Rewriter.Quote(catalog)}");
             // A script with DELIMITER lines (mariadb-dump's) goes through the mariadb client; any
             // other is sent as one multi-statement batch, so a procedure body needs no DELIMITER.
             string script = File.ReadAllText(path);
@@ -197,12 +199,7 @@ sealed class Session
             }
             if (code != 0)
             {
-                using (var c = new MySqlConnection(ConnectionString(null)))
-                {
-                    c.Open();
-                    using var cmd = new MySqlCommand($"DROP DATABASE {Rewriter.Quote(catalog)}", c);
-                    cmd.ExecuteNonQuery();
-                }
+                AdminExec($"DROP DATABASE {Rewriter.Quote(catalog)}");
                 throw new SqlError(1813, $"Could not open new database '{catalog}'. CREATE DATABASE is aborted. ({err.Trim()})", 16);
             }
             Log.Info(_id, $"attached {path} as database {catalog}");
@@ -446,7 +443,7 @@ sealed class Session
             case IfStmt i:
                 {
                     string cond = Rewrite(i.Cond);
-                    object v = Run(() => Scalar($"SELECT CASE WHEN {cond} THEN 1 ELSE 0 END"), "IF " + Text(i.Cond), cond);
+                    object v = Run(() => Scalar($"SELECT CASE WHEN {cond} THEN 1 ELSE 0 END"), "IF " + Lexer.Text(i.Cond), cond);
                     var branch = Convert.ToInt32(v) == 1 ? i.Then : i.Else;
                     if (branch != null) Exec(w, branch, inProc);
                     break;
@@ -464,11 +461,9 @@ sealed class Session
         }
     }
 
-    static string Text(List<Tok> toks) => string.Concat(toks.Select(t => t.Text)).Trim();
-
     string Rewrite(List<Tok> toks) => new Rewriter(v => _inputs.TryGetValue(v, out var lit) ? lit : UserVar(v), _rowCount).Rewrite(toks);
 
-    static string UserVar(string name) => "@" + Rewriter.Quote(name.TrimStart('@'));
+    public static string UserVar(string name) => "@" + Rewriter.Quote(name.TrimStart('@'));
 
     T Run<T>(Func<T> f, string tsql, string sql)
     {
@@ -494,7 +489,7 @@ sealed class Session
         string first = s.First;
         switch (first)
         {
-            case "SET": Set(w, s, toks, inProc); return;
+            case "SET": Set(s, toks); return;
             case "DECLARE": Declare(s, toks); return;
             case "USE": Use(w, toks); return;
             case "BEGIN": Begin(w); return;
@@ -546,16 +541,11 @@ sealed class Session
             bool results = false; long rows = 0;
             do
             {
-                if (rd.FieldCount > 0 && kind == "ASSIGN")
-                {
-                    results = true; rows = 0;
-                    while (rd.Read()) rows++;
-                    w.Done(DoneToken(inProc), (ushort)(TokenWriter.DoneMore | (_noCount ? 0 : TokenWriter.DoneCount)), TokenWriter.CmdSelect, rows);
-                }
-                else if (rd.FieldCount > 0)
+                if (rd.FieldCount > 0)
                 {
                     results = true;
-                    rows = Results.Write(w, rd);
+                    if (kind == "ASSIGN") { rows = 0; while (rd.Read()) rows++; }
+                    else rows = Results.Write(w, rd);
                     w.Done(DoneToken(inProc), (ushort)(TokenWriter.DoneMore | (_noCount ? 0 : TokenWriter.DoneCount)), TokenWriter.CmdSelect, rows);
                 }
             } while (rd.NextResult());
@@ -591,7 +581,7 @@ sealed class Session
         return Run(() => Scalar("SELECT " + e), tsql, "SELECT " + e);
     }
 
-    void Set(TokenWriter w, SimpleStmt s, List<Tok> toks, bool inProc)
+    void Set(SimpleStmt s, List<Tok> toks)
     {
         if (toks.Count > 1 && toks[1].Kind == TK.Var)
         {
@@ -636,7 +626,7 @@ sealed class Session
         string name = toks.Count > 1 ? toks[1].Name : "";
         if (!SystemCatalogs.Contains(name))
         {
-            if (!DatabaseExists(name)) throw new SqlError(911, $"Database '{name}' does not exist. Make sure that the name is entered correctly.");
+            RequireDatabase(name);
             _db.ChangeDatabase(name);
         }
         w.EnvChange(1, name, _catalog);
@@ -666,16 +656,14 @@ sealed class Session
         {
             var inner = toks.Skip(i + 1).Take(toks.Count - i - 2).ToList();
             string dyn = Convert.ToString(EvalExpr(inner, s.Text), CultureInfo.InvariantCulture);
-            var saved = new Dictionary<string, string>(_inputs, StringComparer.OrdinalIgnoreCase);
-            _inputs.Clear();
-            try { if (!RunText(w, dyn, inProc)) throw new AlreadyReported(); }
-            finally { foreach (var kv in saved) _inputs[kv.Key] = kv.Value; }
+            RunNested(w, dyn, inProc);
             return;
         }
         string rcVar = null;
         if (i + 1 < toks.Count && toks[i].Kind == TK.Var && toks[i + 1].Text == "=") { rcVar = toks[i].Text; i += 2; }
+        int nameAt = i;
         for (; i < toks.Count && (toks[i].IsName || toks[i].Kind == TK.Dot); i++) { }
-        string procName = ProcNameText(toks, s);
+        string procName = string.Concat(toks.GetRange(nameAt, i - nameAt).Select(t => t.Name));
         if (procName.Split('.').Last().Equals("sp_executesql", StringComparison.OrdinalIgnoreCase))
         {
             ExecuteSql(w, s, toks.Skip(i).ToList(), inProc);
@@ -686,8 +674,7 @@ sealed class Session
         {
             string pname = null; var val = part;
             if (part.Count > 2 && part[0].Kind == TK.Var && part[1].Text == "=") { pname = part[0].Text; val = part.Skip(2).ToList(); }
-            bool output = val.Count > 1 && (val[^1].IsWord("OUTPUT") || val[^1].IsWord("OUT"));
-            if (output) val = val.Take(val.Count - 1).ToList();
+            bool output = StripOutput(ref val);
             string target = output && val.Count == 1 && val[0].Kind == TK.Var ? UserVar(val[0].Text) : null;
             args.Add(new ProcArg(pname, output, Rewrite(val), target));
         }
@@ -706,25 +693,29 @@ sealed class Session
         {
             if (part.Count < 3 || part[0].Kind != TK.Var || part[1].Text != "=") throw new SqlError(102, $"Incorrect syntax near '{s.Text}'.");
             var val = part.Skip(2).ToList();
-            bool output = val.Count > 1 && (val[^1].IsWord("OUTPUT") || val[^1].IsWord("OUT"));
-            if (output) { val = val.Take(val.Count - 1).ToList(); outs.Add($"{Rewrite(val)} = {UserVar(part[0].Text)}"); }
+            if (StripOutput(ref val)) outs.Add($"{Rewrite(val)} = {UserVar(part[0].Text)}");
             sets.Add($"{UserVar(part[0].Text)} = {Rewrite(val)}");
         }
         if (sets.Count > 0) Run(() => Scalar("SET " + string.Join(", ", sets)), s.Text, null);
-        var saved = new Dictionary<string, string>(_inputs, StringComparer.OrdinalIgnoreCase);
-        _inputs.Clear();
-        try { if (!RunText(w, stmt, inProc)) throw new AlreadyReported(); }
-        finally { foreach (var kv in saved) _inputs[kv.Key] = kv.Value; }
+        RunNested(w, stmt, inProc);
         if (outs.Count > 0) Run(() => Scalar("SET " + string.Join(", ", outs)), s.Text, null);
     }
 
-    static string ProcNameText(List<Tok> toks, SimpleStmt s)
+    /// <summary>Runs a batch given inside a statement (EXEC('...'), sp_executesql) with no inputs of its own.</summary>
+    void RunNested(TokenWriter w, string sql, bool inProc)
     {
-        int i = 1;
-        if (i + 1 < toks.Count && toks[i].Kind == TK.Var && toks[i + 1].Text == "=") i += 2;
-        var sb = new StringBuilder();
-        for (; i < toks.Count && (toks[i].IsName || toks[i].Kind == TK.Dot); i++) sb.Append(toks[i].Kind == TK.Ident ? toks[i].Value : toks[i].Text);
-        return sb.ToString();
+        var saved = new Dictionary<string, string>(_inputs, StringComparer.OrdinalIgnoreCase);
+        _inputs.Clear();
+        try { if (!RunText(w, sql, inProc)) throw new AlreadyReported(); }
+        finally { foreach (var kv in saved) _inputs[kv.Key] = kv.Value; }
+    }
+
+    /// <summary>Drops a trailing OUTPUT (or OUT) from an argument; true when there was one.</summary>
+    static bool StripOutput(ref List<Tok> val)
+    {
+        bool output = val.Count > 1 && (val[^1].IsWord("OUTPUT") || val[^1].IsWord("OUT"));
+        if (output) val = val.Take(val.Count - 1).ToList();
+        return output;
     }
 
     /// <summary>Calls a MariaDB procedure for a T-SQL procedure call: the arguments are matched to
@@ -800,11 +791,13 @@ sealed class Session
     };
 
     // for Backup
-    public MySqlConnection Db => _db;
     public Options Opt => _o;
     public string Catalog => _catalog;
     public int Id => _id;
-    public bool DbExists(string name) => DatabaseExists(name);
+    public void RequireDatabase(string name)
+    {
+        if (!DatabaseExists(name)) throw new SqlError(911, $"Database '{name}' does not exist. Make sure that the name is entered correctly.");
+    }
     public string InputValue(string name) => _inputValues.TryGetValue(name, out var v) ? Convert.ToString(v, CultureInfo.InvariantCulture) : null;
 }
 

@@ -22,6 +22,9 @@ sealed class Tok
 
 static class Lexer
 {
+    /// <summary>The tokens' text joined as written, trimmed.</summary>
+    public static string Text(IEnumerable<Tok> toks) => string.Concat(toks.Select(t => t.Text)).Trim();
+
     public static List<Tok> Lex(string s)
     {
         var list = new List<Tok>();
@@ -115,7 +118,7 @@ sealed class SimpleStmt : Stmt
 {
     public List<Tok> Toks;
     public string First => Toks.FirstOrDefault(t => t.Significant)?.Up ?? "";
-    public string Text => string.Concat(Toks.Select(t => t.Text)).Trim();
+    public string Text => Lexer.Text(Toks);
 }
 sealed class IfStmt : Stmt { public List<Tok> Cond; public Stmt Then, Else; }
 sealed class BlockStmt : Stmt { public List<Stmt> Body = new(); }
