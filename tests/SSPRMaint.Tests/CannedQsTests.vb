@@ -43,10 +43,7 @@ Public Class CannedQsTests
             db.SaveChanges()
         End Using
 
-        Dim f As f1Maint
-        Using New Dialogs(Function(x) DialogResult.Cancel)
-            f = _fx.Start("-AI", _fx.Instance)
-        End Using
+        Dim f As f1Maint = _fx.StartWindow()
         Dim mails As String() = {}
         Try
             ' The answers: three to cq(0), then u2's others, MinAnswers in all.

@@ -9,13 +9,6 @@ Public Class ConfigTabTests
         _fx = fx
     End Sub
 
-    ''' <summary>A start with the window on the fixture's catalog, the licence dialogs cancelled.</summary>
-    Private Function Start() As f1Maint
-        Using New Dialogs(Function(x) DialogResult.Cancel)
-            Return _fx.Start("-AI", _fx.Instance)
-        End Using
-    End Function
-
     ''' <summary>The text of a message box (Mono's MessageBoxForm keeps it in msgbox_text).</summary>
     Private Shared Function Text(d As Form) As String
         Return CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d))
@@ -53,7 +46,7 @@ Public Class ConfigTabTests
     ''' </summary>
     <Fact>
     Public Sub SavedSettingsAreReadBackOnTheNextStart()
-        Dim f As f1Maint = Start()
+        Dim f As f1Maint = _fx.StartWindow()
         Try
             Using New Dialogs()
                 f.tsmiResetConfigDefaults.PerformClick()
@@ -85,7 +78,7 @@ Public Class ConfigTabTests
             _fx.Close(f)
         End Try
 
-        f = Start()
+        f = _fx.StartWindow()
         Try
             Assert.Equal({"9", "app-key value", "5"}, {Cell(f, 8, "Value").Value, Cell(f, 224, "Value").Value, Cell(f, 9, "Value").Value})
         Finally
@@ -100,7 +93,7 @@ Public Class ConfigTabTests
     ''' </summary>
     <Fact>
     Public Sub EditsFollowTheGridRules()
-        Dim f As f1Maint = Start()
+        Dim f As f1Maint = _fx.StartWindow()
         Try
             Using New Dialogs()
                 f.tsmiResetConfigDefaults.PerformClick()
@@ -131,7 +124,7 @@ Public Class ConfigTabTests
     ''' </summary>
     <Fact>
     Public Sub EditMenuAndCloseGuard()
-        Dim f As f1Maint = Start()
+        Dim f As f1Maint = _fx.StartWindow()
         Dim g As DataGridView = f.dgvConfig
         Try
             Edit(f, 13, "mailer")

@@ -22,7 +22,7 @@ Public Class CustomLicenseTests
     Private Shared Function Answer(name As Func(Of String), Optional folder As Action = Nothing) As Func(Of Form, DialogResult)
         Dim ticks As New Dictionary(Of Form, Integer), tries As New Dictionary(Of Form, Integer)
         Return Function(x As Form) As DialogResult
-                   Dim all = Descendants(x).ToList
+                   Dim all = Dialogs.Descendants(x).ToList
                    Dim btn = all.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
                    If btn IsNot Nothing Then
                        ' Once the dialog has settled (a tick later), pressed from its own loop, so that a
@@ -44,13 +44,6 @@ Public Class CustomLicenseTests
                    If TypeOf x Is f2NewLic Then Return DialogResult.Cancel
                    Return If(x.Text.StartsWith("Confirm"), DialogResult.Yes, DialogResult.OK)
                End Function
-    End Function
-
-    Private Shared Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
-        For Each x As Control In c.Controls
-            Yield x
-            For Each y In Descendants(x) : Yield y : Next
-        Next
     End Function
 
     ''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Threading
 Imports SSPRMaint
@@ -26,12 +25,7 @@ Public Class DBSetupWizTests
     <Fact>
     Public Sub WizardLeadsFromAnEmptyRegistryValueToAWorkingCatalog()
         Dim dbFile As String = $"\\localhost\{Gbl.DBShareName}\{_fx.Catalog}.mdf"
-        Using c As New SqlConnection($"Data Source={_fx.DbServer};Initial Catalog=master;Integrated Security=True"), cmd = c.CreateCommand
-            c.Open()
-            cmd.CommandText = $"DROP DATABASE [{_fx.Catalog}]"
-            cmd.ExecuteNonQuery()
-        End Using
-        File.Delete(dbFile)
+        _fx.DropCatalog()
         Dim shareFolder As String = Gbl.GetSharePath("localhost", Gbl.DBShareName)
         Dim value As New DbServerValue("")
         Dim f As f1Maint = Nothing

@@ -8,14 +8,10 @@ Public Class DomainTests
     Implements IClassFixture(Of MaintFixture), IDisposable
 
     Private ReadOnly _fx As MaintFixture
-    Private ReadOnly _dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "DomainTests-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly _oldDir As String = Environment.GetEnvironmentVariable("SSPR_AD_DIR")
+    Private ReadOnly _ad As New AdDirectory()
 
     Public Sub New(fx As MaintFixture)
         _fx = fx
-        IO.Directory.CreateDirectory(_dir)
-        IO.File.WriteAllText(IO.Path.Combine(_dir, "dc1.corp.users"), String.Join(vbTab, "alice", "Pw-1alice", "1", "0", "alice@corp.example", "2020-01-15 09:30:00") & vbLf)
-        Environment.SetEnvironmentVariable("SSPR_AD_DIR", _dir)
         Using db = _fx.Entities()
             db.DomainAliases.RemoveRange(db.DomainAliases)
             db.Domains.RemoveRange(db.Domains)
@@ -26,8 +22,7 @@ Public Class DomainTests
     Public Sub Dispose() Implements IDisposable.Dispose
         ' The domain test's flags are Shared, once per process in the program: no later start may see them.
         Global.ucAMCfg.ucAMCfg.TestFlags = 0
-        Environment.SetEnvironmentVariable("SSPR_AD_DIR", _oldDir)
-        IO.Directory.Delete(_dir, True)
+        _ad.Dispose()
     End Sub
 
     ''' <summary>
@@ -92,19 +87,9 @@ Public Class DomainTests
     <Fact>
     Public Sub DomainIsAddedTestedAndGetsAnAlias()
         ' A disabled domain first, so the full and the active domain lists differ.
-        Using db = _fx.Entities()
-            Dim old As New Domain With {.DomainName = "OLD", .IdisplayOrder = 1, .Idisabled = True, .ContextType = 1, .Server = "dc0"}
-            db.Domains.Add(old)
-            db.SaveChanges()
-            Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, _fx.Instance)
-            f1Maint.encryptDom(db, old)
-            db.SaveChanges()
-        End Using
+        _fx.AddDomains(New Domain With {.DomainName = "OLD", .IdisplayOrder = 1, .Idisabled = True, .ContextType = 1, .Server = "dc0"})
 
-        Dim f As f1Maint
-        Using New Dialogs(Function(x) DialogResult.Cancel)
-            f = _fx.Start("-AI", _fx.Instance)
-        End Using
+        Dim f As f1Maint = _fx.StartWindow()
         Try
             Using New Dialogs()
                 f.tc1.SelectedIndex = 1

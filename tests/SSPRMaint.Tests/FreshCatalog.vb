@@ -24,9 +24,14 @@ Public Class FreshCatalog
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Using c As New SqlClient.SqlConnection($"Data Source={_dbServer};Initial Catalog=master;Integrated Security=True"), cmd = c.CreateCommand
+        Drop(_dbServer, Catalog)
+    End Sub
+
+    ''' <summary>Drops a catalog of the server.</summary>
+    Friend Shared Sub Drop(server As String, catalog As String)
+        Using c As New SqlClient.SqlConnection($"Data Source={server};Initial Catalog=master;Integrated Security=True"), cmd = c.CreateCommand
             c.Open()
-            cmd.CommandText = $"DROP DATABASE [{Catalog}]"
+            cmd.CommandText = $"DROP DATABASE [{catalog}]"
             cmd.ExecuteNonQuery()
         End Using
     End Sub

@@ -63,6 +63,13 @@ Public Class MaintFixture
         Return f
     End Function
 
+    ''' <summary>A start with the window on the fixture's catalog, the licence dialogs cancelled.</summary>
+    Public Function StartWindow() As f1Maint
+        Using New Dialogs(Function(x) DialogResult.Cancel)
+            Return Start("-AI", Instance)
+        End Using
+    End Function
+
     ''' <summary>
     ''' Closes a started form (unless its start closed it) as a user does, answering Yes to "No
     ''' domain configured" and OK to the rest, and ends its hold on the instance as the end of its
@@ -96,14 +103,44 @@ Public Class MaintFixture
         Return New Database1Entities(Gbl.DB1EConnectionString)
     End Function
 
+    ''' <summary>
+    ''' The first mail that the SMTP server saved for this address and that match accepts, looked
+    ''' for every 100 ms, tries times (Nothing when none arrives).
+    ''' </summary>
+    Public Shared Function SavedMail(address As String, match As Func(Of MimeKit.MimeMessage, Boolean), tries As Integer) As MimeKit.MimeMessage
+        Dim dir As String = IO.Path.Combine(Environment.GetEnvironmentVariable("SSPR_MAILDIR"), "new")
+        For i As Integer = 1 To tries
+            For Each fn In IO.Directory.GetFiles(dir).Where(Function(n) IO.File.ReadAllText(n).Contains(address))
+                Dim m As MimeKit.MimeMessage = MimeKit.MimeMessage.Load(fn)
+                If match(m) Then Return m
+            Next
+            Threading.Thread.Sleep(100)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Stores domains as the program does: each saved for its ID, then encryptDom with this instance's master keys.</summary>
+    Public Sub AddDomains(ParamArray doms As Domain())
+        Using db = Entities()
+            Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, Instance)
+            For Each d In doms
+                db.Domains.Add(d)
+                db.SaveChanges()
+                f1Maint.encryptDom(db, d)
+            Next
+            db.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>Drops the fixture's catalog and deletes its database file.</summary>
+    Public Sub DropCatalog()
+        FreshCatalog.Drop(DbServer, Catalog)
+        IO.File.Delete(_dbFile)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Registry.LocalMachine.DeleteSubKeyTree(Gbl.RegKeyAddlInst & "\" & Instance, False)
-        Using c As New SqlConnection($"Data Source={DbServer};Initial Catalog=master;Integrated Security=True"), cmd = c.CreateCommand
-            c.Open()
-            cmd.CommandText = $"DROP DATABASE [{Catalog}]"
-            cmd.ExecuteNonQuery()
-        End Using
-        IO.File.Delete(_dbFile)
+        DropCatalog()
         If EventLog.SourceExists("SSPRMaint" & Instance) Then EventLog.DeleteEventSource("SSPRMaint" & Instance)
     End Sub
 End Class

@@ -20,13 +20,10 @@ Public Class StartupTests
     <Fact>
     Public Sub StartLoadsTheCatalogAndHoldsTheInstance()
         Dim opts As UShort = CO.Negotiate Or CO.Signing Or CO.VCSimpleBind Or CO.VCSSL
+        Dim corp As New Domain With {.DomainName = "CORP", .IdisplayOrder = 1, .ContextType = 1, .Server = "dc01", .ContextOptions = opts}
+        _fx.AddDomains(corp)
         Using db = _fx.Entities()
-            Dim dom As New Domain With {.DomainName = "CORP", .IdisplayOrder = 1, .ContextType = 1, .Server = "dc01", .ContextOptions = opts}
-            db.Domains.Add(dom)
-            db.SaveChanges()
-            Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, _fx.Instance)
-            f1Maint.encryptDom(db, dom)
-            db.DomainAliases.Add(New DomainAlias With {.Alias = "corp.example", .DomainID = dom.Iid, .IdisplayOrder = 1})
+            db.DomainAliases.Add(New DomainAlias With {.Alias = "corp.example", .DomainID = corp.Iid, .IdisplayOrder = 1})
             db.CannedQuestions.Add(New CannedQuestion With {.Question = "First pet?", .IdisplayOrder = 1})
             db.SaveChanges()
         End Using

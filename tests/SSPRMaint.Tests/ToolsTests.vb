@@ -29,14 +29,7 @@ Public Class ToolsTests
     ''' </summary>
     Private Sub Seed()
         If _seeded Is _fx Then Return
-        Using db = _fx.Entities()
-            Dim dom As New Domain With {.DomainName = "TOOLS", .IdisplayOrder = 1, .ContextType = 1, .Server = _adServer}
-            db.Domains.Add(dom)
-            db.SaveChanges()
-            Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, _fx.Instance)
-            f1Maint.encryptDom(db, dom)
-            db.SaveChanges()
-        End Using
+        _fx.AddDomains(New Domain With {.DomainName = "TOOLS", .IdisplayOrder = 1, .ContextType = 1, .Server = _adServer})
         Using New Dialogs()
             _fx.Close(_fx.Start("-AI", _fx.Instance, "-ApplyDefaults", "True", "-AlertEMfrom", "sspr-tools@localhost", "-AlertEMhost", "127.0.0.1",
                                 "-LogEMfrom", "sspr-log@localhost", "-LogEMhost", "127.0.0.1", "-LogEMuser", "loguser", "-LogEMpwd", "log-Pw1",
@@ -51,15 +44,7 @@ Public Class ToolsTests
 
     ''' <summary>The mail the SMTP server saved for this recipient (waits a little for it).</summary>
     Private Shared Function MailTo(rcpt As String, Optional containing As String = "") As MimeMessage
-        Dim dir = Path.Combine(Environment.GetEnvironmentVariable("SSPR_MAILDIR"), "new")
-        For i = 1 To 50
-            For Each fn In Directory.GetFiles(dir).Where(Function(n) File.ReadAllText(n).Contains(rcpt))
-                Dim m = MimeMessage.Load(fn)
-                If m.To.Mailboxes.Any(Function(a) a.Address = rcpt) AndAlso m.TextBody.Contains(containing) Then Return m
-            Next
-            Threading.Thread.Sleep(100)
-        Next
-        Return Nothing
+        Return MaintFixture.SavedMail(rcpt, Function(m) m.To.Mailboxes.Any(Function(a) a.Address = rcpt) AndAlso m.TextBody.Contains(containing), 50)
     End Function
 
     ''' <summary>

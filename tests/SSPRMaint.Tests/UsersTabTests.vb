@@ -20,25 +20,14 @@ Public Class UsersTabTests
     ' was given (its Open button); answers Yes to a reset to default, OK to the rest.
     Private Shared Function Answer(f As Form) As DialogResult
         If TypeOf f Is f2NewLic Then Return DialogResult.Cancel
-        If f.Text = "Open" Then Controls(f).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+        If f.Text = "Open" Then Dialogs.Descendants(f).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
         Return If(f.Text = "Reset textbox to default?", DialogResult.Yes, DialogResult.OK)
     End Function
 
     ' The mail to this address with this subject that the SMTP server saved (Nothing when none
     ' arrives within ten seconds).
     Private Shared Function Mail(address As String, subject As String) As MimeKit.MimeMessage
-        For i As Integer = 1 To 100
-            Dim m As MimeKit.MimeMessage = Directory.GetFiles(Path.Combine(Environment.GetEnvironmentVariable("SSPR_MAILDIR"), "new")) _
-                .Where(Function(p) File.ReadAllText(p).Contains(address)).Select(Function(p) MimeKit.MimeMessage.Load(p)) _
-                .FirstOrDefault(Function(x) x.Subject.StartsWith(subject))
-            If m IsNot Nothing Then Return m
-            Threading.Thread.Sleep(100)
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Controls(x)))
+        Return MaintFixture.SavedMail(address, Function(x) x.Subject.StartsWith(subject), 100)
     End Function
 
     Private Shared Sub Click(c As Control)
@@ -65,14 +54,9 @@ Public Class UsersTabTests
         settings.Reset()
         Try
             Dim cqid As Integer
+            _fx.AddDomains(New Domain With {.DomainName = "CORP", .IdisplayOrder = 1, .ContextType = 1, .Server = server},
+                           New Domain With {.DomainName = "OLD", .IdisplayOrder = 2, .ContextType = 1, .Server = server, .Idisabled = True})
             Using db = _fx.Entities()
-                Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, _fx.Instance)
-                For Each dom In {New Domain With {.DomainName = "CORP", .IdisplayOrder = 1, .ContextType = 1, .Server = server},
-                                 New Domain With {.DomainName = "OLD", .IdisplayOrder = 2, .ContextType = 1, .Server = server, .Idisabled = True}}
-                    db.Domains.Add(dom)
-                    db.SaveChanges()
-                    f1Maint.encryptDom(db, dom)
-                Next
                 Dim cq As New CannedQuestion With {.Question = "First pet?", .IdisplayOrder = 1}
                 db.CannedQuestions.Add(cq)
                 db.SaveChanges()

@@ -35,4 +35,12 @@ Public Class Dialogs
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
     End Sub
+
+    ''' <summary>Every control inside c, at any depth (e.g. the buttons of Mono's file dialog).</summary>
+    Public Shared Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
+        For Each x As Control In c.Controls
+            Yield x
+            For Each y In Descendants(x) : Yield y : Next
+        Next
+    End Function
 End Class

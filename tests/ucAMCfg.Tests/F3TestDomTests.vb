@@ -5,17 +5,10 @@ Imports ucAMCfg
 Public Class F3TestDomTests
     Implements IDisposable
 
-    Private ReadOnly _dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "F3TestDomTests-" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        IO.Directory.CreateDirectory(_dir)
-        IO.File.WriteAllText(IO.Path.Combine(_dir, "dc1.corp.users"), String.Join(vbTab, "alice", "Pw-1alice", "1", "0", "alice@corp.example", "2020-01-15 09:30:00") & vbLf)
-        Environment.SetEnvironmentVariable("SSPR_AD_DIR", _dir)
-    End Sub
+    Private ReadOnly _ad As New AdDirectory()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("SSPR_AD_DIR", Nothing)
-        IO.Directory.Delete(_dir, True)
+        _ad.Dispose()
     End Sub
 
     <Fact>
