@@ -61,14 +61,17 @@ Public Class DomainTests
         Dim errors As New List(Of Exception)
         Dim onError As New Threading.ThreadExceptionEventHandler(Sub(s, e) errors.Add(e.Exception))
         AddHandler Application.ThreadException, onError
+        Dim setup As f1Maint
         Using New Dialogs(Function(x)
                               If TypeOf x IsNot f2DomSetup Then Return DialogResult.Cancel
                               quit = True
                               DirectCast(x, f2DomSetup).btnQuit.PerformClick()
                               Return DialogResult.None
                           End Function)
-            _fx.Close(_fx.Start("-AI", _fx.Instance, "-DomSetup", "True"))
+            setup = _fx.Start("-AI", _fx.Instance, "-DomSetup", "True")
         End Using
+        ' Closed outside the Using: its Cancel would answer the close's own dialogs and keep the window.
+        _fx.Close(setup)
         RemoveHandler Application.ThreadException, onError
         Assert.True(quit)
         Assert.Empty(errors)

@@ -81,6 +81,10 @@ Public Class MaintFixture
                 f.Close()
             End Using
         End If
+        ' A form whose close was refused is disposed here, on the test's thread: left to the
+        ' finalizer, Mono's ToolStripControlHost disposes its control there, which hangs the
+        ' unloading of the tests' app domain and loses every result.
+        If Not f.IsDisposed Then f.Dispose()
         Dim lockField = GetType(Gbl).GetField("lockFileStream", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
         CType(lockField.GetValue(Nothing), IO.FileStream)?.Dispose()
         lockField.SetValue(Nothing, Nothing)
