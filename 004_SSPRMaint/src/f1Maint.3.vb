@@ -537,7 +537,7 @@ HaveCommonInstance:
             Else
                 'Skip the choice of instance - we will already have been forced to use a specific AI
             End If
-        Else : Gbl.SingleThreadInstance(0, Me)
+        ElseIf Not aiArgPassed Then : Gbl.SingleThreadInstance(0, Me) ' -AI "Default Instance" has taken it already
         End If
         ' This is the single point that stops startup when no path has set an instance.
         If IsNothing(Gbl.Instance) Then

@@ -241,8 +241,12 @@ Partial Public Class f1Maint
         For Each fc As Config In newcfg
             If fc.IdisplayOrder > maxo Then fc.IdisplayOrder = maxo
         Next
+        ' Mono's grid fails to rebind while a refused value keeps its cell in edit: the edit goes.
+        dgvConfig.CancelEdit()
         bsConfig.DataSource = newcfg
         bsConfig.ResetBindings(False)
+        ' Under Mono a new data source drops the sort.
+        UpdateSort(dgvConfig)
         bsFSpec.DataSource = fspecs
     End Sub
     Private Sub LoadDataCQs()

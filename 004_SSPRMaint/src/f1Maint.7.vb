@@ -86,14 +86,14 @@ Partial Public Class f1Maint
             If ndo = cdo Then
                 ' do nothing
             Else
-                ' ndo = 0 skips the renumbering but still re-sorts and refreshes the grid.
-                If ndo <> 0 Then
-                    UpdateDisplayOrder(bs, cdo, ndo)
-                End If
-                ' Mono raises CellValidated while the cell is still in edit, and a re-sort then
-                ' validates the edit again against the row that moved in; so it waits for the edit
-                ' to end.
+                ' Mono raises CellValidated while the cell is still in edit, before the typed value
+                ' is set (which would undo a clamped order), and a re-sort then validates the edit
+                ' again against the row that moved in; so both wait for the edit to end.
                 BeginInvoke(Sub()
+                                ' ndo = 0 skips the renumbering but still re-sorts and refreshes the grid.
+                                If ndo <> 0 Then
+                                    UpdateDisplayOrder(bs, cdo, ndo)
+                                End If
                                 UpdateSort(dgv)
                                 bs.ResetBindings(False)
                             End Sub)
@@ -162,10 +162,8 @@ Partial Public Class f1Maint
                     Me.ndo = 1
                 End If
 
-                ' In this grid the new order is clamped to 1..Rows.Count-1, while the other grids
-                ' clamp to 1..Rows.Count.
-                If Me.ndo > dgv.Rows.Count - 1 Then
-                    Me.ndo = dgv.Rows.Count - 1
+                If Me.ndo > dgv.Rows.Count Then
+                    Me.ndo = dgv.Rows.Count
                 End If
 
                 ' A value that clamps back to the current order is treated as no change.
@@ -265,14 +263,14 @@ Partial Public Class f1Maint
                         Case 8
                             ' These checks compare against the values already held in the other
                             ' rows, not against edits still pending there. First throws if no row
-                            ' has that Iid, and CInt throws if its StrValue is not numeric.
+                            ' has that Iid; a value not set yet (blank) counts as 0.
                             Dim cfgMinQ As Config = (From cf In cfgs Where cf.Iid = 6).First
                             Dim cfgMinA As Config = (From cf In cfgs Where cf.Iid = 7).First
                             Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = 87).First
 
-                            Dim minQ As Integer = CInt(cfgMinQ.StrValue)
-                            Dim tryA As Integer = CInt(cfgTry.StrValue)
-                            Dim minA As Integer = CInt(cfgMinA.StrValue)
+                            Dim minQ As Integer = CInt(Val(cfgMinQ.StrValue))
+                            Dim tryA As Integer = CInt(Val(cfgTry.StrValue))
+                            Dim minA As Integer = CInt(Val(cfgMinA.StrValue))
                             ' Example: MinAnswers 3 and TryAnotherQuestions 2 give 5, so
                             ' MaxQuestions must be at least 5 and at least MinQuestions.
                             Dim min As Integer = minA + tryA
@@ -291,8 +289,8 @@ Partial Public Class f1Maint
                             Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = 8).First
                             Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = 87).First
 
-                            Dim maxQ As Integer = CInt(cfgMaxQ.StrValue)
-                            Dim tryA As Integer = CInt(cfgTry.StrValue)
+                            Dim maxQ As Integer = CInt(Val(cfgMaxQ.StrValue))
+                            Dim tryA As Integer = CInt(Val(cfgTry.StrValue))
                             ' Example: MaxQuestions 6 and TryAnotherQuestions 2 allow MinAnswers
                             ' from 1 to 4.
                             Dim total As Integer = i + tryA
@@ -310,8 +308,8 @@ Partial Public Class f1Maint
                             Dim cfgMinA As Config = (From cf In cfgs Where cf.Iid = 7).First
                             Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = 8).First
 
-                            Dim minA As Integer = CInt(cfgMinA.StrValue)
-                            Dim maxQ As Integer = CInt(cfgMaxQ.StrValue)
+                            Dim minA As Integer = CInt(Val(cfgMinA.StrValue))
+                            Dim maxQ As Integer = CInt(Val(cfgMaxQ.StrValue))
 
                             ' MinQuestions must lie between MinAnswers and MaxQuestions,
                             ' inclusive.

@@ -83,6 +83,11 @@ Public Class f2AddQ
             End If
         End If
 
+        ' Mono's BindingNavigator ignores a position typed into its box (Windows takes it on Enter
+        ' or when the box is left), so the typed position is taken here.
+        Dim typed As Integer
+        If Integer.TryParse(BindingNavigatorPositionItem.Text, typed) Then BindingSource1.Position = typed - 1
+
         Dim h = New CannedQuestion
         h.Question = en
         ' The navigator's current item is the chosen display position, starting at 1.

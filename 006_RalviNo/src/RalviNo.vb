@@ -3,9 +3,10 @@ Imports System.ServiceProcess
 ''' <summary>
 ''' The central service, SSPRCentralService as ProjectInstaller registers it. OnStart loads the
 ''' configuration from the database as SSPRMaint's start-up does (registry value dbServer, the
-''' connection string, the schema version, AppConfig.LoadAppConfigFromDB), then starts the e-mail
-''' queue sender and the listener on AppConfig.CentralServer:CentralServerPort. OnStop wakes the
-''' listener with AsyncShutdownClient and ends the e-mail queue.
+''' connection string, the schema version, AppConfig.LoadAppConfigFromDB) and starts the listener on
+''' AppConfig.CentralServer:CentralServerPort, writing to the event log why either failed; then it
+''' starts the e-mail queue sender. OnStop wakes the listener with AsyncShutdownClient and ends the
+''' e-mail queue.
 ''' </summary>
 Public Class RalviNo
     Inherits ServiceBase
@@ -44,14 +45,14 @@ Public Class RalviNo
                 Dim cf As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Log4net.config")
                 AppConfig.LoadAppConfigFromDB(cf, ServiceName, DB1Ents, Gbl.EL1, olddbvers)
             End Using
+            asl = New AsyncSocketListener
+            asl.StartListening()
         Catch ex As Exception
-            Gbl.EL1.WriteEntry("Exception loading the configuration from " & dbServer & ": " & ex.ToString, EventLogEntryType.Error)
+            Gbl.EL1.WriteEntry("Exception starting with the configuration from " & dbServer & ": " & ex.ToString, EventLogEntryType.Error)
             Throw
         End Try
         LogActivity(ServiceName & " starting with the configuration from " & dbServer, mLog4.L4Level.Info)
         Task.Run(AddressOf Email.SendQueuedMail)
-        asl = New AsyncSocketListener
-        asl.StartListening()
         LogActivity(ServiceName & " listening on " & asl.localEndPoint.ToString, mLog4.L4Level.Info)
     End Sub
 

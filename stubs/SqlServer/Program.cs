@@ -1,8 +1,7 @@
 // SQL Server stand-in (stands in for SQL Server Express, instance SQLEXPRESS): listens for TDS on
 // 127.0.0.1:1433, answers SQL Server Browser (SSRP) requests on UDP 127.0.0.1:1434 so that
 // "localhost\SQLEXPRESS" finds that port, and hands every statement on to MariaDB. env.sh builds
-// and starts it. Options: --port, --ssrp-port, --instance, --socket (MariaDB), --log-dir;
-// --translate prints the MariaDB form of the T-SQL batch on stdin (to try a rewrite rule).
+// and starts it. Options: --port, --ssrp-port, --instance, --socket (MariaDB), --log-dir.
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
@@ -23,11 +22,6 @@ static class Program
     static int Main(string[] args)
     {
         var o = new Options();
-        if (args.Length == 1 && args[0] == "--translate")
-        {
-            foreach (var line in Translate(Parser.Parse(Console.In.ReadToEnd()))) Console.WriteLine(line);
-            return 0;
-        }
         for (int i = 0; i + 1 < args.Length; i += 2)
         {
             switch (args[i])
@@ -52,26 +46,6 @@ static class Program
             var s = tcp.AcceptSocket();
             s.NoDelay = true;
             new Thread(() => new Session(s, o).Run()) { IsBackground = true }.Start();
-        }
-    }
-
-    static IEnumerable<string> Translate(IEnumerable<Stmt> stmts)
-    {
-        var rw = new Rewriter(Session.UserVar, 1);
-        foreach (var s in stmts)
-        {
-            switch (s)
-            {
-                case SimpleStmt x: yield return rw.Rewrite(x.Toks) + ";"; break;
-                case IfStmt i:
-                    yield return $"-- IF {rw.Rewrite(i.Cond)} THEN";
-                    foreach (var l in Translate(new[] { i.Then })) yield return l;
-                    if (i.Else != null) { yield return "-- ELSE"; foreach (var l in Translate(new[] { i.Else })) yield return l; }
-                    yield return "-- END IF";
-                    break;
-                case BlockStmt b: foreach (var l in Translate(b.Body)) yield return l; break;
-                case TryStmt t: foreach (var l in Translate(new Stmt[] { t.Try, t.Catch }.Where(x => x != null))) yield return l; break;
-            }
         }
     }
 

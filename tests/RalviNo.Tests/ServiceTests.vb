@@ -59,6 +59,39 @@ Public Class ServiceTests
         Return s
     End Function
 
+    ''' <summary>Mono's installutil, run as the README says, finds ProjectInstaller and installs to the commit.</summary>
+    <Fact>
+    Public Sub InstallUtilRunsTheProjectInstaller()
+        Dim dir As String = IO.Path.Combine(Environment.GetEnvironmentVariable("SSPR_ROOT"), "006_RalviNo", "src", "bin", "Debug", "net48")
+        Using p = Process.Start(New ProcessStartInfo("mono", "/usr/lib/mono/4.5/installutil.exe RalviNo.exe") With {
+                                .WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim out As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Assert.Equal(0, p.ExitCode)
+            Assert.Contains("OnCommitted", out)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A start on a catalog whose CentralServer is not set fails at the listener, and the event log
+    ''' holds the reason as an Error entry of the service.
+    ''' </summary>
+    <Fact>
+    Public Sub FailedStartLogsWhy()
+        Dim since As Date = Date.Now.AddSeconds(-1)
+        Using New FreshCatalog()
+            ' A new process has none; the catalog's blank row leaves an earlier test's in place.
+            SSPRMaint.AppConfig.CentralServer = Nothing
+            Dim onStart = GetType(RalviNo).GetMethod("OnStart", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() onStart.Invoke(New RalviNo, {New String() {}}))
+            Assert.IsType(Of ArgumentNullException)(ex.InnerException)
+        End Using
+        SSPRMaint.Gbl.dbInitCat = _cat.Catalog
+        Assert.Contains(New EventLog("JalremexAG").Entries.Cast(Of EventLogEntry),
+                        Function(en) en.Source = "SSPRCentralService" AndAlso en.EntryType = EventLogEntryType.Error AndAlso
+                                     en.TimeGenerated >= since AndAlso en.Message.Contains("hostNameOrAddress"))
+    End Sub
+
     ''' <summary>
     ''' The service as mono-service runs it: OnStart loads the Config rows from the catalog, the
     ''' listener takes a client on 127.0.0.1 and receives its bytes, the mail queue delivers a queued

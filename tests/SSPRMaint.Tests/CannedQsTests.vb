@@ -15,7 +15,8 @@ Public Class CannedQsTests
     ''' <summary>
     ''' With users' answers stored after the start, "Update Used-Counts" gives each question the
     ''' count of its own ID (rows sorted otherwise, the highest ID past the row count). A question
-    ''' added at a position and a display order typed into the grid re-sort the rows and are saved.
+    ''' added at a typed position and display orders typed into the grid (down past the last place,
+    ''' and up) re-sort the rows and are saved.
     ''' Removing the used question is then stopped while a mail hangs: it leaves the question
     ''' enabled. Run again, it deletes the question's answers, mails each user (setup-required or
     ''' question-deleted by the answers the user has left) and disables the question.
@@ -61,25 +62,21 @@ Public Class CannedQsTests
             End Using
             Assert.Equal({3, 0, 1, AppConfig.MinAnswers - 1}, Enumerable.Range(0, 4).Select(Function(i) grid(i).UsedCount))
 
-            ' A question added at position 2, then the last row typed to position 1: the grid
-            ' re-sorts each time, the other rows shift, and saving keeps the order.
+            ' A question added at position 2 typed into the dialog, then the first row typed past
+            ' the last position and the fourth to the first: the grid re-sorts each time, the
+            ' other rows shift, and saving keeps the order.
             Using d As New Dialogs()
                 f.btnCQsAdd.PerformClick()
                 f.f2AddQ.tbNewQuestion.Text = "Question 4"
-                f.f2AddQ.BindingSource1.Position = 1
+                f.f2AddQ.BindingNavigatorPositionItem.Text = "2"
                 f.f2AddQ.btnAddNew.PerformClick()
                 f.f2AddQ.Close()
-                With f.dgvCQs
-                    .CurrentCell = .Rows(.RowCount - 1).Cells(2)
-                    .BeginEdit(True)
-                    .EditingControl.Text = "1"
-                    .EndEdit()
-                End With
-                Application.DoEvents()
+                MaintFixture.TypeIntoCell(f.dgvCQs.Rows(0).Cells(2), "9")
+                MaintFixture.TypeIntoCell(f.dgvCQs.Rows(3).Cells(2), "1")
                 f.btnCQsSaveChanges.PerformClick()
                 Assert.Empty(d.Captions)
             End Using
-            Dim order As String() = {"Question 3", "Question 1", "Question 4", "Question 2", "Question 0"}
+            Dim order As String() = {"Question 3", "Question 4", "Question 2", "Question 0", "Question 1"}
             Assert.Equal(order, f.dgvCQs.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, CannedQuestion).Question))
             Using db = _fx.Entities()
                 Assert.Equal(order, db.CannedQuestions.OrderBy(Function(q) q.IdisplayOrder).Select(Function(q) q.Question))

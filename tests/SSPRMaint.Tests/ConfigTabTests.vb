@@ -34,12 +34,13 @@ Public Class ConfigTabTests
             g.EditingControl.Text = value
             g.CurrentCell = g.Rows(0).Cells(1)
             If g.IsCurrentCellInEditMode Then g.CancelEdit() : g.EndEdit()
+            Application.DoEvents() ' the renumbering of a display-order edit is posted
         End Using
         Return texts
     End Function
 
     ''' <summary>
-    ''' Job 3: defaults reset from the Help menu or applied from the cell menu, a setting edited
+    ''' Defaults reset from the Help menu or applied from the cell menu, a setting edited
     ''' and saved from the Config tab (one of the rows kept with the application keys among them)
     ''' are read back decrypted by the next start; leaving the tab with an unsaved edit asks, and
     ''' the edit is discarded.
@@ -117,7 +118,7 @@ Public Class ConfigTabTests
     End Sub
 
     ''' <summary>
-    ''' Job 16: Edit > Copy keeps the SMTP password out of the clipboard, Paste writes the copied
+    ''' Edit > Copy keeps the SMTP password out of the clipboard, Paste writes the copied
     ''' rows from the selected cell on, Select All selects the grid; closing with unsaved changes
     ''' asks, Cancel keeps the window and asks nothing more, and a close that goes on saves the
     ''' alert settings to My.Settings.
@@ -152,13 +153,66 @@ Public Class ConfigTabTests
             End Using
             Assert.False(f.IsDisposed)
         Finally
+            ' Closed here, not in _fx.Close, whose own Dialogs would answer some of these boxes.
             Using d As New Dialogs(Function(x) If(x.Text = "Changes not yet saved", DialogResult.No, DialogResult.Yes))
-                _fx.Close(f)
+                f.Close()
                 Assert.Equal({"Missing Required Value", "Changes not yet saved", "No domain configured", "Restart Reminder"}, d.Captions)
             End Using
+            _fx.Close(f)
         End Try
         Global.SSPRMaint.My.MySettings.Default.Reload()
         Assert.Equal("delq.txt", Global.SSPRMaint.My.MySettings.Default.EMDelQFName)
     End Sub
 
+End Class
+
+''' <summary>The Config tab on a new catalog: every setting still blank.</summary>
+Public Class NewCatalogConfigTests
+    Implements IClassFixture(Of MaintFixture)
+
+    Private ReadOnly _fx As MaintFixture
+
+    Public Sub New(fx As MaintFixture)
+        _fx = fx
+    End Sub
+
+    Private Shared Function Order(f As f1Maint) As Integer()
+        Return f.dgvConfig.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, Config).IdisplayOrder).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' MaxQuestions typed and saved with the button (AllowHints moved to display order 4) is stored
+    ''' and read back by the next start; a MinQuestions above it is refused and Discard drops it;
+    ''' the grid keeps its display order after Save and Discard.
+    ''' </summary>
+    <Fact>
+    Public Sub TypedIntegerIsSaved()
+        Dim f As f1Maint = _fx.StartWindow()
+        Dim cell = Function(id As Integer, col As String) f.dgvConfig.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Config).Iid = id).Cells(col)
+        Dim value = Function(id As Integer) cell(id, "Value")
+        Try
+            MaintFixture.TypeIntoCell(value(8), "7")
+            MaintFixture.TypeIntoCell(cell(1, "DataGridViewTextBoxColumn9"), "4")
+            f.btnCfgSave.PerformClick()
+            Assert.Equal(Order(f).OrderBy(Function(o) o), Order(f))
+            Using d As New Dialogs()
+                MaintFixture.TypeIntoCell(value(6), "9")
+                Assert.Equal({"Invalid Value"}, d.Captions)
+            End Using
+            Using d As New Dialogs()
+                f.btnCfgDiscard.PerformClick()
+                Assert.Empty(d.Captions)
+            End Using
+            Assert.Equal({"7", ""}, {value(8).Value, value(6).Value})
+            Assert.Equal(Order(f).OrderBy(Function(o) o), Order(f))
+        Finally
+            _fx.Close(f)
+        End Try
+        f = _fx.StartWindow()
+        Try
+            Assert.Equal("7", value(8).Value)
+        Finally
+            _fx.Close(f)
+        End Try
+    End Sub
 End Class

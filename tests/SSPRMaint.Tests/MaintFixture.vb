@@ -16,6 +16,8 @@ Public Class MaintFixture
     ''' compared with them exactly.</summary>
     Public ReadOnly Instance As String = "test-" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Public ReadOnly Catalog As String = "SSPR" & Instance.Replace("-", "")
+    ''' <summary>The default instance's catalog in the started program (a test may give it this fixture's).</summary>
+    Public DefaultCatalog As String = "JalremexSSPR"
     ''' <summary>The instance's own server (the SQL Server stand-in), not the default instance's.</summary>
     Public ReadOnly DbServer As String = "localhost\SQLEXPRESS"
     Private ReadOnly _dbFile As String = $"\\localhost\{Gbl.DBShareName}\{Catalog}.mdf"
@@ -52,9 +54,9 @@ Public Class MaintFixture
         GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .SetValue(Global.SSPRMaint.My.MyProject.Application, New ReadOnlyCollection(Of String)(args))
         ' What New changes once per process: the instance list, the default catalog names, the
-        ' attach flag; and the splash's connection signal, which is never reset.
+        ' instance name, the attach flag; and the splash's connection signal, which is never reset.
         Gbl.AIs.Clear()
-        Gbl.dbInitCat = "JalremexSSPR" : Gbl.DBFileName = Gbl.dfltDBFileName
+        Gbl.dbInitCat = DefaultCatalog : Gbl.DBFileName = Gbl.dfltDBFileName : ConfigIDs.InstanceName = Nothing
         f1Maint._attachDB = False
         DBSplashScreen.mreDBConnected.Reset()
         Dim f As New f1Maint()
@@ -62,6 +64,22 @@ Public Class MaintFixture
         Application.DoEvents()
         Return f
     End Function
+
+    ''' <summary>
+    ''' Types text into a grid cell as a user does after a double-click (the cell's text selected)
+    ''' and presses Enter, which the message loop hands to PreProcessControlMessage (DoEvents, which
+    ''' the tests pump, does not).
+    ''' </summary>
+    Public Shared Sub TypeIntoCell(c As DataGridViewCell, text As String)
+        Dim g As DataGridView = c.DataGridView
+        g.Focus()
+        g.CurrentCell = c
+        g.BeginEdit(True)
+        g.EditingControl.Text = text
+        Dim enter As Message = Message.Create(g.EditingControl.Handle, &H100, CType(Keys.Enter, IntPtr), IntPtr.Zero)
+        g.EditingControl.PreProcessControlMessage(enter)
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>A start with the window on the fixture's catalog, the licence dialogs cancelled.</summary>
     Public Function StartWindow() As f1Maint

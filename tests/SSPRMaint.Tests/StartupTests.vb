@@ -76,3 +76,62 @@ Public Class StartupTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The start with the default instance alone in the registry, on this fixture's catalog: the
+''' additional instances (the fixture's, and any a killed test run left) are set aside meanwhile.
+''' </summary>
+Public Class DefaultInstanceTests
+    Implements IClassFixture(Of MaintFixture), IDisposable
+
+    Private ReadOnly _fx As MaintFixture
+    Private ReadOnly _aside As New Dictionary(Of String, Dictionary(Of String, Object))
+
+    Public Sub New(fx As MaintFixture)
+        _fx = fx
+        _fx.DefaultCatalog = _fx.Catalog
+        Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Gbl.RegKeyAddlInst, True)
+            For Each n In k.GetSubKeyNames()
+                Using ai = k.OpenSubKey(n)
+                    _aside(n) = ai.GetValueNames().ToDictionary(Function(v) v, Function(v) ai.GetValue(v))
+                End Using
+                k.DeleteSubKeyTree(n)
+            Next
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each ai In _aside
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Gbl.RegKeyAddlInst & "\" & ai.Key)
+                For Each v In ai.Value : k.SetValue(v.Key, v.Value) : Next
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' -AI "Default Instance" takes the instance once: the headless start stores the central
+    ''' server, the window shows it, and a second start meanwhile finds the instance in use.
+    ''' </summary>
+    <Fact>
+    Public Sub AiDefaultInstanceStarts()
+        Dim f As f1Maint
+        Using d As New Dialogs()
+            f = _fx.Start("-AI", "Default Instance", "-CSaddr", "127.0.0.1", "-ShowUI", "False")
+            Assert.Empty(d.Captions)
+        End Using
+        Assert.True(f.IsDisposed)
+        Assert.Equal(ExitCode.UINormal, _fx.Close(f))
+        Using New Dialogs(Function(x) DialogResult.Cancel)
+            f = _fx.Start("-AI", "Default Instance")
+        End Using
+        Try
+            Assert.Contains("CentralServer: 127.0.0.1 ", f.tsslDbServer.Text)
+            Using d As New Dialogs()
+                Assert.True(_fx.Start("-AI", "Default Instance").IsDisposed)
+                Assert.Equal({"Instance already in use", "Program startup aborted"}, d.Captions)
+            End Using
+        Finally
+            _fx.Close(f)
+        End Try
+    End Sub
+End Class

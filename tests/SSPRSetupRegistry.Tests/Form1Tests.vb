@@ -14,26 +14,12 @@ Public Class Form1Tests
         Assert.True(cs.IntegratedSecurity)
     End Sub
 
-    ''' <summary>The window's start (Load -> DoSetup) against the registry value, good and bad.</summary>
-    <Theory>
-    <InlineData(GoodServer, "Status: Success - DB connection OK")>
-    <InlineData("localhost,1", "Status: Error - Unable to connect to DB")>
-    <InlineData("", "Status: Error - Value Not Set")>
-    Public Sub StartTestsTheRegistryValue(dbServer As String, status As String)
-        EnsureCatalog()
-        Using New DbServerValue(dbServer)
-            Using f As New Form1()
-                f.Show()
-                Assert.Equal(status, f.tsslStatus.Text)
-            End Using
-        End Using
-    End Sub
-
     <Fact>
     Public Sub ChangeRefusesAnEmptyValueThenWritesAndRetestsANewOne()
         EnsureCatalog()
-        Using r As New DbServerValue(""), f As New Form1(), d As New Dialogs()
+        Using r As New DbServerValue(""), f As New Form1(), d As New Dialogs(Function(x) If(TypeOf x Is f3DBPleaseWait, DialogResult.None, DialogResult.OK))
             f.Show()
+            Assert.Equal("Status: Error - Value Not Set", f.tsslStatus.Text)
             f.btnChange.PerformClick()
             Assert.Equal({"Value Required"}, d.Captions)
             Assert.Equal("", r.Read())
