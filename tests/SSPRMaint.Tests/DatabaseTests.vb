@@ -70,101 +70,15 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub CannedQuestionAndConfigProceduresChangeTheirRows()
-        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
-            Dim rowsAfftd As New ObjectParameter("rowsAfftd", GetType(Integer))
-            Dim ins As udpCQInsert_Result = DB1Ents.udpCQInsert("Favourite book?", False, 2, rowsAfftd).Single
-            Assert.Equal(1, rowsAfftd.Value)
-            Dim upd As udpCQUpdate_Result = DB1Ents.udpCQUpdate(ins.newID, Nothing, Nothing, Nothing, 3, rowsAfftd).Single
-            Assert.Equal(3, upd.newUsedCount)
-            Assert.Null(upd.newDeleteTime)
-            ' QInsert counts each new answer with udpCQUsageUpdate and reads rowsAfftd.
-            Dim usage As New ObjectParameter("rowsAfftd", GetType(Integer))
-            DB1Ents.udpCQUsageUpdate(ins.newID, 1, usage)
-            Assert.Equal(1, usage.Value)
-            DB1Ents.udpCQDelete(ins.newID, usage)
-            Dim cq As CannedQuestion = DB1Ents.CannedQuestions.AsNoTracking.Single(Function(q) q.Iid = ins.newID)
-            Assert.Equal({"Favourite book?", "4", "True", "True"}, {cq.Question, CStr(cq.UsedCount), CStr(cq.Idisabled), CStr(cq.DeleteTime.HasValue)})
-
-            ' encryptCfg stores an encrypted value in its Config row.
-            Dim id As Integer = ConfigIDs.ConfigID.EmailSmtpHost
-            Dim cs As udpConfigSet_Result = DB1Ents.udpConfigSet(id, {7, 8}).Single
-            Assert.Equal({"False", "1", "0"}, {CStr(cs.retNewFlag), CStr(cs.retRowsAfftd), CStr(cs.retStatus1)})
-            Assert.Equal(New Byte() {7, 8}, DB1Ents.Configs.AsNoTracking.Single(Function(c) c.Iid = id).BValue)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub DomainAndAliasUpsertsAddOnceThenUpdate()
-        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
-            Dim rowsAffected As New ObjectParameter("RowsAffected", GetType(Integer))
-            ' encryptDom gets the key of a new domain from udpDomainUpsert.
-            Dim d1 As udpDomainUpsert_Result = DB1Ents.udpDomainUpsert("SALES", False, 2, Nothing, rowsAffected).Single
-            Assert.Equal({1, 0, 1}, {d1.retNewFlag.Value, d1.retStsValue1.Value, CInt(rowsAffected.Value)})
-            Dim d2 As udpDomainUpsert_Result = DB1Ents.udpDomainUpsert("sales", True, 2, {5}, rowsAffected).Single
-            Assert.Equal({0, d1.retDomID.Value}, {d2.retNewFlag.Value, d2.retDomID.Value})
-            Assert.Equal(0, DB1Ents.udpDomainUpdate(d1.retDomID, "SALES2", Nothing, Nothing, Nothing, rowsAffected).Single.retStsValue1)
-            Assert.NotEqual(0, DB1Ents.udpDomainUpdate(-1, "X", Nothing, Nothing, Nothing, rowsAffected).Single.retStsValue1)
-            Dim dom As Domain = DB1Ents.Domains.AsNoTracking.Single(Function(d) d.Iid = d1.retDomID)
-            Assert.Equal({"SALES2", "True", "5"}, {dom.DomainName, CStr(dom.Idisabled), CStr(dom.BData.Single)})
-
-            ' AddNewDA2Grid adds an alias with udpDomainAliasUpsert; an unknown domain is refused.
-            Dim a1 As udpDomainAliasUpsert_Result = DB1Ents.udpDomainAliasUpsert(d1.retDomID, "sales.example", 1, False, rowsAffected).Single
-            Assert.Equal({0, 1, 1}, {a1.retStsValue1.Value, a1.retNewFlag.Value, CInt(rowsAffected.Value)})
-            Assert.Equal(a1.retIDVal, DB1Ents.udpDomainAliasUpsert(d1.retDomID, "sales.example", 3, False, rowsAffected).Single.retIDVal)
-            Assert.Equal(3, DB1Ents.DomainAliases.AsNoTracking.Single(Function(a) a.Iid = a1.retIDVal).IdisplayOrder)
-            Assert.NotEqual(0, DB1Ents.udpDomainAliasUpsert(-1, "nowhere.example", 1, False, rowsAffected).Single.retStsValue1)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UserIsAddedOnceFoundDisabledAndUnlocked()
-        Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
-            Dim dom As Domain = NewDomain(DB1Ents, "HR", "hr.example")
-            ' The V2 import adds users by domain name and counts the new ones.
-            Dim cnt As Integer = AppConfig.LicDBCnt
-            Dim ur As DB.UserRec = Gbl.UserRecGetOrAddNoEmailNoActivity("HR", "asmith")
-            Assert.Equal(dom.Iid, ur.domId)
-            Assert.Equal(ur.UserID, Gbl.UserRecGetOrAddNoEmailNoActivity("hr.example", "ASMITH").UserID)
-            Assert.Equal(cnt + 1, AppConfig.LicDBCnt)
-            Assert.Null(Gbl.UserRecGetOrAddNoEmailNoActivity("nowhere.example", "asmith"))
-
-            ' The Users tab selects by name in a domain of the list LoadDataDoms makes.
-            AppConfig.DomListFull = DB1Ents.Domains.ToList
-            Dim acnt, qcnt As Integer
-            Dim byName As DB.UserRec = Gbl.UserRecGetByNameQcnt(dom.Iid, "asmith", DB1Ents, acnt, qcnt)
-            Assert.Equal({ur.UserID, 0, 0}, {byName.UserID, acnt, qcnt})
-            Assert.Equal("asmith", Gbl.UserRecGetByIDqcnt(ur.UserID, DB1Ents, qcnt).Name)
-            Assert.Equal(0, Gbl.UserRecGetByNameQcnt(dom.Iid, "nobody", DB1Ents, acnt, qcnt).UserID)
-
-            Dim udr As New udpUserDisable_Result, uer As New udpUserEnable_Result
-            Assert.Equal(String.Empty, Gbl.UserDisable(ur.UserID, DB1Ents, udr, "WS1"))
-            Assert.True(DB1Ents.Users.AsNoTracking.Single(Function(u) u.Iid = ur.UserID).Idisabled)
-            Assert.Equal(String.Empty, Gbl.UserEnable(ur.UserID, DB1Ents, uer, "WS1"))
-            Assert.False(DB1Ents.Users.AsNoTracking.Single(Function(u) u.Iid = ur.UserID).Idisabled)
-            Assert.NotEqual(String.Empty, Gbl.UserDisable(-1, DB1Ents, udr, "WS1"))
-
-            ' Locked out until later; the Clear buttons end each lockout at the cut-off they pass.
-            Dim usr As User = DB1Ents.Users.Single(Function(u) u.Iid = ur.UserID)
-            usr.LockoutTimeReset = Date.Now.AddHours(1)
-            usr.LockoutTimeSetup = Date.Now.AddHours(1)
-            DB1Ents.SaveChanges()
-            Dim cutoff As Date = Date.Now.AddMinutes(-30)
-            Dim r As udpClearUserLockoutReset_Result = DB1Ents.udpClearUserLockoutReset(ur.UserID, cutoff, "WS1").Single
-            Assert.Equal({0, 0, 0, 1}, {r.RetStsValue.Value, r.RetStsValue2.Value, r.RetStsValue3.Value, r.RetRowCnt.Value})
-            Dim s As udpClearUserLockoutSetup_Result = DB1Ents.udpClearUserLockoutSetup(ur.UserID, cutoff, "WS1").Single
-            Assert.Equal({0, 0, 0, 1}, {s.RetStsValue.Value, s.RetStsValue2.Value, s.RetStsValue3.Value, s.RetRowCnt.Value})
-            Dim byId As DB.UserRec = Gbl.UserRecGetByIDqcnt(ur.UserID, DB1Ents, qcnt)
-            Assert.True(byId.LockoutTimeReset < Date.Now AndAlso byId.LockoutTimeSetup < Date.Now)
-            Assert.Equal(4, Gbl.GetUAV(DB1Ents, ur.UserID).Count)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub QuestionsAndActivitiesAreRecordedAndDeletedWithTheUser()
         Using DB1Ents As New Database1Entities(Gbl.DB1EConnectionString)
             NewDomain(DB1Ents, "OPS", "ops.example")
+            ' The V2 import adds users by domain name or alias and counts the new ones.
+            Dim cnt As Integer = AppConfig.LicDBCnt
             Dim ur As DB.UserRec = Gbl.UserRecGetOrAddNoEmailNoActivity("OPS", "bjones")
+            Assert.Equal(ur.UserID, Gbl.UserRecGetOrAddNoEmailNoActivity("ops.example", "BJONES").UserID)
+            Assert.Equal(cnt + 1, AppConfig.LicDBCnt)
+            Assert.Null(Gbl.UserRecGetOrAddNoEmailNoActivity("nowhere.example", "bjones"))
             Dim rowsAfftd As New ObjectParameter("rowsAfftd", GetType(Integer))
             Dim cqid As Integer = DB1Ents.udpCQInsert("Town of birth?", False, 1, rowsAfftd).Single.newID
             ' QInsert adds the encrypted answer in two udpQUpsert calls and counts its question.

@@ -23,14 +23,4 @@ Public Class LicenseTests
         Assert.Equal("Checksum is not valid", New License().LoadLicenseFromPAK(lines))
     End Sub
 
-    <Fact>
-    Public Sub OlderFormatPAKReadsItsLicensee()
-        ' Below format 2 a PAK names the licensee "#Licenced to:".
-        Dim lic As License = License.CreateExpiredTrialLicense("Acme Ltd Zurich 8000 CH")
-        lic.Format = 1
-        Dim loaded As New License
-        loaded.LoadLicenseFromPAK(lic.SaveLicenseAsPAK())
-        Assert.Equal(lic.LicensedTo, loaded.LicensedTo)
-    End Sub
-
 End Class

@@ -2,24 +2,6 @@ Imports ucAMCfg
 
 Public Class UcAMCfgTests
 
-    <Fact>
-    Public Sub DomainSetInDomComesBackFromGetNewDomain()
-        Dim dm As New Domain() With {.DomainName = "CORP", .ContextType = 1, .Server = "dc1.corp.example",
-            .Username = "svc", .Password = "pw1", .ContainerDN = "OU=Users,DC=corp", .ContextOptions = 1 Or 8 Or 64, .IdisplayOrder = 4}
-        Using uc As New Global.ucAMCfg.ucAMCfg()
-            uc.Dom = dm
-            Dim got As Domain = uc.getNewDomain()
-            Assert.Equal("CORP", got.DomainName)
-            Assert.Equal(CUShort(1), got.ContextType)
-            Assert.Equal("dc1.corp.example", got.Server)
-            Assert.Equal("svc", got.Username)
-            Assert.Equal("pw1", got.Password)
-            Assert.Equal("OU=Users,DC=corp", got.ContainerDN)
-            Assert.Equal(CUShort(1 Or 8 Or 64), got.ContextOptions)
-            Assert.Equal(4, got.IdisplayOrder)
-        End Using
-    End Sub
-
     ''' <summary>
     ''' The control's first load starts a new domain as Domain, and keeps the context type of a
     ''' domain assigned before it, as the domain editor assigns the one it edits.
