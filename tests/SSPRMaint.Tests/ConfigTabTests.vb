@@ -14,7 +14,7 @@ Public Class ConfigTabTests
         Return CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d))
     End Function
 
-    Private Shared Function Cell(f As f1Maint, id As Integer, col As String) As DataGridViewCell
+    Friend Shared Function Cell(f As f1Maint, id As Integer, col As String) As DataGridViewCell
         Return f.dgvConfig.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, Config).Iid = id).Cells(col)
     End Function
 
@@ -188,11 +188,10 @@ Public Class NewCatalogConfigTests
     <Fact>
     Public Sub TypedIntegerIsSaved()
         Dim f As f1Maint = _fx.StartWindow()
-        Dim cell = Function(id As Integer, col As String) f.dgvConfig.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Config).Iid = id).Cells(col)
-        Dim value = Function(id As Integer) cell(id, "Value")
+        Dim value = Function(id As Integer) ConfigTabTests.Cell(f, id, "Value")
         Try
             MaintFixture.TypeIntoCell(value(8), "7")
-            MaintFixture.TypeIntoCell(cell(1, "DataGridViewTextBoxColumn9"), "4")
+            MaintFixture.TypeIntoCell(ConfigTabTests.Cell(f, 1, "DataGridViewTextBoxColumn9"), "4")
             f.btnCfgSave.PerformClick()
             Assert.Equal(Order(f).OrderBy(Function(o) o), Order(f))
             Using d As New Dialogs()
