@@ -131,13 +131,18 @@ Public Class DBSplashScreen
     End Property
 
     Private Sub f3DBPleaseWait_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        lblDBConnTimeout.Text = String.Format(lblDBConnTimeout.Text, 30.ToString)
+        Dim timeout As Integer = 30
+        Try
+            timeout = New SqlConnectionStringBuilder(sqlConnStr).ConnectTimeout
+        Catch ex As Exception
+        End Try
+        lblDBConnTimeout.Text = String.Format(lblDBConnTimeout.Text, timeout.ToString)
     End Sub
 
     Private Sub f3DBPleaseWait_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' This connection is never opened; it is disposed as soon as the handler returns.
-        Using conn As New SqlConnection(sqlConnStr)
-            Dim connStr As String = conn.ConnectionString
+        Using conn As New SqlConnection()
+            Dim connStr As String = sqlConnStr
             startTime = Date.Now
             Refresh()
             Dim sError As String = String.Empty
@@ -156,7 +161,7 @@ Public Class DBSplashScreen
                 sError = "Exception checking database connection: " & ex.ToString
             End Try
             If String.IsNullOrEmpty(sError) = False Then
-                Gbl.EL1.WriteEntry("For connection string=" & sqlConnStr & vbNewLine & sError, EventLogEntryType.Error)
+                Gbl.EL1.WriteEntry("For connection string=" & MaskedConnStr(sqlConnStr) & vbNewLine & sError, EventLogEntryType.Error)
                 Me.DialogResult = Windows.Forms.DialogResult.No
                 ' Returns without closing; the waiter is released and CloseSplashScreen closes the
                 ' form.
@@ -182,11 +187,21 @@ Public Class DBSplashScreen
                     bwRes.exception &= "InnerException=" & ex.InnerException.ToString()
                 End If
                 'also dump the connection string setting
-                bwRes.exception &= vbNewLine & "Connection string=" & conn.ConnectionString
+                bwRes.exception &= vbNewLine & "Connection string=" & MaskedConnStr(conn.ConnectionString)
             End Try
         End Using
         e.Result = bwRes
     End Sub
+
+    Friend Shared Function MaskedConnStr(cs As String) As String
+        Try
+            Dim csb As New SqlConnectionStringBuilder(cs)
+            If Not String.IsNullOrEmpty(csb.Password) Then csb.Password = "*****"
+            Return csb.ConnectionString
+        Catch ex As Exception
+            Return "(connection string could not be parsed)"
+        End Try
+    End Function
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If e.Error IsNot Nothing Then

@@ -27,9 +27,8 @@ Public Class f3DBPleaseWait
     End Property
 
     Private Sub f3DBPleaseWait_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' The designer text holds a {0} placeholder that is filled with 30 here. The figure is
-        ' only displayed; it is not applied to the connection.
-        lblDBConnTimeout.Text = String.Format(lblDBConnTimeout.Text, 30.ToString)
+        ' The designer text holds a {0} placeholder that is filled with the connection's timeout.
+        lblDBConnTimeout.Text = String.Format(lblDBConnTimeout.Text, sqlConn.ConnectionTimeout.ToString)
     End Sub
 
     Private Sub f3DBPleaseWait_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -49,7 +48,7 @@ Public Class f3DBPleaseWait
             sError = "Exception checking database connection: " & ex.ToString
         End Try
         If String.IsNullOrEmpty(sError) = False Then
-            Gbl.EL1.WriteEntry("For connection string=" & sqlConn.ConnectionString & vbNewLine & sError, EventLogEntryType.Error)
+            Gbl.EL1.WriteEntry("For connection string=" & DBSplashScreen.MaskedConnStr(sqlConn.ConnectionString) & vbNewLine & sError, EventLogEntryType.Error)
             Me.DialogResult = Windows.Forms.DialogResult.No
             Me.Close()
         Else
@@ -70,7 +69,7 @@ Public Class f3DBPleaseWait
                 bwRes.exception &= "InnerException=" & ex.InnerException.ToString()
             End If
             'also dump the connection string setting
-            bwRes.exception &= vbNewLine & "Connection string=" & sqlConn.ConnectionString
+            bwRes.exception &= vbNewLine & "Connection string=" & DBSplashScreen.MaskedConnStr(sqlConn.ConnectionString)
         End Try
         e.Result = bwRes
     End Sub

@@ -32,7 +32,7 @@ Public Class f3DBPleaseWait
     Private Sub f3DBPleaseWait_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Fills the {0} in the designer text; after this the placeholder is gone, so formatting
         ' again would change nothing.
-        lblDBConnTimeout.Text = String.Format(lblDBConnTimeout.Text, 30.ToString)
+        lblDBConnTimeout.Text = String.Format(lblDBConnTimeout.Text, sqlConn.ConnectionTimeout.ToString)
     End Sub
 
     Private Sub f3DBPleaseWait_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
