@@ -447,7 +447,7 @@ Public Class Gbl
                 If udpq.RetRowsAffected <> 1 OrElse udpq.RetStsValue1 <> 0 OrElse udpq.RetNewFlag = 0 OrElse udpq.RetQID = 0 Then
                     mLog4.Log4.Error(String.Format("Error1 RowsAffected {0} inserting CQID {1} for UID {2} Sts1 {3} New {4} QID {5}",
                         udpq.RetRowsAffected, cqid, ur.UserID, udpq.RetStsValue1, udpq.RetNewFlag.ToString, QID))
-                    Exit Try
+                    Return retval
                 End If
             Catch ex As Exception
                 retval = String.Format("Error1 adding question for ID {1}{0}{2}", vbCrLf, ur.UserID, ex.ToString)
@@ -491,7 +491,7 @@ Public Class Gbl
                     If udpq2.RetRowsAffected <> 1 OrElse udpq2.RetStsValue1 <> 0 OrElse udpq2.RetNewFlag = -1 OrElse udpq2.RetQID = 0 Then
                         mLog4.Log4.Error(String.Format("Error2 RowsAffected {0} updating CQID {1} for UID {2} Sts1 {3} New {4} QID {5}",
                             udpq2.RetRowsAffected, cqid, ur.UserID, udpq2.RetStsValue1, udpq2.RetNewFlag.ToString, QID))
-                        Exit Try
+                        Return retval
                     End If
                 Catch ex As Exception
                     retval = String.Format("Error2 adding QID {1} for UID {2}{0}{3}", vbCrLf, QID, ur.UserID, ex.ToString)

@@ -936,6 +936,7 @@ Public Class Gbl
 
                     mLog4.Log4.Error(String.Format("Error1 RowsAffected {0} inserting CQID {1} for UID {2} Sts1 {3} New {4} QID {5}", _
                         rslt0.retRowsAffected, cqid, ur.UserID, rslt0.retStsValue1, rslt0.retNewFlag.ToString, newQID))
+                    Return rerror
                 End If
             Catch ex As Exception
                 rerror = String.Format("Error1 adding question for ID {1}{0}{2}", vbCrLf, ur.UserID, ex.ToString)
@@ -988,6 +989,7 @@ Public Class Gbl
 
                             mLog4.Log4.Error(String.Format("Error2 RowsAffected {0} updating CQID {1} for UID {2} Sts1 {3} New {4} QID {5}", _
                                 rslt0b.retRowsAffected, cqid, ur.UserID, rslt0b.retStsValue1, rslt0b.retNewFlag.ToString, newQID))
+                            Return rerror
                         End If
                     Catch ex As Exception
                         rerror = String.Format("Error2 adding QID {1} for UID {2}{0}{3}", vbCrLf, newQID, ur.UserID, ex.ToString)
