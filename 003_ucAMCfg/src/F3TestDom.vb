@@ -31,8 +31,8 @@ Public Class F3TestDom
 
         ' Initialization
         Username = _uc.tbTestUserName.Text.Trim()
-        ' Both fields are trimmed, so spaces at either end of a password are not sent.
-        CktPwd = _uc.tbTestPassword.Text.Trim()
+        ' Only the user name is trimmed; the password is sent exactly as typed.
+        CktPwd = _uc.tbTestPassword.Text
         CktUId = String.Empty
 
         EmailAdr = String.Empty
