@@ -109,6 +109,7 @@ Public Class ucAMCfg
         ' Paints the label now, before the modal test dialog opens.
         lblConnecting.Refresh()
         tdom.ShowDialog()
+        tdom.Dispose()
         lblConnecting.Visible = False
     End Sub
     ''' <summary>
@@ -152,7 +153,14 @@ Public Class ucAMCfg
         server = getStr(tbServer)
         portTmp = getStr(tbPort)
         ' A blank or non-numeric port leaves port at 0.
-        If IsNumeric(portTmp) Then port = CInt(portTmp)
+        If IsNumeric(portTmp) Then
+            Dim portVal As Double = Math.Round(CDbl(portTmp))
+            If portVal < 0 OrElse portVal > 65535 Then
+                MessageBox.Show("Please specify a port number from 0 to 65535.", "Invalid Port", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return dm
+            End If
+            port = CInt(portVal)
+        End If
         username = getStr(tbUsername)
         passwd = getStr(tbPassword)
         ' A password without a username is accepted; only a username without a password is
@@ -189,7 +197,6 @@ Public Class ucAMCfg
         dm.ContextType = CUShort(ddContextType.SelectedIndex)
         dm.IdisplayOrder = _dispOrder
         dm.Password = passwd
-        ' A port outside 0 to 65535 makes CUShort throw.
         dm.Port = CUShort(port)
         dm.Server = server
         dm.Username = username

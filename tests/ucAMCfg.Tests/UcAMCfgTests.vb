@@ -19,4 +19,17 @@ Public Class UcAMCfgTests
         End Using
     End Sub
 
+    ''' <summary>A port above 65535 is refused with a message, as the other wrong settings are.</summary>
+    <Fact>
+    Public Sub PortOutOfRangeIsRefused()
+        Using f As New Form(), uc As New Global.ucAMCfg.ucAMCfg(), d As New Dialogs()
+            uc.Dom = New Domain() With {.DomainName = "HOST", .ContextType = 2, .Server = "dc1"}
+            f.Controls.Add(uc)
+            f.Show()
+            uc.Controls.Find("tbPort", True)(0).Text = "70000"
+            Assert.Null(uc.getNewDomain())
+            Assert.Equal({"Invalid Port"}, d.Captions)
+        End Using
+    End Sub
+
 End Class
