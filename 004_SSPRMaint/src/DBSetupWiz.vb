@@ -249,6 +249,8 @@ Public Class DBSetupWiz
       If Me.RegStatus <> Gbl.DBState.Good Then
          Me._ShrVal = String.Empty
          Me.ShrStatus = Gbl.DBState.Undetermined
+         tbShareNameCur.Text = Me._ShrVal
+         Return
       Else
          ' For server DBSERVER this gives \\DBSERVER\<share name>\. The same fixed share name is
          ' used in DBFileExists, btnShareUpdate_Click and the designer, so all of them must match.
