@@ -29,21 +29,22 @@ Public Class Email
                 ' adding is completed and nothing is left, which ends the loop.
                 Dim MM As MimeMessage = MMs.Take()
                 mLog4.Log4.Info(String.Format("SendQueuedMail has {5} emails queued.{0}Sending email To:{1} Cc:{2} Bcc:{3}{0}Subj:{4}", vbCrLf, MM.To.ToString, MM.Cc.ToString, MM.Bcc.ToString, MM.Subject, QCount))
-                Dim Client As SmtpClient = New SmtpClient
-                AddHandler Client.MessageSent, AddressOf MsgSent
+                Using Client As SmtpClient = New SmtpClient
+                    AddHandler Client.MessageSent, AddressOf MsgSent
 
-                Await Client.ConnectAsync(AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, AppConfig.EmailSmtpSendOptions, threadtoken)
-                ' The client authenticates only when a user name is set, so an empty name means an
-                ' unauthenticated send.
-                If Not String.IsNullOrWhiteSpace(AppConfig.EmailSmtpUserName) Then Await Client.AuthenticateAsync(AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword, threadtoken)
+                    Await Client.ConnectAsync(AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, AppConfig.EmailSmtpSendOptions, threadtoken)
+                    ' The client authenticates only when a user name is set, so an empty name means an
+                    ' unauthenticated send.
+                    If Not String.IsNullOrWhiteSpace(AppConfig.EmailSmtpUserName) Then Await Client.AuthenticateAsync(AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword, threadtoken)
 
-                ' Disable BINARYMIME and CHUNKING support in case the server supports it
-                Client.Capabilities = Client.Capabilities And Not (SmtpCapabilities.BinaryMime Or SmtpCapabilities.Chunking)
+                    ' Disable BINARYMIME and CHUNKING support in case the server supports it
+                    Client.Capabilities = Client.Capabilities And Not (SmtpCapabilities.BinaryMime Or SmtpCapabilities.Chunking)
 
-                Await Client.SendAsync(MM, threadtoken)
+                    Await Client.SendAsync(MM, threadtoken)
 
-                Await Client.DisconnectAsync(True, threadtoken)
-            Catch ex As InvalidOperationException
+                    Await Client.DisconnectAsync(True, threadtoken)
+                End Using
+            Catch ex As InvalidOperationException When MMs.IsCompleted
                 If EMShuttingDown Then
                     mLog4.Log4.Info("SendQueueMail finished shutting down")
                 Else
