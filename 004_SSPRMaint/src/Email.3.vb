@@ -29,15 +29,16 @@ Partial Public Class Email
                 mLog4.Log4.Info(String.Format("SendQueuedMail has {5} emails queued.{0}Sending email To:{1} Cc:{2} Bcc:{3}{0}Subj:{4}", vbCrLf, MMmessage.To.ToString, MMmessage.Cc.ToString, MMmessage.Bcc.ToString, MMmessage.Subject, num))
 
                 'Now using MailKit
-                Dim cl As New MailKit.Net.Smtp.SmtpClient
-                ' more verbose feedback
-                AddHandler cl.MessageSent, AddressOf MsgSent
+                Using cl As New MailKit.Net.Smtp.SmtpClient
+                    ' more verbose feedback
+                    AddHandler cl.MessageSent, AddressOf MsgSent
 
-                Await cl.ConnectAsync(AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, MailKit.Security.SecureSocketOptions.Auto, cts)
-                Await cl.AuthenticateAsync(AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword, cts)
-                Await cl.SendAsync(MMmessage, cts)
-                Await cl.DisconnectAsync(True, cts)
-            Catch ioe As InvalidOperationException
+                    Await cl.ConnectAsync(AppConfig.EmailSmtpHost, AppConfig.EmailSmtpPort, MailKit.Security.SecureSocketOptions.Auto, cts)
+                    Await cl.AuthenticateAsync(AppConfig.EmailSmtpUserName, AppConfig.EmailSmtpPassword, cts)
+                    Await cl.SendAsync(MMmessage, cts)
+                    Await cl.DisconnectAsync(True, cts)
+                End Using
+            Catch ioe As InvalidOperationException When MMs.IsCompleted
                 'BlockingCollection completed adding
                 If Email.EMShuttingDown = True Then
                     mLog4.Log4.Info("SendQueueMail finished shutting down")
