@@ -65,7 +65,12 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         ' Val reads only the leading number and gives 0 for empty text, e.g. "12a" becomes
         ' "12".
-        Me.Text = Format(Val(Me.Text), "#######################0")
+        Dim parsed As Long
+        If Long.TryParse(Me.Text, parsed) Then
+            Me.Text = Format(parsed, "#######################0")
+        Else
+            Me.Text = Format(CLng(Val(Me.Text)), "#######################0")
+        End If
         Exit Sub
 
 ErrorHandler:
