@@ -110,7 +110,7 @@ Partial Public Class VersionManager
     Private Shared Sub ExecuteMigration(commandText As String, connection As IDbConnection)
         ' GO is a client batch separator, not T-SQL, so each batch must be sent as a separate
         ' command.
-        Dim GoSplitter = New Regex("^GO", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
+        Dim GoSplitter = New Regex("^[ \t]*GO[ \t]*\r?$", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
         Dim commandTextParts = GoSplitter.Split(commandText)
         Dim transaction = connection.BeginTransaction
         Using command = connection.CreateCommand
