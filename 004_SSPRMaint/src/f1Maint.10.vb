@@ -295,6 +295,7 @@ Partial Public Class f1Maint
             If String.IsNullOrEmpty(sts) = False Then
                 Log4.Error(sts)
                 MessageBox.Show(sts)
+                Exit Sub
             End If
 
             MessageBox.Show(String.Format("UID={2} deleted from SSPR DB including SQs={0} and activity records={1}",
@@ -518,6 +519,7 @@ Partial Public Class f1Maint
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Stop)
         End Try
+        f.Dispose()
 
 
     End Sub
