@@ -25,6 +25,7 @@ Partial Public Class f1Maint
             ' The exit code is set before Close so the caller can read why the program stopped.
             _exitCode = ExitCode.BadConfigLoad
             Close()
+            Exit Sub
         End If
 
         Dim memberName As String = TraceHelper.GetMemberName("f1Maint_Load")
@@ -277,6 +278,7 @@ Partial Public Class f1Maint
 
             _exitCode = ExitCode.BadConfigLoad
             Close()
+            Exit Sub
         End Try
 
 #Region "At end of Load"
@@ -502,7 +504,7 @@ Partial Public Class f1Maint
                     EventLog1.WriteEntry("Unrecognized command option - " & msgX)
 
                     _exitCode = ExitCode.BadCmdArg
-                    Close()
+                    GoTo CloseMeOut
             End Select
 NextOpt:
         Next

@@ -28,8 +28,17 @@ Public Class StartupTests
             db.SaveChanges()
         End Using
 
-        ' -AI alone would show the window; a seeded setting keeps -ShowUI False.
+        ' An unrecognized option rejects the run: the option given with it is not saved (a saved
+        ' one would refuse the -CSport below).
         Dim f As f1Maint
+        Using d As New Dialogs()
+            f = _fx.Start("-AI", _fx.Instance, "-CSport", "7399", "-Bogus", "x")
+            Assert.True(f.IsDisposed)
+            Assert.Equal({"Unrecognized command option"}, d.Captions)
+        End Using
+        Assert.Equal(ExitCode.BadCmdArg, _fx.Close(f))
+
+        ' -AI alone would show the window; a seeded setting keeps -ShowUI False.
         Using d As New Dialogs()
             f = _fx.Start("-AI", _fx.Instance, "-ApplyDefaults", "True", "-CSport", "7300", "-CSaddr", "central01", "-ShowUI", "False")
             Assert.Empty(d.Captions)
