@@ -89,7 +89,7 @@ Partial Public Class f1Maint
             End If
         End If
 
-        ' These two paths are saved without asking, whatever the answers to the prompts above.
+        ' These two paths are saved without asking once the close goes ahead.
         If CustomTabSFDirty Then
             'Save the new path to the WebPages folder
             AppConfig.SaveDBSettings(AppConfig.DBSettingIdx.ASPNETAppPath, AppConfig.DBSettingIdx.ASPNETAppPathUserOld, DB1Ents)
@@ -254,6 +254,9 @@ Partial Public Class f1Maint
 
         With tlp
             'If TableLayoutPanel1 was prevoiusly loaded, get rid of all the controls in it first...
+            Do While .Controls.Count > 0
+                .Controls(0).Dispose()
+            Loop
             .Controls.Clear()
             .RowCount = 0
 
