@@ -393,9 +393,9 @@ Partial Public Class f1Maint
          End If
          tbWinDisabled.Text = (Not disabled).ToString
          If disabled Then
-            tbWinDisabled.BackColor = valClr
-         Else
             tbWinDisabled.BackColor = invalClr
+         Else
+            tbWinDisabled.BackColor = valClr
          End If
 
          If String.IsNullOrWhiteSpace(defParentPath) Then

@@ -90,6 +90,8 @@ Public Class UsersTabTests
                     ' A user of the disabled domain is found in its directory too.
                     SelectUser(f, "OLD", "erin")
                     Assert.Equal({"True", "True", "erin@ad.example"}, {f.tbWinExists.Text, f.tbWinDisabled.Text, f.tbWinEmail.Text})
+                    ' An enabled account is coloured valid, as its existence is.
+                    Assert.Equal(f.tbWinExists.BackColor, f.tbWinDisabled.BackColor)
                     SelectUser(f, "CORP", "dora")
                     Assert.Equal({"Username required", "Unable to retrieve user record"}, d.Captions)
                     Assert.Equal({ur.UserID.ToString, "True", "False", "dora@ad.example", mailTo, "2"},
