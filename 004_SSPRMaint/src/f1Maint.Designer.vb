@@ -2556,7 +2556,7 @@ Partial Class f1Maint
         Me.EventLog1.SynchronizingObject = Me
         'cmsCQ
         Me.cmsCQ.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiCQDel})
-        Me.cmsCQ.Name = "cmsDomain"
+        Me.cmsCQ.Name = "cmsCQ"
         Me.cmsCQ.Size = New System.Drawing.Size(118, 26)
         'tsmiCQDel
         Me.tsmiCQDel.Name = "tsmiCQDel"
