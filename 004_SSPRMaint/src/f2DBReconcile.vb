@@ -360,20 +360,22 @@ Public Class f2DBReconcile
                                 Log4.Error(retStr)
                                 Invoke(updtTxtBoxDlgt, retStr)
                                 .ecnt += 1
-                            End If
-                            .udelCnt += 1
-                            ui.Disposition = "User deleted from SSPR DB"
+                                ui.Disposition = "Error occurred - disposition uncertain"
+                            Else
+                                .udelCnt += 1
+                                ui.Disposition = "User deleted from SSPR DB"
 
-                            ' f3REM must be set before the run starts. Its flags and texts choose
-                            ' which notices are sent. The address comes from the record read
-                            ' before the delete.
-                            If f3REM.EMRem Then
-                                Dim t As String = Email.EmailStringsConcat(ur.EmailMain, ur.EmailAddl)
-                                Dim u As String = ur.Domain & "\" & ur.Name
-                                Dim retMsg = EMNotify(t, f3REM.EMRemSubj, f3REM.EMRemBody, u)
-                                If Not String.IsNullOrWhiteSpace(retMsg) Then
-                                    Log4.Error(retMsg)
-                                    Invoke(updtTxtBoxDlgt, retMsg)
+                                ' f3REM must be set before the run starts. Its flags and texts choose
+                                ' which notices are sent. The address comes from the record read
+                                ' before the delete.
+                                If f3REM.EMRem Then
+                                    Dim t As String = Email.EmailStringsConcat(ur.EmailMain, ur.EmailAddl)
+                                    Dim u As String = ur.Domain & "\" & ur.Name
+                                    Dim retMsg = EMNotify(t, f3REM.EMRemSubj, f3REM.EMRemBody, u)
+                                    If Not String.IsNullOrWhiteSpace(retMsg) Then
+                                        Log4.Error(retMsg)
+                                        Invoke(updtTxtBoxDlgt, retMsg)
+                                    End If
                                 End If
                             End If
                         Else
@@ -524,8 +526,11 @@ Public Class f2DBReconcile
             End If
         Catch ex As Exception
             ' A lookup failure is logged and shown, and the run continues. The user is then
-            ' classified from whatever fields were already set.
-            Dim s As String = "AddADInfo Exception: " & ex.ToString()
+            ' treated as existing, enabled and not newer, so no group action is applied.
+            ui.WinExists = True
+            ui.WinDisabled = False
+            ui.WinCreated = Date.MinValue
+            Dim s As String = "AddADInfo Exception for user=" & ui.UserName & ": " & ex.ToString()
             Log4.Fatal(s)
             Invoke(updtTxtBoxDlgt, s)
 
