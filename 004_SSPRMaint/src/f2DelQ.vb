@@ -61,6 +61,7 @@ Public Class f2DelQ
                 ' written as {{ }}, or Format throws and the catch below reports it.
                 _EMBodySetupNeeded = String.Format(_EMBodySetupNeeded, _cqText)
             Catch ex As Exception
+                _EMBodySetupNeeded = String.Empty
                 MessageBox.Show($"Exception reading {ofd.FileName}{vbCrLf}{ex.ToString}")
             Finally
                 ' Disposing the reader also closes the stream; the second Dispose has no effect.
@@ -122,6 +123,7 @@ Public Class f2DelQ
                 End If
                 _EMBodyQDel = String.Format(_EMBodyQDel, _cqText)
             Catch ex As Exception
+                _EMBodyQDel = String.Empty
                 MessageBox.Show($"Exception reading {ofd.FileName}{vbCrLf}{ex.ToString}")
             Finally
                 If sr IsNot Nothing Then sr.Dispose()
