@@ -51,8 +51,6 @@ Public Class f2DomEdit
             nd = New Domain(cf)
         End If
         If nd IsNot Nothing Then
-            ' NewDomain is set before the name check, so it also holds an edit that was rejected.
-            _nd = nd
             ' The ID is copied from the edited record before the name check, so the check skips
             ' this record; without it, saving the domain unchanged would match its own entry.
             nd.Iid = _dm.Iid
@@ -65,6 +63,7 @@ Public Class f2DomEdit
             If fd IsNot Nothing Then
                 MessageBox.Show(String.Format("The domain name specified is already present with ID {1}.{0}Please use a different domain name or quit and edit ID {1} instead.", vbCrLf, fd.Iid), "Domain Name Already Exists", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
+                _nd = nd
                 Me.Close()
             End If
         End If

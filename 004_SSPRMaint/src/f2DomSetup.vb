@@ -50,7 +50,6 @@ Public Class f2DomSetup
 
     If newDom IsNot Nothing Then
       Dim tdomn = newDom.DomainName
-      _nd = newDom
       ' The edited entry's Iid is carried over so the uniqueness check below skips that entry
       ' itself.
       newDom.Iid = _dm.Iid
@@ -64,6 +63,7 @@ Public Class f2DomSetup
         Return
 
       End If
+      _nd = newDom
       Me.Close()
     End If
   End Sub

@@ -124,6 +124,22 @@ Public Class DomainTests
             End Using
             Assert.Equal(2, shown)
 
+            ' Renamed in the editor to a name in use, it is refused; Quit then leaves it as it was.
+            Dim saved As Boolean
+            Using d As New Dialogs(Function(x)
+                                       If TypeOf x IsNot f2DomEdit Then Return DialogResult.OK
+                                       If saved Then Return DialogResult.Cancel
+                                       saved = True
+                                       Dim ed = DirectCast(x, f2DomEdit)
+                                       ed.UcAMCfg1.tbDomName.Text = "OLD"
+                                       ed.BeginInvoke(New MethodInvoker(AddressOf ed.btnSave.PerformClick))
+                                       Return DialogResult.None
+                                   End Function)
+                f.tsmiDomEdit.PerformClick()
+                Assert.Contains("Domain Name Already Exists", d.Captions)
+            End Using
+            Assert.Equal("APPDIR", back.DomainName)
+
             For Each pwd In {"Pw-1alice", "Pw-1wrong"}
                 Dim t As New TestAnswers("alice@dc1.corp", pwd)
                 Using New Dialogs(AddressOf t.Answer)
