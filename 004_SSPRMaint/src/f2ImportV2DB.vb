@@ -245,7 +245,7 @@ Public Class f2ImportV2DB
         End Using
 
         Try
-            myStream = New StreamReader(fn, System.Text.Encoding.ASCII)
+            If Not bgwImport.IsBusy Then myStream = New StreamReader(fn, System.Text.Encoding.ASCII)
             If myStream IsNot Nothing Then
                 With bgwImport
                     If Not .IsBusy Then
@@ -302,6 +302,8 @@ Public Class f2ImportV2DB
                     ' Need to set result even on cancel to publish amount of users/answers imported before cancel
                     ' NOTE: readline should give the correct count
                     bgwr.cancelled = True
+                    bgwr.ucnt = ucnt
+                    bgwr.qcnt = qcnt
                     Return
                 End If
                 Dim s As String = argSTR.ReadLine()
@@ -415,7 +417,7 @@ Public Class f2ImportV2DB
                             ' Do email alert here if creating a new answer
                             If Not insResult.SameAns Then
                                 SendUserQAddEmailAlert(usr, insResult.Replaced, insResult.QID)
-                                rcnt += 1 ' Add to replaced
+                                If insResult.Replaced Then rcnt += 1 ' Add to replaced
                             End If
                         Else
                             res = $"{insResult.ResultString} at line {linecnt}"

@@ -87,7 +87,7 @@ Public Class ToolsTests
                          Where u.DomainID = 1 Group By u.UserName Into Count() Select $"{UserName} {Count}"
                 Assert.Equal({"hank 2", "ivy 1"}, qs.OrderBy(Function(s) s))
             End Using
-            Dim done = "Import Complete: users=2 questions=3 same=0 replaced=3 errors=2 blank=0"
+            Dim done = "Import Complete: users=2 questions=3 same=0 replaced=0 errors=2 blank=0"
             Dim log = File.ReadAllText(Directory.GetFiles(dir, "SEMPwdResetSvr_Log_*.txt").Single())
             Assert.Contains("At line 3: Domain |NOWHERE| does not exist", log)
             Assert.Contains("Unexpected Domain\User syntax ignored in line 4", log)
