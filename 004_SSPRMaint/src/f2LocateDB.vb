@@ -207,7 +207,6 @@ checkwritereg:
             ' registry write already succeeded.
             If scs.dr = DialogResult.Abort Then
                 DialogResult = DialogResult.Abort
-                Me.Close()
                 Return
             End If
 
@@ -249,9 +248,9 @@ DBAbort:
         End If
 
         Dim bKB As Boolean = Gbl.WriteReg(nv)
-        tbRegCur.Text = nv
 
         If bKB = True Then
+            tbRegCur.Text = nv
             Dim scs As Gbl.wcsapret = Gbl.WriteCS2AppConfig(nv)
             If scs.dr = DialogResult.Abort Then
                 DialogResult = DialogResult.Abort
