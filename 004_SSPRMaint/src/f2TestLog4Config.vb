@@ -7,6 +7,7 @@ Public Class f2TestLog4Config
         Fatal
     End Enum
     Private Log4Level As Level = Level.Error
+    Private BoldFont As Font
     Public Property L4Settings As New BindingListView(Of L4Setting)
 
     Private Sub rb_CheckedChanged(sender As Object, e As EventArgs)
@@ -132,11 +133,12 @@ Public Class f2TestLog4Config
                 Dim cVal As String = e.Value
                 bLftNode = LftNodes.Contains(cVal)
                 If bLftNode Then
-                    cel.Style.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    If BoldFont Is Nothing Then BoldFont = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    cel.Style.Font = BoldFont
                 Else
                     ' Resets the style so a bold font from an earlier value in this cell does not
                     ' stay.
-                    cel.Style = dgv.DefaultCellStyle
+                    cel.Style.Font = Nothing
                 End If
                 ' If the cell value contains an item in rgbNodes, set the background to blue (ConfigGood in settings)
                 bLftNode = rgbNodes.Contains(cVal)
@@ -148,5 +150,12 @@ Public Class f2TestLog4Config
                     e.CellStyle.BackColor = dgv.DefaultCellStyle.BackColor
                 End If
         End Select
+    End Sub
+
+    Private Sub f2TestLog4Config_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        If BoldFont IsNot Nothing Then
+            BoldFont.Dispose()
+            BoldFont = Nothing
+        End If
     End Sub
 End Class
