@@ -77,10 +77,10 @@ Public Module mLog4
 
                 '<threshold value="ALL" />
                 sVal = ConfigIDs.CfgCvtStr(id2, cfgs)
-                ' Level names are looked up in the repository's level map. A blank setting falls
-                ' back to Info for the file and to Warn for SMTP and the event log.
+                ' Level names are looked up in the repository's level map. A blank or unknown setting
+                ' falls back to Info for the file and to Warn for SMTP and the event log.
                 If String.IsNullOrWhiteSpace(sVal) Then sVal = "Info"
-                rfa.Threshold = h.LevelMap(sVal)
+                rfa.Threshold = If(h.LevelMap(sVal), h.LevelMap("Info"))
 
                 ' Property changes take effect only after ActivateOptions, which is why it comes
                 ' last in each branch.
@@ -151,7 +151,7 @@ Public Module mLog4
 
                 sVal = ConfigIDs.CfgCvtStr(id3, cfgs)
                 If String.IsNullOrWhiteSpace(sVal) Then sVal = "Warn"
-                sma.Threshold = h.LevelMap(sVal)
+                sma.Threshold = If(h.LevelMap(sVal), h.LevelMap("Warn"))
 
                 sma.ActivateOptions()
 
@@ -170,7 +170,7 @@ Public Module mLog4
 
                 sVal = ConfigIDs.CfgCvtStr(id1, cfgs)
                 If String.IsNullOrWhiteSpace(sVal) Then sVal = "Warn"
-                elv.Threshold = h.LevelMap(sVal)
+                elv.Threshold = If(h.LevelMap(sVal), h.LevelMap("Warn"))
 
                 elv.ActivateOptions()
             End If
