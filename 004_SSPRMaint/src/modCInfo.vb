@@ -146,14 +146,14 @@ Public Class Disp
         Set(value As String)
             value = value.Trim
             If value <> _RegVal Then
-                tbRegVal.Text = value
-                _RegVal = value
-                ' The value must be exactly SERVER\INSTANCE. A value with no backslash, or with
-                ' more than one, throws after _RegVal and tbRegVal already hold the new value.
+                ' The value must be empty or exactly SERVER\INSTANCE. A value with no backslash, or
+                ' with more than one, throws before _RegVal and tbRegVal change.
                 Dim pieces As String() = value.Split("\"c)
-                If pieces.Length <> 2 Then
+                If value <> String.Empty AndAlso pieces.Length <> 2 Then
                     Throw New ApplicationException("Invalid registry value specified (" & value & ")")
                 End If
+                tbRegVal.Text = value
+                _RegVal = value
                 Dim svr As String = pieces(0)
                 ' "." means the local machine. It is swapped for the real name so UNC paths and
                 ' status messages name an actual computer.
@@ -161,7 +161,12 @@ Public Class Disp
                     svr = My.Computer.Name
                 End If
                 _dbServerName = svr
-                _dbInstanceName = pieces(1)
+                _dbInstanceName = If(pieces.Length = 2, pieces(1), String.Empty)
+                ' A new value reruns every check and reports every status for the new server.
+                _RegStatus = Gbl.DBState.Initial
+                _ShrStatus = Gbl.DBState.Initial
+                _FilStatus = Gbl.DBState.Initial
+                _ConStatus = Gbl.DBState.Initial
                 SetupStatusReg()
             End If
         End Set
