@@ -58,6 +58,7 @@ Public Class Form1
       Else
         EL1.WriteEntry("dbServer=Null or Empty", EventLogEntryType.Information)
       End If
+      registryKey.Close()
     Else
       EL1.WriteEntry("In DoSetup rkSSPR=Nothing", EventLogEntryType.Information)
     End If
@@ -147,8 +148,9 @@ Public Class Form1
       Try
 
         Dim root As RegistryKey = My.Computer.Registry.LocalMachine
-        Dim rk = root.CreateSubKey(RegKey)
-        rk.SetValue(RegVal, newRegistryValue)
+        Using rk = root.CreateSubKey(RegKey)
+          rk.SetValue(RegVal, newRegistryValue)
+        End Using
 
       Catch exAccess As UnauthorizedAccessException
         MessageBox.Show(String.Format("Exception writing registry entry:{0}{1}{2}", vbCrLf, "You do not have sufficient privileges to write to the registry. ", "Please start the program using 'Run as Administrator'"), "Exception Writing Registry", MessageBoxButtons.OK, MessageBoxIcon.Error)

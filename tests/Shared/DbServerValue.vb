@@ -9,20 +9,27 @@ Friend Class DbServerValue
     Implements IDisposable
 
     Private Const Name As String = "dbServer"
+    ' Opened for each use: under Mono, closing one handle of a key (as SSPRSetupRegistry does)
+    ' ends every other open handle of that key.
+    Private Const Key As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Jalremex AG\SSPR"
 
-    Private ReadOnly _key As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Jalremex AG\SSPR")
-    Private ReadOnly _old As Object = _key.GetValue(Name)
+    Private ReadOnly _old As Object = Registry.GetValue(Key, Name, Nothing)
 
     Public Sub New(value As String)
-        _key.SetValue(Name, value)
+        Registry.SetValue(Key, Name, value)
     End Sub
 
     Public Function Read() As String
-        Return CStr(_key.GetValue(Name))
+        Return CStr(Registry.GetValue(Key, Name, Nothing))
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If _old Is Nothing Then _key.DeleteValue(Name, False) Else _key.SetValue(Name, _old)
-        _key.Dispose()
+        If _old IsNot Nothing Then
+            Registry.SetValue(Key, Name, _old)
+        Else
+            Using k = Registry.LocalMachine.OpenSubKey("SOFTWARE\Jalremex AG\SSPR", True)
+                k.DeleteValue(Name, False)
+            End Using
+        End If
     End Sub
 End Class
