@@ -58,8 +58,10 @@ Public Class AcntMgmt
             asc.ReportProgress($"SetPwd exception={retstr}", mLog4.L4Level.Error)
         Finally
             If up IsNot Nothing Then
+                Dim upCtx As PrincipalContext = up.Context
                 up.Dispose()
                 up = Nothing
+                If upCtx IsNot Nothing Then upCtx.Dispose()
             End If
         End Try
         asc.ReportProgress($"SetPwd retstr={retstr}", mLog4.L4Level.Info)
@@ -87,8 +89,10 @@ Public Class AcntMgmt
             retstr = ex.ToString
         Finally
             If up IsNot Nothing Then
+                Dim upCtx As PrincipalContext = up.Context
                 up.Dispose()
                 up = Nothing
+                If upCtx IsNot Nothing Then upCtx.Dispose()
             End If
         End Try
         Return retstr
@@ -139,7 +143,7 @@ Public Class AcntMgmt
             asc.ReportProgress($"Exception getting {[ctype].ToString} PrincipalContext for domain={dm.DomainName} options={co.ToString}{vbCrLf}{ex.ToString}", mLog4.L4Level.Fatal)
         Finally
             asc.ReportProgress("At Finally for Gbl GetUP", mLog4.L4Level.Debug)
-            If pc IsNot Nothing Then
+            If pc IsNot Nothing AndAlso up Is Nothing Then
                 pc.Dispose()
                 pc = Nothing
             End If

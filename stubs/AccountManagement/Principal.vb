@@ -12,7 +12,7 @@ End Enum
 Public MustInherit Class Principal
     Implements IDisposable
 
-    Friend ReadOnly Context As PrincipalContext
+    Public ReadOnly Context As PrincipalContext
     ' The user's line as it was read; Nothing for a principal that is only a query filter.
     Friend ReadOnly Found As DirUser
 
