@@ -20,7 +20,9 @@ Public Class AsyncShutdownClient : Implements IDisposable
         ' Blocks until ConnectCallback signals, so Shutdown and Close run only after the connect
         ' has finished.
         mreAllDone.WaitOne()
-        Me.client.Shutdown(SocketShutdown.Both)
+        If Me.client.Connected Then
+            Me.client.Shutdown(SocketShutdown.Both)
+        End If
         Me.client.Close()
     End Sub
 
@@ -28,9 +30,14 @@ Public Class AsyncShutdownClient : Implements IDisposable
         Dim MemberName As String = TraceHelper.GetMemberName("ConnectCallback")
         Dim clientsocket As Socket = CType(ar.AsyncState, Socket)
         ' EndConnect must come before reading RemoteEndPoint, which needs a connected socket.
-        clientsocket.EndConnect(ar)
-        RalviNo.LogActivity(String.Format(My.Resources.CSAG001f, MemberName, clientsocket.RemoteEndPoint.ToString()), mLog4.L4Level.Info)
-        mreAllDone.Set()
+        Try
+            clientsocket.EndConnect(ar)
+            RalviNo.LogActivity(String.Format(My.Resources.CSAG001f, MemberName, clientsocket.RemoteEndPoint.ToString()), mLog4.L4Level.Info)
+        Catch ex As SocketException
+            ' The listener is not accepting, so there is no connection to log.
+        Finally
+            mreAllDone.Set()
+        End Try
     End Sub 'ConnectCallback
 
     ' IDisposable
