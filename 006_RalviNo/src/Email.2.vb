@@ -19,6 +19,7 @@ Partial Public Class Email
                 ' Counted before Take, so the logged total includes the message being sent.
                 Dim intMMsCount = MMs.Count
 
+                MM = Nothing
                 MM = MMs.Take() ' remove first item from queue either blocks or throws an exception
 
                 Log4.Info(String.Format("SendQueuedMail has {5} emails queued.{0}Sending email To:{1} Cc:{2} Bcc:{3}{0}Subj:{4}", vbNewLine, MM.To.ToString, MM.Cc.ToString,
@@ -52,7 +53,7 @@ Partial Public Class Email
 
                 End Using
 
-            Catch InvalidOperationExcept
+            Catch InvalidOperationExcept When MM Is Nothing
 
                 If EMShuttingDown Then
 
@@ -64,8 +65,8 @@ Partial Public Class Email
 
                 End If
 
-                ' Any InvalidOperationException ends the loop, including one raised by the SMTP
-                ' calls, whether or not shutdown was requested.
+                ' An InvalidOperationException from Take ends the loop, whether or not shutdown
+                ' was requested; one raised by the SMTP calls is handled below.
                 Exit While
 
             Catch Excpt
