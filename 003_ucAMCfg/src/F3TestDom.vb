@@ -110,7 +110,7 @@ Public Class F3TestDom
             End Select
 
             ' Validate credentials
-            ucAMCfg.TestFlags = ucAMCfg.TestFlags And CType(-3, ucAMCfg.DomTest)
+            ucAMCfg.TestFlags = ucAMCfg.TestFlags And Not ucAMCfg.DomTest.TestFail
 
             If (String.IsNullOrWhiteSpace(CktUId)) Then
                 AppendResult(typIdent.ToString + " user |" + Username + "| not found")

@@ -53,18 +53,18 @@ Public Class ucAMCfg
             tbPassword.Text = value.Password
             tbContainerDN.Text = value.ContainerDN
             ' Lookup-Accounts options
-            rbNegotiate.Checked = ((value.ContextOptions And 1) <> 0)
-            ckbSealing.Checked = ((value.ContextOptions And 16) <> 0)
-            ckbServerBind.Checked = ((value.ContextOptions And 32) <> 0)
-            ckbSigning.Checked = ((value.ContextOptions And 8) <> 0)
-            rbSimpleBind.Checked = ((value.ContextOptions And 2) <> 0)
-            ckbSSL.Checked = ((value.ContextOptions And 4) <> 0)
+            rbNegotiate.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.Negotiate) <> 0)
+            ckbSealing.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.Sealing) <> 0)
+            ckbServerBind.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.ServerBind) <> 0)
+            ckbSigning.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.Signing) <> 0)
+            rbSimpleBind.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.SimpleBind) <> 0)
+            ckbSSL.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.SSL) <> 0)
             ' Validate-Credentials options
-            rbVCNegotiate.Checked = ((value.ContextOptions And 64) <> 0)
-            rbVCSimpleBind.Checked = ((value.ContextOptions And 128) <> 0)
-            ckbVCSSL.Checked = ((value.ContextOptions And 256) <> 0)
+            rbVCNegotiate.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.VCNegotiate) <> 0)
+            rbVCSimpleBind.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.VCSimpleBind) <> 0)
+            ckbVCSSL.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.VCSSL) <> 0)
             ' None is selected only when no validate-credentials bit (64, 128, 256) is set.
-            rbVCNone.Checked = ((value.ContextOptions And (64 Or 128 Or 256)) = 0)
+            rbVCNone.Checked = ((value.ContextOptions And Gbl.ssprContextOptions.VCMask) = 0)
         End Set
     End Property
 

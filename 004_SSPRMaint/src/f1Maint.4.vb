@@ -595,9 +595,9 @@ NextOpt:
 
             ' Bit 1 marks a test that ran and passed, and bit 2 overrides it to a failure; for
             ' example, flags 3 give DomTestFail, and flags 0 leave the exit code unchanged.
-            If (CInt(ucAMCfg.ucAMCfg.TestFlags) And 1) <> 0 Then
+            If (ucAMCfg.ucAMCfg.TestFlags And ucAMCfg.ucAMCfg.DomTest.TestDone) <> 0 Then
                 _exitCode = ExitCode.DomTestPass
-                If (CInt(ucAMCfg.ucAMCfg.TestFlags) And 2) <> 0 Then
+                If (ucAMCfg.ucAMCfg.TestFlags And ucAMCfg.ucAMCfg.DomTest.TestFail) <> 0 Then
                     _exitCode = ExitCode.DomTestFail
                 End If
             End If

@@ -67,7 +67,7 @@ Public Class f2AddDomain
 
         If dm IsNot Nothing Then
             ' Only the low six bits survive, so 70 becomes 6.
-            dm.ContextOptions = dm.ContextOptions And 63  ' set on, mask off "readOnly" and rootDSE bits
+            dm.ContextOptions = dm.ContextOptions And Gbl.ssprContextOptions.COMask  ' set on, mask off "readOnly" and rootDSE bits
 
             ' Position is 0-based, so position 3 of 4 stores display order 4.
             dm.IdisplayOrder = BindingSource1.Position + 1  'position in display is 1-based

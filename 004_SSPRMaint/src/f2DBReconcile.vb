@@ -648,9 +648,9 @@ Public Class f2DBReconcile
         ' Single throws unless domId appears exactly once. This happens outside the Try, so that
         ' exception is not wrapped.
         Dim d As Domain = AppConfig.DomListActive.Single(Function(tv) tv.Iid = domId)
-        ' 63 keeps the six defined ContextOptions flags (1 through 32) and drops any other bits.
+        ' COMask keeps the six defined ContextOptions flags (1 through 32) and drops any other bits.
         ' For example, 67 becomes 3.
-        Dim co1 As ContextOptions = CType(d.ContextOptions And 63, ContextOptions)
+        Dim co1 As ContextOptions = CType(d.ContextOptions And Gbl.ssprContextOptions.COMask, ContextOptions)
 
         Log4.Debug("At GetUP dm=" & d.DomainName &
                    " co=" & co1.ToString)
