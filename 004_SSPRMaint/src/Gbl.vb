@@ -850,10 +850,10 @@ Public Class Gbl
                 For Each uqrec As UQ In ur.UQs
                     If Not uqrec.Bdata Is Nothing Then
                         Crypto.DecryptRecord(uqrec.QID, uqrec.Bdata, Crypto.k1, Crypto.k2, oldbdata2)
-                        uqrec.CQQID = BitConverter.ToInt32(oldbdata2, 0)
-                        Dim lenQspc As Integer = oldbdata2(4)
-                        Dim lenQsh As Integer = oldbdata2(5)
-                        Dim lenHspc As Integer = oldbdata2(6)
+                        uqrec.CQQID = BitConverter.ToInt32(oldbdata2, dlQ.CQID)
+                        Dim lenQspc As Integer = oldbdata2(dlQ.LenQ)
+                        Dim lenQsh As Integer = oldbdata2(dlQ.LenA)
+                        Dim lenHspc As Integer = oldbdata2(dlQ.LenH)
                         Dim ptr As Integer = dlQ.Q
                         uqrec.QText = System.Text.Encoding.Unicode.GetString(oldbdata2, ptr, lenQspc)
                         ptr = ptr + lenQspc

@@ -578,7 +578,7 @@ Partial Public Class f1Maint
         FieldLen = Password.Length
         DataLen = Server.Length
         CDNLen = ContainerDN.Length
-        iDataLen = OffsetPwd + FieldLen + DataLen + CDNLen + 8
+        iDataLen = OffsetPwd + FieldLen + DataLen + CDNLen + dlDom.Server
         Log4.Debug("Encode BData idatalen=" + iDataLen.ToString)
 
         ' ReDim takes the upper bound, so bData holds iDataLen + 1 bytes and the last one stays
@@ -589,7 +589,7 @@ Partial Public Class f1Maint
         'THE STATIC ID
         Log4.Debug("Encode BData ContextType=" + nd.ContextType.ToString)
         ' CByte throws if ContextType is outside 0 to 255.
-        bData(0) = CByte(nd.ContextType)
+        bData(dlDom.ContextType) = CByte(nd.ContextType)
         'THE GETCONTEXT OPTION
         Log4.Debug("Encode BData ContextOptions=" + nd.ContextOptions.ToString)
         mv = nd.ContextOptions
@@ -600,22 +600,22 @@ Partial Public Class f1Maint
         Log4.Debug(String.Format("Storing ContextOptions={0} as {1}", nd.ContextOptions.ToString, j.ToString))
 
         If j < 0 Then Throw New ArgumentException("Bad ContextOptions value=" + nd.ContextOptions.ToString)
-        bData(1) = CByte(j)
+        bData(dlDom.ContextOpt) = CByte(j)
 
         Log4.Debug("Encode BData LenServ")
         ' Each length is stored in one byte, so CByte throws OverflowException if any field
         ' encodes to more than 255 bytes, which is more than 127 UTF-16 characters.
-        bData(2) = CByte(DataLen)
-        bData(3) = CByte(CDNLen)
-        bData(4) = CByte(OffsetPwd)
+        bData(dlDom.LenServer) = CByte(DataLen)
+        bData(dlDom.LenCont) = CByte(CDNLen)
+        bData(dlDom.LenUN) = CByte(OffsetPwd)
         ' Only the first two bytes from BitConverter are copied for the port. On a little-endian
         ' machine those are its low 16 bits.
-        bData(5) = CByte(FieldLen)
+        bData(dlDom.LenPW) = CByte(FieldLen)
         'THE PORT NUMBER
-        Array.Copy(BitConverter.GetBytes(nd.Port), 0, bData, 6, 2)
+        Array.Copy(BitConverter.GetBytes(nd.Port), 0, bData, dlDom.Port, 2)
 
         'THE SERVER
-        DataPos = 8
+        DataPos = dlDom.Server
         Array.Copy(Server, 0, bData, DataPos, DataLen)
         DataPos = DataPos + DataLen
         'THE CONTAINER DN

@@ -85,16 +85,16 @@ Partial Public Class f1Maint
                         ' Domains pass their Iid as the record id, as config rows do.
                         Crypto.DecryptRecord(bld.Iid, bld.BData, Crypto.k1, Crypto.k2, keys)
                         Dim UIDlen, PWlen, DNlen, Svrlen, indx As Integer
-                        bld.ContextType = keys(0)
-                        bld.ContextOptions = CUShort(AppConfig.COcvt(keys(1)))
+                        bld.ContextType = keys(dlDom.ContextType)
+                        bld.ContextOptions = CUShort(AppConfig.COcvt(keys(dlDom.ContextOpt)))
                         ' Decrypted layout: byte 0 is ContextType, byte 1 is the options code,
                         ' bytes 2 to 5 are the byte lengths of Server, ContainerDN, Username and
                         ' Password, and bytes 6 and 7 are the port. The strings follow from offset
                         ' 8 as UTF-16, so each length is a byte count of at most 255 (127
                         ' characters).
-                        Svrlen = keys(2) : DNlen = keys(3) : UIDlen = keys(4) : PWlen = keys(5)
-                        bld.Port = BitConverter.ToUInt16(keys, 6)
-                        indx = 8 ' byteoffset into tmpdata
+                        Svrlen = keys(dlDom.LenServer) : DNlen = keys(dlDom.LenCont) : UIDlen = keys(dlDom.LenUN) : PWlen = keys(dlDom.LenPW)
+                        bld.Port = BitConverter.ToUInt16(keys, dlDom.Port)
+                        indx = dlDom.Server ' byteoffset into tmpdata
                         ' Each string starts where the previous one ended. For example, with
                         ' Svrlen=20 and DNlen=40, Server is bytes 8-27, ContainerDN is bytes 28-67
                         ' and Username starts at 68.
