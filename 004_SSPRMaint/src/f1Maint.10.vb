@@ -168,10 +168,7 @@ Partial Public Class f1Maint
     End Sub
 
     Private Sub tc1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tc1.SelectedIndexChanged
-        Dim tvr As TabControl = sender
-        ' Tab index 6 is hardcoded, so reordering the tabs changes which tab focuses the username
-        ' box.
-        If tvr.SelectedIndex = 6 Then tbUsername.Focus()
+        If tc1.SelectedIndex = tcPageNames.Activity Then tbUsername.Focus()
     End Sub
 
     Private Sub btnDelUserSQs_Click(sender As Object, e As EventArgs) Handles btnDelUserSQs.Click

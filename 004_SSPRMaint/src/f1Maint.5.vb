@@ -52,7 +52,7 @@ Partial Public Class f1Maint
         With tc1
             ' Only the tab in view is checked here. Leaving any other tab already ran the same
             ' checks in tc1_Deselecting.
-            If .SelectedIndex = 0 Then  'Application Configuration tab
+            If .SelectedIndex = tcPageNames.Config Then  'Application Configuration tab
                 If ReqdConfigValMissing() Then
                     'There are missing required values, askuser if they are OK with this
                     e.Cancel = WarnReMissingVals() 'Cancel if User responded that they wanted to Cancel
@@ -62,13 +62,13 @@ Partial Public Class f1Maint
                 ' AskSave returns True only for Cancel. Yes saves first, and No discards the
                 ' changes without saving.
                 If DirtyCfg() Then e.Cancel = AskSave()
-            ElseIf .SelectedIndex = 1 Then  'Domains tab
+            ElseIf .SelectedIndex = tcPageNames.Domains Then  'Domains tab
 
                 If DirtyDom() Then e.Cancel = AskSave()
-            ElseIf .SelectedIndex = 2 Then  'DomainAliases tab
+            ElseIf .SelectedIndex = tcPageNames.DomainAliases Then  'DomainAliases tab
 
                 If DirtyDA() Then e.Cancel = AskSave()
-            ElseIf .SelectedIndex = 3 Then  'Canned Questions tab
+            ElseIf .SelectedIndex = tcPageNames.CQs Then  'Canned Questions tab
 
                 'In case the CQs dgvs ever allows Desc to be User updatable, the appropriate handler will check value and report error to the user if the validation fails (issue MessageBoxes)
                 '  Since those messages are already issued (if there are errors), we don't need to report any such errors here.

@@ -111,7 +111,7 @@ Partial Public Class f1Maint
 
         Dim dgv As DataGridView = sender
         Dim c As DataGridViewCell = dgv.CurrentCell
-        If e.ColumnIndex = 4 Then
+        If e.ColumnIndex = DgvColIndexesCQ.Question Then
             Dim s As String
 
             s = CStr(e.FormattedValue)
@@ -143,7 +143,7 @@ Partial Public Class f1Maint
                 End If
             End If
 
-        ElseIf e.ColumnIndex = 2 Then
+        ElseIf e.ColumnIndex = DgvColIndexesCQ.DisplayOrder Then
             ' Non-numeric order values revert the cell instead of showing a message.
             If Not IsNumeric(e.FormattedValue) Then
                 dgv.CancelEdit()
@@ -224,7 +224,7 @@ Partial Public Class f1Maint
         End If
 
         If dgv Is dgvConfig Then
-            If e.ColumnIndex = 7 Then
+            If e.ColumnIndex = DgvColIndexesConfig.StrValue Then
                 Dim curr As String = c.FormattedValue
                 Dim strVal As String = e.FormattedValue
                 If curr <> strVal Then
@@ -242,7 +242,7 @@ Partial Public Class f1Maint
                             Return
                         End If
 
-                        If cfg.Iid = 88 Then
+                        If cfg.Iid = ConfigIDs.ConfigID.LkoutSetupAddlDelay Then
                             If i < 0 Then
                                 ' A negative value here only warns; the edit is still accepted.
                                 WarnNegLkoutSetupAddDelay()
@@ -260,13 +260,13 @@ Partial Public Class f1Maint
                     End If
 
                     Select Case cfg.Iid
-                        Case 8
+                        Case ConfigIDs.ConfigID.MaxQuestions
                             ' These checks compare against the values already held in the other
                             ' rows, not against edits still pending there. First throws if no row
                             ' has that Iid; a value not set yet (blank) counts as 0.
-                            Dim cfgMinQ As Config = (From cf In cfgs Where cf.Iid = 6).First
-                            Dim cfgMinA As Config = (From cf In cfgs Where cf.Iid = 7).First
-                            Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = 87).First
+                            Dim cfgMinQ As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MinQuestions).First
+                            Dim cfgMinA As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MinAnswers).First
+                            Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.TryAnotherQuestions).First
 
                             Dim minQ As Integer = CInt(Val(cfgMinQ.StrValue))
                             Dim tryA As Integer = CInt(Val(cfgTry.StrValue))
@@ -285,9 +285,9 @@ Partial Public Class f1Maint
                                 e.Cancel = True
                                 Return
                             End If
-                        Case 7
-                            Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = 8).First
-                            Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = 87).First
+                        Case ConfigIDs.ConfigID.MinAnswers
+                            Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MaxQuestions).First
+                            Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.TryAnotherQuestions).First
 
                             Dim maxQ As Integer = CInt(Val(cfgMaxQ.StrValue))
                             Dim tryA As Integer = CInt(Val(cfgTry.StrValue))
@@ -304,9 +304,9 @@ Partial Public Class f1Maint
                                 e.Cancel = True
                                 Return
                             End If
-                        Case 6
-                            Dim cfgMinA As Config = (From cf In cfgs Where cf.Iid = 7).First
-                            Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = 8).First
+                        Case ConfigIDs.ConfigID.MinQuestions
+                            Dim cfgMinA As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MinAnswers).First
+                            Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MaxQuestions).First
 
                             Dim minA As Integer = CInt(Val(cfgMinA.StrValue))
                             Dim maxQ As Integer = CInt(Val(cfgMaxQ.StrValue))
@@ -323,7 +323,7 @@ Partial Public Class f1Maint
                                 Return
                             End If
 
-                        Case 87
+                        Case ConfigIDs.ConfigID.TryAnotherQuestions
                             If i < 0 Then
                                 MessageBox.Show("TryAnotherQuestions must be >= 0" & vbCrLf & vbCrLf & "(To revert to the previous value, use the Escape key)", "Invalid Value")
                                 e.Cancel = True
@@ -428,20 +428,20 @@ Partial Public Class f1Maint
 
             If dgv Is dgvDoms Then
                 Dim bs As BindingSource = dgv.DataSource
-                If e.ColumnIndex = 7 Then
+                If e.ColumnIndex = DgvColIndexesDom.ContextOptions Then
                     Dim d As Domain = bs.List(e.RowIndex)
                     Dim options As Gbl.ssprContextOptions = d.ContextOptions
                     e.ToolTipText = options.ToString
                     Return
 
-                ElseIf e.ColumnIndex = 3 Then
+                ElseIf e.ColumnIndex = DgvColIndexesDom.ContextType Then
                     Dim d As Domain = bs.List(e.RowIndex)
                     Dim ct As ContextType = d.ContextType
                     e.ToolTipText = ct.ToString
                     Return
                 End If
             ElseIf dgv Is dgvConfig Then
-                If e.ColumnIndex = 7 Then
+                If e.ColumnIndex = DgvColIndexesConfig.StrValue Then
                     c = dgv.Item(e.ColumnIndex, e.RowIndex)
                     If c.Value Is Nothing Then
                     Else
@@ -450,8 +450,8 @@ Partial Public Class f1Maint
                         Dim cfg As Config = cfgs(e.RowIndex)
                         ' These rows are masked in the grid, so the tooltip must not show their
                         ' value either.
-                        If cfg.Iid = 14 OrElse _
-                         cfg.Iid = 25 Then
+                        If cfg.Iid = ConfigIDs.ConfigID.EmailSmtpPassword OrElse _
+                         cfg.Iid = ConfigIDs.ConfigID.L4SmtpPassword Then
                             e.ToolTipText = "Password value hidden"
                         Else
                             e.ToolTipText = c.Value.ToString
@@ -479,7 +479,7 @@ Partial Public Class f1Maint
     Private Sub dgvConfig_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) _
      Handles dgvConfig.CellFormatting
         Dim dgv As DataGridView = sender
-        If e.ColumnIndex = 7 Then   ' cellvalue
+        If e.ColumnIndex = DgvColIndexesConfig.StrValue Then   ' cellvalue
             Dim bs As BindingSource = dgv.DataSource
             Dim cfgs As IList(Of Config) = bs.List
             Dim cfg As Config = cfgs.Item(e.RowIndex)
@@ -490,8 +490,8 @@ Partial Public Class f1Maint
                     e.CellStyle.BackColor = My.Settings.ConfigGood
                 End If
             End If
-            If cfg.Iid = 14 OrElse _
-             cfg.Iid = 25 Then
+            If cfg.Iid = ConfigIDs.ConfigID.EmailSmtpPassword OrElse _
+             cfg.Iid = ConfigIDs.ConfigID.L4SmtpPassword Then
                 ' Blank values are not masked, so an unset value still looks empty.
                 If e.Value IsNot Nothing AndAlso _
                  Not String.IsNullOrWhiteSpace(CStr(e.Value)) Then
@@ -500,7 +500,7 @@ Partial Public Class f1Maint
                 End If
             End If
 
-        ElseIf e.ColumnIndex = 8 Then
+        ElseIf e.ColumnIndex = DgvColIndexesConfig.DefaultValue Then
             Dim bs As BindingSource = dgv.DataSource
             Dim cfgs As IList(Of Config) = bs.List
             Dim cfg As Config = cfgs.Item(e.RowIndex)
@@ -551,7 +551,7 @@ Partial Public Class f1Maint
     Private Sub tc1_Selecting(sender As Object, e As System.Windows.Forms.TabControlCancelEventArgs) Handles tc1.Selecting
         Select Case e.TabPageIndex
 
-            Case 5  ' License
+            Case tcPageNames.License  ' License
                 SetupLicCur()
                 ' The new-licence dialog opens only when LicFromAppConfig returns a non-blank
                 ' string; the display is refreshed after the dialog closes.
@@ -563,7 +563,7 @@ Partial Public Class f1Maint
                     updateStatusLine()
                 End If
 
-            Case 4  ' Custom
+            Case tcPageNames.Custom  ' Custom
                 Dim bl As BindingList(Of Config) = bsFSpec.DataSource
                 For Each cfd As CustomFileDisplay In TableLayoutPanel1.Controls
                     SetupCfdIFText(cfd, bl)

@@ -268,7 +268,7 @@ Partial Public Class f1Maint
         End If
     End Sub
     Private Sub tsmiResetAllDefaults_Click(sender As Object, e As EventArgs) Handles tsmiResetConfigDefaults.Click
-        tc1.SelectedIndex = 0
+        tc1.SelectedIndex = tcPageNames.Config
         If MessageBox.Show("You are about to reset all Configuration settings which have default values to those default values", "Reset all configuration values to their defaults?", MessageBoxButtons.OKCancel) <> DialogResult.OK Then
             Return
         End If
@@ -302,7 +302,7 @@ Partial Public Class f1Maint
     Private Sub dgvDoms_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvDoms.CellFormatting
         ' Column 9 is masked only for display and the bound value is unchanged. The match is by
         ' position, so reordering the grid columns would unmask a different column.
-        If e.ColumnIndex = 9 Then
+        If e.ColumnIndex = DgvColIndexesDom.Password Then
             e.Value = "******"
         End If
     End Sub
@@ -502,7 +502,7 @@ Partial Public Class f1Maint
         Return emls.ToString()
     End Function
     Private Sub SelectAllToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SelectAllToolStripMenuItem.Click
-        If tc1.SelectedIndex = 0 Then
+        If tc1.SelectedIndex = tcPageNames.Config Then
             dgvConfig.SelectAll()
         Else
             MessageBox.Show("Sorry - not yet implemented for this tab")
@@ -511,7 +511,7 @@ Partial Public Class f1Maint
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         ' Tab index 0 is the config grid and index 3 is the canned-question grid. Reordering the
         ' tabs changes which grid these menus act on.
-        If tc1.SelectedIndex = 0 Then
+        If tc1.SelectedIndex = tcPageNames.Config Then
             Dim dgv As DataGridView = dgvConfig
             If dgv.GetCellCount(DataGridViewElementStates.Selected) > 0 Then
                 Try
@@ -538,7 +538,7 @@ Partial Public Class f1Maint
             Else
                 MessageBox.Show("Please select the cells to copy")
             End If
-        ElseIf tc1.SelectedIndex = 3 Then
+        ElseIf tc1.SelectedIndex = tcPageNames.CQs Then
             Dim dgv As DataGridView = dgvCQs
             If dgv.GetCellCount(DataGridViewElementStates.Selected) > 0 Then
                 Try
@@ -561,7 +561,7 @@ Partial Public Class f1Maint
     Private Function CheckPasswordCell(cell As DataGridViewCell, dgv As DataGridView) As DialogResult
         ' Returns OK for any cell other than a filled value cell of either SMTP password row. For
         ' a password cell it returns the user's Yes or No, where Yes means abort the copy.
-        If cell.ColumnIndex = 7 AndAlso cell.Value IsNot Nothing Then
+        If cell.ColumnIndex = DgvColIndexesConfig.StrValue AndAlso cell.Value IsNot Nothing Then
             Dim bs As BindingSource = DirectCast(dgv.DataSource, BindingSource)
             Dim bl As IList(Of Config) = DirectCast(bs.List, IList(Of Config))
             Dim cfg As Config = bl(cell.RowIndex)
@@ -584,9 +584,9 @@ Partial Public Class f1Maint
     End Sub
 
     Private Sub PasteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PasteToolStripMenuItem.Click
-        If tc1.SelectedIndex = 0 Then
+        If tc1.SelectedIndex = tcPageNames.Config Then
             Paste(dgvConfig)
-        ElseIf tc1.SelectedIndex = 3 Then
+        ElseIf tc1.SelectedIndex = tcPageNames.CQs Then
             Paste(dgvCQs)
         Else
             MessageBox.Show("Global Paste has only been implemented for the Config and Canned-Questions tables." & vbCrLf & vbCrLf & "For textboxes, try using Paste from the textbox's right-click menu", "Global Paste not implemented here")
