@@ -681,7 +681,7 @@ Public Class DBSetupWiz
       Dim tc As TabControl = Me.TabControl1
       Dim idx As Integer = tc.SelectedIndex
 
-      If idx > 0 Then
+      If idx > TabIdx.Reg Then
          tc.SelectedIndex = idx - 1
       End If
    End Sub
@@ -691,7 +691,7 @@ Public Class DBSetupWiz
       Dim idx As Integer = tc.SelectedIndex
 
       ' Index 2 is the file tab, the last one, so Next closes the form there.
-      If idx < 2 Then
+      If idx < TabIdx.File Then
          tc.SelectedIndex = idx + 1
       Else
          Me.Close()

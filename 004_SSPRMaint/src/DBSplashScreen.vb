@@ -131,7 +131,7 @@ Public Class DBSplashScreen
     End Property
 
     Private Sub f3DBPleaseWait_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim timeout As Integer = 30
+        Dim timeout As Integer = Gbl.SQLConnectionTimeoutSeconds
         Try
             timeout = New SqlConnectionStringBuilder(sqlConnStr).ConnectTimeout
         Catch ex As Exception

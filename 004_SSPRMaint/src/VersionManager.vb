@@ -75,8 +75,8 @@ Partial Public Class VersionManager
         ' Duplicates are checked before anything runs, so a -3 result means no script was applied.
         Dim duplicatedVersion = GetDuplicatedVersion(migrations)
         If duplicatedVersion.HasValue Then
-            tb.AppendText(Chr(13) & Chr(10) & "Non-unique migration found: " & If(duplicatedVersion.HasValue, duplicatedVersion.Value, Nothing))
-            Return -3
+            tb.AppendText(vbCrLf & "Non-unique migration found: " & If(duplicatedVersion.HasValue, duplicatedVersion.Value, Nothing))
+            Return f2DBMig.MigResults.DuplicateMigrationFound
         End If
 
         ' Each script commits on its own. If one throws, the earlier ones stay applied, the stored
@@ -84,17 +84,17 @@ Partial Public Class VersionManager
         For Each migration In migrations
             ExecuteMigration(migration.GetContent, connection)
             UpdateVersion(migration.Version, command)
-            tb.AppendText(Chr(13) & Chr(10) & "Executed migration: " & migration.Name)
+            tb.AppendText(vbCrLf & "Executed migration: " & migration.Name)
         Next
 
         ' The result is 0 when nothing ran and otherwise the highest version applied. The initial
         ' -1 is never returned.
         If (Not migrations.Any) Then
-            tb.AppendText(Chr(13) & Chr(10) & "No updates needed for the current schema version " & currentVersion.ToString)
-            newVersion = 0
+            tb.AppendText(vbCrLf & "No updates needed for the current schema version " & currentVersion.ToString)
+            newVersion = f2DBMig.MigResults.NoMigrationNeeded
         Else
             newVersion = migrations.Last.Version
-            tb.AppendText(Chr(13) & Chr(10) & "New DB schema version is " & newVersion.ToString)
+            tb.AppendText(vbCrLf & "New DB schema version is " & newVersion.ToString)
         End If
 
         Return newVersion

@@ -42,7 +42,7 @@ Partial Public Class f1Maint
         ' so we wind up with a timeout before the DB connection in fact succeeds
         Dim quietFlag As Boolean = Not String.IsNullOrWhiteSpace(v2Import)
         ' With a V2 import pending, the check runs in quiet mode.
-        If Not CheckDBConnectionStatus(RegistryBasedSQLConnString, False, 3, Me, quietFlag) Then
+        If Not CheckDBConnectionStatus(RegistryBasedSQLConnString, False, SplashSeconds, Me, quietFlag) Then
             DBSplashScreen.CloseSplashScreen()
             DBSetupWiz.ShowSplashScreen(Me)
 

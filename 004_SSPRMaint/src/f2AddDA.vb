@@ -31,7 +31,7 @@ Public Class f2AddDA
         Me.Close()
     End Sub
     Private Sub IgnoreNonNumeric_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
-        Const AllowedInputChrs As String = "0123456789" + Chr(8)  '2012-10-18  Allowed numeric keys - bsp. Anything else is stripped out
+        Const AllowedInputChrs As String = "0123456789" + vbBack  '2012-10-18  Allowed numeric keys - bsp. Anything else is stripped out
         If AllowedInputChrs.IndexOf(e.KeyChar) = -1 Then e.Handled = True
     End Sub
     Private Sub f2AddDA_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown

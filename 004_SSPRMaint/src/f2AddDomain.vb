@@ -122,8 +122,8 @@ Public Class f2AddDomain
 
     Private Sub IgnoreNonNumeric_KeyPress(sender As Object, e As KeyPressEventArgs) Handles BindingNavigatorPositionItem.KeyPress
         ' Allows only numeric keystrokes.
-        Dim numberSet As String = "0123456789" + Chr(8)
-        ' Chr(8) is backspace, kept so typed digits can still be erased.
+        Dim numberSet As String = "0123456789" + vbBack
+        ' vbBack is backspace, kept so typed digits can still be erased.
         If numberSet.IndexOf(e.KeyChar) = -1 Then
             e.Handled = True
         End If
