@@ -76,9 +76,8 @@ Public Class ucAMCfg
     End Sub
 
     Private Sub rbVCSimpleBind_CheckedChanged(sender As Object, e As EventArgs) Handles rbVCSimpleBind.CheckedChanged
-        Dim rbvc As RadioButton = DirectCast(sender, RadioButton)
         ' The handler runs on both check and uncheck, so VC SSL is available only with SimpleBind.
-        ckbVCSSL.Enabled = rbvc.Checked
+        ckbVCSSL.Enabled = rbVCSimpleBind.Checked
     End Sub
 
     Private Sub rbNegotiate_CheckedChanged(sender As Object, e As EventArgs) Handles rbNegotiate.CheckedChanged

@@ -619,7 +619,6 @@ Public Class DBSetupWiz
    End Sub
 
    Private Sub TabControl1_Deselecting(sender As Object, e As TabControlCancelEventArgs) Handles TabControl1.Deselecting
-      Dim tc As TabControl = Me.TabControl1
 
       Select Case e.TabPageIndex
          ' The registry tab cannot be left until its status is Good.
@@ -636,7 +635,6 @@ Public Class DBSetupWiz
    End Sub
 
    Private Sub TabControl1_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles TabControl1.Selecting
-      Dim tc As TabControl = Me.TabControl1
 
       Select Case e.TabPageIndex
          Case CInt(TabIdx.Reg)
@@ -653,7 +651,6 @@ Public Class DBSetupWiz
    End Sub
 
    Private Sub TabControl1_Selected(sender As Object, e As TabControlEventArgs) Handles TabControl1.Selected
-      Dim tc As TabControl = Me.TabControl1
 
       Select Case e.TabPageIndex
          Case CInt(TabIdx.Reg)

@@ -83,8 +83,7 @@ Public Class DBSplashScreen
             End If
             'Using it's invoke to close itself avoids the cross threading operation exceptions.
             If frm.InvokeRequired Then
-                Dim c As New Action(AddressOf frm.CloseSplash)
-                frm.Invoke(c)
+                frm.Invoke(New Action(AddressOf frm.CloseSplash))
             Else
                 frm.Close()
             End If

@@ -1305,11 +1305,11 @@ Public Class Gbl
 
     Public Shared Function BytesEqual(b1 As Byte(), b2 As Byte()) As Boolean
         Dim u As Integer = b1.Length - 1
-        If Not CBool(b2.Length - 1 = u) Then
+        If b2.Length - 1 <> u Then
             Return False
         End If
         For i As Integer = 0 To u
-            If Not CBool(b1(i) = b2(i)) Then
+            If b1(i) <> b2(i) Then
                 Return False
             End If
         Next
@@ -1318,7 +1318,7 @@ Public Class Gbl
 
     Public Shared Function RemoveEndPunc(txt As String) As String
         Dim uu As Integer = txt.Length - 1
-        If CBool(uu >= 0) Then
+        If uu >= 0 Then
             If Char.IsPunctuation(txt, uu) Then
                 txt = txt.Substring(0, uu)
             End If

@@ -49,7 +49,7 @@ Partial Public Class VersionManager
         ' command outside the migration's transaction, so it runs only after that migration has
         ' committed.
         command.CommandText = String.Format("Update Settings set Value = '{0}' where Name='Version'", newVersion.ToString)
-        Dim rowCount As String = command.ExecuteScalar()
+        command.ExecuteScalar()
     End Sub
 
     Protected Friend Shared Function GetNewMigrations(currentVersion As Integer) As IReadOnlyList(Of Migration)

@@ -28,8 +28,6 @@ Partial Public Class f1Maint
             Exit Sub
         End If
 
-        Dim memberName As String = TraceHelper.GetMemberName("f1Maint_Load")
-
         Dim msgX As String
         Dim addlMsg As String = String.Empty
 

@@ -714,8 +714,7 @@ Partial Public Class f1Maint
             End If
         End If
 
-        Dim s As String = fp
-        Dim f As String = Path.Combine(s, fsd.SFName)
+        Dim f As String = Path.Combine(fp, fsd.SFName)
         cfd.tbSF.Text = f
 
         cfd.lblSF.Text = "File not found"
@@ -802,8 +801,7 @@ Partial Public Class f1Maint
                 MessageBox.Show(win32ex.ToString, s)
             End If
         Catch ex As Exception
-            Dim s As String = "Unexpected exception encountered"
-            MessageBox.Show(ex.ToString, s)
+            MessageBox.Show(ex.ToString, "Unexpected exception encountered")
         End Try
     End Sub
 

@@ -328,7 +328,6 @@ Partial Public Class f1Maint
         Dim uid As String = String.Empty
         Dim portStr, host, sendOpt, fromEma, sepChrs As String
         Dim portNum As Int32
-        Dim sso As SecureSocketOptions = AppConfig.EmailSmtpSendOptions
 
         ' The username and password are read directly rather than through GetEmailParam, so blank
         ' values are allowed here. Missing config rows make First throw.

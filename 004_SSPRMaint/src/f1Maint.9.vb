@@ -441,7 +441,7 @@ Partial Public Class f1Maint
          tbLOReset.BackColor = valClr
          ' A lockout time still in the future means the lockout is active and gets the invalid
          ' colour. btnClrLockoutReset_Click relies on that colour.
-         If CDate(ur.LockoutTimeReset) > #1/1/1900# Then
+         If ur.LockoutTimeReset > #1/1/1900# Then
             tbLOReset.Text = ur.LockoutTimeReset.ToString
             If ur.LockoutTimeReset > Date.Now Then
                tbLOReset.BackColor = invalClr
@@ -450,7 +450,7 @@ Partial Public Class f1Maint
             tbLOReset.Text = "None"
          End If
          tbLOSetup.BackColor = valClr
-         If CDate(ur.LockoutTimeSetup) > #1/1/1900# Then
+         If ur.LockoutTimeSetup > #1/1/1900# Then
             tbLOSetup.Text = ur.LockoutTimeSetup.ToString
             If ur.LockoutTimeSetup > Date.Now Then
                tbLOSetup.BackColor = invalClr
@@ -565,12 +565,12 @@ Partial Public Class f1Maint
             ' domain\name. The body uses {0} as CRLF, {1} as this machine's name and {2} as
             ' domain\name.
             If ck.Checked Then
-               mustEmail = CBool(ckbEMDisabled.Checked)
+               mustEmail = ckbEMDisabled.Checked
                tempStr = AppConfig.EmailStrings(3)
                emailBodyStr = AppConfig.EmailStrings(2)
 
             Else
-               mustEmail = CBool(ckbEMEnabled.Checked)
+               mustEmail = ckbEMEnabled.Checked
                tempStr = AppConfig.EmailStrings(7)
                emailBodyStr = AppConfig.EmailStrings(6)
 

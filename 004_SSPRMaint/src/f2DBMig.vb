@@ -185,7 +185,6 @@ Public Class f2DBMig
   End Sub
 
   Private Sub tc1_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles tc1.Selecting
-    Dim tc As TabControl = CType(sender, TabControl)
     ' Selecting fires before the tab changes. Anything but Yes cancels the switch, and No is the
     ' default button.
     If (e.TabPage Is tpMigrate) AndAlso (Not backupSuccessful) Then
@@ -201,7 +200,6 @@ Public Class f2DBMig
   End Sub
 
   Private Sub tc1_Selected(sender As Object, e As TabControlEventArgs) Handles tc1.Selected
-    Dim tc As TabControl = CType(sender, TabControl)
     ' Migrate is enabled only while Step 2 is showing. The designer starts it disabled.
     tsbMig.Enabled = (e.TabPage Is tpMigrate)
   End Sub

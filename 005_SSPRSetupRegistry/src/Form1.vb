@@ -137,9 +137,6 @@ Public Class Form1
       Exit Sub
     End If
 
-    ' Get the new CS string
-    Dim updatedSQLCS As String = UpdateSQLConnString(SQLConnectionStringInitial, newRegistryValue)
-
     ' curRegVal holds the last non-empty value read by DoSetup, so an unchanged name skips the
     ' write. The comparison is case-sensitive.
     If (Not String.Equals(curRegVal, newRegistryValue)) Then
@@ -147,8 +144,7 @@ Public Class Form1
       ' Write to registry only if different
       Try
 
-        Dim root As RegistryKey = My.Computer.Registry.LocalMachine
-        Using rk = root.CreateSubKey(RegKey)
+        Using rk = My.Computer.Registry.LocalMachine.CreateSubKey(RegKey)
           rk.SetValue(RegVal, newRegistryValue)
         End Using
 

@@ -33,11 +33,11 @@ Public Class AcntMgmt
                     'TO GET bdpwdcnt = up.BadPasswordAttempts to avoid exception msg adding logentry for missing cn
                     'OR WE CALL LuLoad which to same GETNEWUP;up.GETUPINFO to populate BDPWDCNT and uplastbadpwd SO LETS NOT.
                 Catch ex1 As Exception
-                    retstr = $"{String.Format(My.Resources.CSAF003f, ex1.ToString)}"
+                    retstr = String.Format(My.Resources.CSAF003f, ex1.ToString)
                     Dim ie1 = ex1.InnerException
                     If ie1 IsNot Nothing Then
                         Dim dsc As DirectoryServicesCOMException = TryCast(ie1, DirectoryServicesCOMException)
-                        retstr &= $"{String.Format(My.Resources.CSAC065f, vbCrLf, ie1.ToString)}"
+                        retstr &= String.Format(My.Resources.CSAC065f, vbCrLf, ie1.ToString)
                         ' ExtendedError is added only when the inner exception is a
                         ' DirectoryServicesCOMException; other inner exceptions add just their
                         ' text.
@@ -54,7 +54,7 @@ Public Class AcntMgmt
                 retstr = String.Format(My.Resources.CSAF001f, myName)
             End If
         Catch ex As Exception
-            retstr = $"{String.Format(My.Resources.CSAF004f, ex.ToString)}"
+            retstr = String.Format(My.Resources.CSAF004f, ex.ToString)
             asc.ReportProgress($"SetPwd exception={retstr}", mLog4.L4Level.Error)
         Finally
             If up IsNot Nothing Then

@@ -219,8 +219,7 @@ Partial Public Class Email
     Protected Friend Shared Sub AddEmails2List(ByRef emlst As List(Of String), emstr As String)
         Dim foundit As Boolean
         If emstr Is Nothing Then Exit Sub
-        Dim emstr2It = emstr.Split(AppConfig.EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
-        For Each emx In emstr2It
+        For Each emx In emstr.Split(AppConfig.EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
             emx = emx.Trim
             Dim ix As Integer = 0
             foundit = False
