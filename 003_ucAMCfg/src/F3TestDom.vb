@@ -21,7 +21,7 @@ Public Class F3TestDom
         Dim CktPwd As String
         Dim CktUId As String
         Dim EmailAdr As String
-        Dim pg As PrincipalContext = Nothing
+        Dim pc As PrincipalContext = Nothing
         Dim GI As Security.Principal.GenericIdentity = Nothing
         Dim oContext As ContextOptions
         Dim pcURL As String
@@ -51,14 +51,14 @@ Public Class F3TestDom
                     ' Server "ad1" with Port 389 gives "ad1:389". The default Port 0 gives
                     ' "ad1:0".
                     pcURL = dm.Server & ":" & dm.Port.ToString()
-                    pg = New PrincipalContext(ContextType.ApplicationDirectory, pcURL, dm.ContainerDN,
+                    pc = New PrincipalContext(ContextType.ApplicationDirectory, pcURL, dm.ContainerDN,
                     oContext, dm.Username, dm.Password)
                     AppendResult("Using an ApplicationDirectory PrincipalContext")
                     ' This context searches by UPN, so the test name must be in UPN form. The
                     ' other two search by SAM account name.
                     typIdent = IdentityType.UserPrincipalName
 
-                    Using upUpn As UserPrincipal = UserPrincipal.FindByIdentity(pg, typIdent, Username)
+                    Using upUpn As UserPrincipal = UserPrincipal.FindByIdentity(pc, typIdent, Username)
                         If Not (upUpn Is Nothing) Then
                             CktUId = upUpn.UserPrincipalName
                             ' GI is set only together with CktUId, so it is never Nothing where
@@ -72,12 +72,12 @@ Public Class F3TestDom
                     End Using ' upUpn
 
                 Case ContextType.Domain
-                    pg = New PrincipalContext(ContextType.Domain, dm.Server, dm.ContainerDN,
+                    pc = New PrincipalContext(ContextType.Domain, dm.Server, dm.ContainerDN,
                     oContext, dm.Username, dm.Password)
                     AppendResult("Using a Domain PrincipalContext")
                     typIdent = IdentityType.SamAccountName
 
-                    Using upSAM As UserPrincipal = UserPrincipal.FindByIdentity(pg, typIdent, Username)
+                    Using upSAM As UserPrincipal = UserPrincipal.FindByIdentity(pc, typIdent, Username)
                         If Not (upSAM Is Nothing) Then
                             CktUId = upSAM.SamAccountName
                             GI = New Security.Principal.GenericIdentity(dm.DomainName + "\" + upSAM.SamAccountName)
@@ -90,11 +90,11 @@ Public Class F3TestDom
                 Case ContextType.Machine
                     ' Uses the local machine's accounts. Server, ContainerDN, options and
                     ' credentials are all ignored.
-                    pg = New PrincipalContext(ContextType.Machine)
+                    pc = New PrincipalContext(ContextType.Machine)
                     AppendResult("Using a Machine PrincipalContext")
                     typIdent = IdentityType.SamAccountName
 
-                    Using upMcn As UserPrincipal = UserPrincipal.FindByIdentity(pg, typIdent, Username)
+                    Using upMcn As UserPrincipal = UserPrincipal.FindByIdentity(pc, typIdent, Username)
                         If Not (upMcn Is Nothing) Then
                             CktUId = upMcn.SamAccountName
                             GI = New Security.Principal.GenericIdentity(dm.DomainName + "\" + upMcn.SamAccountName)
@@ -129,10 +129,10 @@ Public Class F3TestDom
                 ' means nothing was stored above bit 5, and the overload without options is used.
                 If (typOptions <> 0) Then
                     ' The typed name is validated here, not the resolved CktUId.
-                    pcValidated = pg.ValidateCredentials(Username, CktPwd, typOptions)
+                    pcValidated = pc.ValidateCredentials(Username, CktPwd, typOptions)
 
                 Else
-                    pcValidated = pg.ValidateCredentials(Username, CktPwd)
+                    pcValidated = pc.ValidateCredentials(Username, CktPwd)
                 End If ' typOptions
 
                 If (pcValidated) Then
@@ -153,9 +153,9 @@ Public Class F3TestDom
         Finally
             ' Runs on every path, including after an exception. The UserPrincipal objects are
             ' already released by their Using blocks.
-            If pg IsNot Nothing Then
-                pg.Dispose()
-                pg = Nothing
+            If pc IsNot Nothing Then
+                pc.Dispose()
+                pc = Nothing
             End If
         End Try ' ex
     End Sub ' F3TestDom_Shown

@@ -563,8 +563,8 @@ Public Class Gbl
                         DBSplashScreen.ShowSplashScreen(cs, min)
                         mLog4.Log4.Debug("In CheckDBConnectionStatus waiting for mre")
                         DBSplashScreen.mreDBConnected.WaitOne()
-                        Dim dbSSS As Form = DBSplashScreen.GetSplashScreen()
-                        result = (dbSSS.DialogResult = DialogResult.Yes)
+                        Dim splash As Form = DBSplashScreen.GetSplashScreen()
+                        result = (splash.DialogResult = DialogResult.Yes)
                     Else
                         Using f As New f3DBPleaseWait
                             f.sqlConn = sqlconn

@@ -378,10 +378,10 @@ Partial Public Class f1Maint
         ' open a file dialog.
         If f1Shown = False Then Exit Sub
         Dim ckbr As CheckBox = sender
-        ckb_CheckedChanged(ckbr)
+        LoadEmailBodyFile(ckbr)
     End Sub
 
-    Private Sub ckb_CheckedChanged(ckb As CheckBox)
+    Private Sub LoadEmailBodyFile(ckb As CheckBox)
         Dim tag As ckbTag = ckb.Tag
         Dim ofd As OpenFileDialog = tag.ofd
         Dim tbr As TextBox = tag.tbSubj

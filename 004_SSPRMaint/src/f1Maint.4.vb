@@ -322,7 +322,7 @@ Partial Public Class f1Maint
         Dim cfgOptSet As Boolean = False
 
 
-        Dim admaXX As New Domain
+        Dim cmdLineDom As New Domain
 
         ' Once any argument is given the UI is hidden by default; only -ShowUI True or the rule
         ' after saving brings it back.
@@ -402,20 +402,20 @@ Partial Public Class f1Maint
 
                 Case "-DomDisplayName"
                     domOptSet = True
-                    admaXX.DomainName = val
+                    cmdLineDom.DomainName = val
                     doDomEdit = True
 
                 ' Accepts the digit or the short name, case-sensitively, so "dom" is rejected.
                 Case "-DomContextType"
                     Select Case val
                         Case "0", "Mach"
-                            admaXX.ContextType = DirectoryServices.AccountManagement.ContextType.Machine
+                            cmdLineDom.ContextType = DirectoryServices.AccountManagement.ContextType.Machine
 
                         Case "1", "Dom"
-                            admaXX.ContextType = DirectoryServices.AccountManagement.ContextType.Domain
+                            cmdLineDom.ContextType = DirectoryServices.AccountManagement.ContextType.Domain
 
                         Case "2", "Appl"
-                            admaXX.ContextType = DirectoryServices.AccountManagement.ContextType.ApplicationDirectory
+                            cmdLineDom.ContextType = DirectoryServices.AccountManagement.ContextType.ApplicationDirectory
 
                         Case Else
                             _exitCode = ExitCode.BadContextType
@@ -424,7 +424,7 @@ Partial Public Class f1Maint
                     doDomEdit = True
 
                 Case "-DomServer"
-                    admaXX.Server = val
+                    cmdLineDom.Server = val
                     doDomEdit = True
 
                 Case "-DomPort"
@@ -432,7 +432,7 @@ Partial Public Class f1Maint
                     ' UInt16 limits the port to 0-65535, so "70000" fails the parse and sets
                     ' BadDomPort.
                     If UInt16.TryParse(val, tPort) Then
-                        admaXX.Port = tPort
+                        cmdLineDom.Port = tPort
                     Else
                         _exitCode = ExitCode.BadDomPort
                         GoTo BadArgOut
@@ -440,11 +440,11 @@ Partial Public Class f1Maint
                     doDomEdit = True
 
                 Case "-DomUsername"
-                    admaXX.Username = val
+                    cmdLineDom.Username = val
                     doDomEdit = True
 
                 Case "-DomPwd"
-                    admaXX.Password = val
+                    cmdLineDom.Password = val
                     doDomEdit = True
 
                 Case "-DomContextOptions"
@@ -456,7 +456,7 @@ Partial Public Class f1Maint
                             _exitCode = ExitCode.ContextOptRange
                             GoTo BadArgOut
                         Else
-                            admaXX.ContextOptions = tContextOpt
+                            cmdLineDom.ContextOptions = tContextOpt
                         End If
                     Else
                         _exitCode = ExitCode.BadContextOpts
@@ -465,7 +465,7 @@ Partial Public Class f1Maint
                     doDomEdit = True
 
                 Case "-DomContainerDN"
-                    admaXX.ContainerDN = val
+                    cmdLineDom.ContainerDN = val
                     doDomEdit = True
 
                 Case "-DomTest"
@@ -547,22 +547,22 @@ NextOpt:
             If doDomSetup Then
                 DBSplashScreen.CloseSplashScreen()
                 DBSetupWiz.CloseSplashScreen()
-                Dim ADMAC As New Domain
-                DB1Ents.Domains.Add(ADMAC)
-                Call DomSetup(ADMAC)
-                ' Done without Save leaves ADMAC without a name: no domain to store.
-                If ADMAC.DomainName Is Nothing Then DB1Ents.Domains.Remove(ADMAC)
+                Dim setupDom As New Domain
+                DB1Ents.Domains.Add(setupDom)
+                Call DomSetup(setupDom)
+                ' Done without Save leaves setupDom without a name: no domain to store.
+                If setupDom.DomainName Is Nothing Then DB1Ents.Domains.Remove(setupDom)
             End If
 
             If doDomEdit Then
-                DB1Ents.Domains.Add(admaXX)
+                DB1Ents.Domains.Add(cmdLineDom)
             End If
 
             If doTest Then
                 DBSplashScreen.CloseSplashScreen()
                 DBSetupWiz.CloseSplashScreen()
 
-                Call DomEdit(admaXX)
+                Call DomEdit(cmdLineDom)
             End If
         End If
 

@@ -649,7 +649,7 @@ Partial Public Class f1Maint
     End Sub
 
     Private Function SetupPath(ByVal fp As String) As Boolean
-        Dim boo As Boolean = False
+        Dim pathValid As Boolean = False
 
         ' The box and the dialog get the path even when it fails the checks, so the user sees what
         ' was tried.
@@ -680,14 +680,14 @@ Partial Public Class f1Maint
                     For Each cfd As CustomFileDisplay In TableLayoutPanel1.Controls
                         cfd.gb.Enabled = True
                     Next
-                    boo = True
+                    pathValid = True
 
                 End If
             Else
                 lblPath.Text = "No such folder"
             End If
         End If
-        Return boo
+        Return pathValid
     End Function
 
     Private Sub SetupSF(ByVal fp As String, ByVal cfd As CustomFileDisplay)

@@ -39,12 +39,12 @@ Public Class f2AddDA
     End Sub
 
     Private Sub btnAddNew_Click(sender As Object, e As EventArgs) Handles btnAddNew.Click
-        Dim EscBtn As System.Windows.Forms.Button
+        Dim addBtn As System.Windows.Forms.Button
         Dim s As String
         Dim o As New DomainAlias
         Dim bAddedOK As Boolean
 
-        EscBtn = sender
+        addBtn = sender
         s = tbAlias.Text.Trim
         If s.Length = 0 Then
             MessageBox.Show("Please specify the new domain alias to add.", "New Alias Is Blank", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -59,7 +59,7 @@ Public Class f2AddDA
             ' Clearing before Close keeps FormClosing from asking to discard an alias already
             ' added.
             tbAlias.Clear()
-            Me.SelectNextControl(EscBtn, True, True, True, False)
+            Me.SelectNextControl(addBtn, True, True, True, False)
             bAddedOK = True
         Catch ex As Exception
             s = String.Format("Exception 2 adding new domain alias to the list{0}{1}", vbCrLf, ex.ToString)

@@ -39,17 +39,17 @@ Public Class f2DomSetup
     Dim but As Button = CType(sender, Button)
 
     '' get the new values 
-    Dim ndomt = UcAMCfg1.getNewDomain
+    Dim ucDom = UcAMCfg1.getNewDomain
     ' If the panel returns Nothing, nothing is saved and the dialog stays open.
-    If ndomt IsNot Nothing Then
-      newDom = New Domain(ndomt)
+    If ucDom IsNot Nothing Then
+      newDom = New Domain(ucDom)
     End If
 
 
     '' check contents
 
     If newDom IsNot Nothing Then
-      Dim tdomn = newDom.DomainName
+      Dim newName = newDom.DomainName
       ' The edited entry's Iid is carried over so the uniqueness check below skips that entry
       ' itself.
       newDom.Iid = _dm.Iid
@@ -57,7 +57,7 @@ Public Class f2DomSetup
 
       '' ensure domain name unique
       Dim w As BindingList(Of Domain) = _f1.bsDomain.DataSource
-      Dim x = (From Domain In w Where Domain.DomainName = tdomn AndAlso Not Domain.Iid = newDom.Iid).FirstOrDefault
+      Dim x = (From Domain In w Where Domain.DomainName = newName AndAlso Not Domain.Iid = newDom.Iid).FirstOrDefault
       If x IsNot Nothing Then
         MessageBox.Show($"The domain name specified is already present with ID {x.Iid}.{vbCrLf}Please use a different domain name or quit and edit ID {x.Iid} instead.", "Domain Name Already Exists", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Return

@@ -286,7 +286,7 @@ Public Class f2ImportV2DB
         Dim ucnt As Integer ' User count
 
         Dim res As String ' Result string
-        Dim lastEz As String = String.Empty ' Used to track the domain\user of the last line processed
+        Dim lastDom As String = String.Empty ' Used to track the domain\user of the last line processed
         Dim lastLogin As String = String.Empty ' Used to track the domain\user of the last line processed
         Dim linecnt As Integer
         Dim lineFormat As String = "^(.+\\.+?)\t(.+?)\t(.+)$"
@@ -330,21 +330,21 @@ Public Class f2ImportV2DB
                         Invoke(updtTxtBoxDlgt, {res})
                         Continue Do
                     End If
-                    Dim usrNm As String = domlogin(0)
+                    Dim domNm As String = domlogin(0)
                     Dim loginNm As String = domlogin(1)
                     Dim domObj As Domain = (From tv In CType(f1.bsDomain.List, System.ComponentModel.BindingList(Of Domain))
-                                 Where tv.DomainName.Equals(usrNm, StringComparison.OrdinalIgnoreCase)).FirstOrDefault
+                                 Where tv.DomainName.Equals(domNm, StringComparison.OrdinalIgnoreCase)).FirstOrDefault
                     ' Don't display all this info or look the user up again if it's the same user as the last one processed
-                    If String.Compare(usrNm, lastEz, True) <> 0 OrElse String.Compare(loginNm, lastLogin, True) <> 0 Then
-                        res = $"Processing user {usrNm}\{loginNm} starting at line {linecnt}"
+                    If String.Compare(domNm, lastDom, True) <> 0 OrElse String.Compare(loginNm, lastLogin, True) <> 0 Then
+                        res = $"Processing user {domNm}\{loginNm} starting at line {linecnt}"
                         Invoke(updtTxtBoxDlgt, {res})
-                        lastEz = usrNm
+                        lastDom = domNm
                         lastLogin = loginNm
 
                         If IsNothing(domObj) Then
                             usr = Nothing
                         Else
-                            usr = Gbl.UserRecGetOrAddNoEmailNoActivity(usrNm, loginNm)
+                            usr = Gbl.UserRecGetOrAddNoEmailNoActivity(domNm, loginNm)
                             ' First check if the user is new. If a user is new and we are over our license count limit, don't add any other users
                             If Not IsNothing(usr) Then
                                 If AppConfig.LicUsers > 0 Then
@@ -376,9 +376,9 @@ Public Class f2ImportV2DB
                     ' Insert the answer record
                     If usr Is Nothing Then
                         If IsNothing(domObj) Then
-                            res = $"At line {linecnt}: Domain |{usrNm}| does not exist in the V3 database so user {usrNm}\{loginNm} cannot be added. Please first define the domain, then try the import again."
+                            res = $"At line {linecnt}: Domain |{domNm}| does not exist in the V3 database so user {domNm}\{loginNm} cannot be added. Please first define the domain, then try the import again."
                         Else
-                            res = $"At line {linecnt}: DB error encountered for user {usrNm}\{loginNm}"
+                            res = $"At line {linecnt}: DB error encountered for user {domNm}\{loginNm}"
                         End If
                         Invoke(updtTxtBoxDlgt, {res})
                         ecnt += 1

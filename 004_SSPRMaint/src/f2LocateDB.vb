@@ -199,8 +199,8 @@ current_NoChange:
 ' The registry is read again after the write, so the form, f1 and DispCur all hold the value that
 ' was actually stored.
 checkwritereg:
-        Dim bKB As Boolean = Gbl.WriteReg(DispNew.RegVal)
-        If bKB = True Then
+        Dim regWritten As Boolean = Gbl.WriteReg(DispNew.RegVal)
+        If regWritten = True Then
             tbRegCur.Text = DispNew.RegVal
             Dim scs As Gbl.wcsapret = Gbl.WriteCS2AppConfig(DispNew.RegVal)
             ' An Abort from the app config write ends the window with Abort, even though the
@@ -247,9 +247,9 @@ DBAbort:
             Return
         End If
 
-        Dim bKB As Boolean = Gbl.WriteReg(nv)
+        Dim regWritten As Boolean = Gbl.WriteReg(nv)
 
-        If bKB = True Then
+        If regWritten = True Then
             tbRegCur.Text = nv
             Dim scs As Gbl.wcsapret = Gbl.WriteCS2AppConfig(nv)
             If scs.dr = DialogResult.Abort Then

@@ -94,14 +94,14 @@ Public Class f3ReconcileEmails
     ''' One handler serves all three checkboxes. It relies on the Tag that Load sets.
     ''' </summary>
     Private Sub ckbDisable_CheckedChanged(sender As Object, e As EventArgs) Handles ckbDisable.CheckedChanged, ckbRemove.CheckedChanged, CkbDelQs.CheckedChanged
-        Dim p As CheckBox = CType(sender, CheckBox)
-        Dim l As ckbTag = CType(p.Tag, ckbTag)
-        l.EMbodyTxt = ckb_CheckedChanged(p, l.ofd, l.tbSubj, l.tbBodyFnam)
+        Dim ckb As CheckBox = CType(sender, CheckBox)
+        Dim ckbData As ckbTag = CType(ckb.Tag, ckbTag)
+        ckbData.EMbodyTxt = ReadEmailBodyFile(ckb, ckbData.ofd, ckbData.tbSubj, ckbData.tbBodyFnam)
     End Sub
-    Private Function ckb_CheckedChanged(ByVal ckb As CheckBox, ByVal ofd As OpenFileDialog, ByVal tbSubj As TextBox, ByVal tbBodyFnam As TextBox) As String
+    Private Function ReadEmailBodyFile(ByVal ckb As CheckBox, ByVal ofd As OpenFileDialog, ByVal tbSubj As TextBox, ByVal tbBodyFnam As TextBox) As String
         ' The empty default is what comes back when the file dialog is cancelled, the file is
         ' blank or reading fails, so each of those ends up unchecking the box.
-        ckb_CheckedChanged = String.Empty
+        ReadEmailBodyFile = String.Empty
         If ckb.Checked Then
             If ofd.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Dim fs As FileStream = Nothing
@@ -111,8 +111,8 @@ Public Class f3ReconcileEmails
                     ' open.
                     fs = New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete)
                     srdr = New StreamReader(fs, Encoding.UTF8)
-                    ckb_CheckedChanged = srdr.ReadToEnd()
-                    If String.IsNullOrWhiteSpace(ckb_CheckedChanged) Then
+                    ReadEmailBodyFile = srdr.ReadToEnd()
+                    If String.IsNullOrWhiteSpace(ReadEmailBodyFile) Then
                         MessageBox.Show((String.Format("The file {1} contains no text.{0}{0}Please provide a file containing the email body text.", vbCrLf, ofd.FileName)), "Empty file not accepted")
                     End If
                 Catch ex As Exception
@@ -131,14 +131,14 @@ Public Class f3ReconcileEmails
             tbSubj.Enabled = False
             Exit Function
         End If
-        If ckb.Checked AndAlso Not String.IsNullOrWhiteSpace(ckb_CheckedChanged) Then
-            MessageBox.Show(ckb_CheckedChanged, "Email body")
+        If ckb.Checked AndAlso Not String.IsNullOrWhiteSpace(ReadEmailBodyFile) Then
+            MessageBox.Show(ReadEmailBodyFile, "Email body")
             tbBodyFnam.Text = ofd.FileName
             tbSubj.Enabled = True
         Else
             'report status and clear fields
             tbBodyFnam.Text = String.Empty
-            ckb_CheckedChanged = String.Empty
+            ReadEmailBodyFile = String.Empty
             ' Setting Checked here raises CheckedChanged again, and that nested call takes the
             ' unchecked branch, clears the fields and stores an empty body. A checkbox therefore
             ' stays ticked only when a non-blank body was read.

@@ -198,14 +198,14 @@ Partial Public Class Email
     ''' </summary>
     Protected Friend Shared Function EmailList2String(ByRef eml As List(Of String)) As String
         Dim sB As New StringBuilder(200)
-        Dim faF As Boolean = True
+        Dim isFirst As Boolean = True
         For Each s In eml
             If Not String.IsNullOrWhiteSpace(s) Then
-                If Not faF Then
+                If Not isFirst Then
                     sB.Append(","c)
                 End If
                 sB.Append(s)
-                faF = False
+                isFirst = False
             End If
         Next s
         Return sB.ToString
