@@ -139,43 +139,39 @@ Public Class DBSplashScreen
     End Sub
 
     Private Sub f3DBPleaseWait_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        ' This connection is never opened; it is disposed as soon as the handler returns.
-        Using conn As New SqlConnection()
-            Dim connStr As String = sqlConnStr
-            startTime = Date.Now
-            Refresh()
-            Dim sError As String = String.Empty
-            'check attachment filename is valid
-            Try
-                ' A blank string is thrown so it is logged through the catch below.
-                If String.IsNullOrWhiteSpace(connStr) Then
-                    Throw New ApplicationException("No conn string")
-                End If
-                Dim csb As New SqlConnectionStringBuilder(connStr)
-                ' Without AttachDBFilename the file check is skipped, unlike f3DBPleaseWait.
-                If Not String.IsNullOrWhiteSpace(csb.AttachDBFilename) AndAlso My.Computer.FileSystem.FileExists(csb.AttachDBFilename) = False Then
-                    sError = "Error checking database connection: File not found for file=" & csb.AttachDBFilename
-                End If
-            Catch ex As Exception
-                sError = "Exception checking database connection: " & ex.ToString
-            End Try
-            If String.IsNullOrEmpty(sError) = False Then
-                Gbl.EL1.WriteEntry("For connection string=" & MaskedConnStr(sqlConnStr) & vbNewLine & sError, EventLogEntryType.Error)
-                Me.DialogResult = Windows.Forms.DialogResult.No
-                ' Returns without closing; the waiter is released and CloseSplashScreen closes the
-                ' form.
-                mreDBConnected.Set()
-                Return
+        startTime = Date.Now
+        Refresh()
+        Dim sError As String = String.Empty
+        'check attachment filename is valid
+        Try
+            ' A blank string is thrown so it is logged through the catch below.
+            If String.IsNullOrWhiteSpace(sqlConnStr) Then
+                Throw New ApplicationException("No conn string")
             End If
-            'starting the connection process "async" appears to keep the progress bar (marque) looping
-            BackgroundWorker1.RunWorkerAsync()
-        End Using
+            Dim csb As New SqlConnectionStringBuilder(sqlConnStr)
+            ' Without AttachDBFilename the file check is skipped, unlike f3DBPleaseWait.
+            If Not String.IsNullOrWhiteSpace(csb.AttachDBFilename) AndAlso My.Computer.FileSystem.FileExists(csb.AttachDBFilename) = False Then
+                sError = "Error checking database connection: File not found for file=" & csb.AttachDBFilename
+            End If
+        Catch ex As Exception
+            sError = "Exception checking database connection: " & ex.ToString
+        End Try
+        If String.IsNullOrEmpty(sError) = False Then
+            Gbl.EL1.WriteEntry("For connection string=" & MaskedConnStr(sqlConnStr) & vbNewLine & sError, EventLogEntryType.Error)
+            Me.DialogResult = Windows.Forms.DialogResult.No
+            ' Returns without closing; the waiter is released and CloseSplashScreen closes the
+            ' form.
+            mreDBConnected.Set()
+            Return
+        End If
+        'starting the connection process "async" appears to keep the progress bar (marque) looping
+        BackgroundWorker1.RunWorkerAsync()
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim bwRes As New BWResult
         bwRes.exception = String.Empty
-        ' The worker opens its own connection because the one in Shown is already disposed.
+        ' The worker opens the only connection; Shown checks the string alone.
         Using conn As New SqlConnection(sqlConnStr)
             Try
                 conn.Open()
