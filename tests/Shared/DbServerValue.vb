@@ -11,7 +11,8 @@ Friend Class DbServerValue
     Private Const Name As String = "dbServer"
     ' Opened for each use: under Mono, closing one handle of a key (as SSPRSetupRegistry does)
     ' ends every other open handle of that key.
-    Private Const Key As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Jalremex AG\SSPR"
+    Private Const SubKey As String = "SOFTWARE\Jalremex AG\SSPR"
+    Private Const Key As String = "HKEY_LOCAL_MACHINE\" & SubKey
 
     Private ReadOnly _old As Object = Registry.GetValue(Key, Name, Nothing)
 
@@ -27,7 +28,7 @@ Friend Class DbServerValue
         If _old IsNot Nothing Then
             Registry.SetValue(Key, Name, _old)
         Else
-            Using k = Registry.LocalMachine.OpenSubKey("SOFTWARE\Jalremex AG\SSPR", True)
+            Using k = Registry.LocalMachine.OpenSubKey(SubKey, True)
                 k.DeleteValue(Name, False)
             End Using
         End If
