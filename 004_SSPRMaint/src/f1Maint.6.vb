@@ -471,12 +471,9 @@ Partial Public Class f1Maint
         f2AddD.BringToFront()
     End Sub
     ' Discard changes - reload data from DB
-    Private Sub btnDiscard_Click(sender As Object, e As EventArgs) Handles btnCQsDiscard.Click, btnCfgDiscard.Click, btnDomDiscard.Click, btnAddDA.Click
+    Private Sub btnDiscard_Click(sender As Object, e As EventArgs) Handles btnCQsDiscard.Click, btnCfgDiscard.Click, btnDomDiscard.Click
         ' Disposing the context drops unsaved edits on every tab, not just the tab whose button
-        ' was clicked. LoadDataConfig runs first and creates the new context. Add New Domain Alias
-        ' runs it too (its tab has no edits of its own: Disabled saves at once, the alias dialog
-        ' writes to the DB): what it drops are edits whose tab was left with "No" to AskSave's
-        ' "Unsaved changes will be discarded".
+        ' was clicked. LoadDataConfig runs first and creates the new context.
         DB1Ents.Dispose()
         DB1Ents = Nothing
         LoadDataConfig()

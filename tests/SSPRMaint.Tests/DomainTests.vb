@@ -150,8 +150,10 @@ Public Class DomainTests
                 Assert.Equal(pwd = "Pw-1alice", t.Results.Single().Contains("User credentials validated: Name=|APPDIR\alice@dc1.corp| Email=|alice@corp.example|"))
             Next
 
-            ' The alias dialog lists the active domains and starts on the default one.
+            ' The alias dialog lists the active domains and starts on the default one; opening it
+            ' keeps an edit that leaving the Domains tab did not save.
             AppConfig.DefaultDomainID = dom.Iid
+            back.Server = "dc2.corp"
             Using New Dialogs()
                 f.tc1.SelectedIndex = 2
             End Using
@@ -159,6 +161,7 @@ Public Class DomainTests
                 f.btnAddDA.PerformClick()
                 Assert.Empty(d.Captions)
             End Using
+            Assert.Equal("dc2.corp", CType(f.bsDomain.List, IList(Of Domain)).Single(Function(x) x.Iid = dom.Iid).Server)
             Assert.Equal(dom.Iid, CInt(f.f2AddDA.ddDomain.SelectedValue))
             f.f2AddDA.tbAlias.Text = "apps.corp.example"
             f.f2AddDA.btnAddNew.PerformClick()
