@@ -6,6 +6,8 @@ Public Class f2UpdateCQUC
         Public ecnt As Integer
         Public ex As Exception
     End Class
+    ' The result of the current run. A stopped run's e.Result cannot be read in RunWorkerCompleted.
+    Private _bwr As backgroundWorkerResult
     Protected k1(31) As Byte, k2(31) As Byte
     Private _f1 As f1Maint
     Private cqCnts() As Integer
@@ -48,7 +50,7 @@ Public Class f2UpdateCQUC
         Dim bgw As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         Dim bwr As New backgroundWorkerResult
         ' This is set before any work, so completion gets the counts and any exception.
-        e.Result = bwr
+        _bwr = bwr
 
         Try
             Crypto.GetMasterKeys(Crypto.k1, Crypto.k2, ConfigIDs.InstanceName)
@@ -122,7 +124,7 @@ Public Class f2UpdateCQUC
         tsbStop.Enabled = False
         tsbStop.Text = "Stopped"
 
-        Dim bwr As backgroundWorkerResult = CType(e.Result, backgroundWorkerResult)
+        Dim bwr As backgroundWorkerResult = _bwr
         Dim finalMessage = "Final status: Unknown"
         If bwr.ex IsNot Nothing Then
             finalMessage = bwr.ex.ToString

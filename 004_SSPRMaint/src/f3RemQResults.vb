@@ -65,6 +65,8 @@ Public Class f3RemQResults
         Public ecnt As Integer ' number of errors and exceptions
         Public ex As Exception
     End Class
+    ' The result of the current run. A stopped run's e.Result cannot be read in RunWorkerCompleted.
+    Private _bwr As backgroundWorkerResult
     ''' <summary>
     ''' Runs on the worker thread and touches the form only through ReportProgress, whose handler
     ''' runs on the UI thread and writes to rtbResults.
@@ -73,7 +75,7 @@ Public Class f3RemQResults
         System.ComponentModel.DoWorkEventArgs) Handles bgwCQs.DoWork
         Dim bw As BackgroundWorker = CType(sender, BackgroundWorker)
         Dim bwr As backgroundWorkerResult = New backgroundWorkerResult
-        e.Result = bwr
+        _bwr = bwr
 
         Try
             ' Loads the shared keys into Crypto.k1 and Crypto.k2. The Finally block zeroes them
@@ -264,9 +266,9 @@ Public Class f3RemQResults
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgwCQs.RunWorkerCompleted
-        ' e.Result contains the value returned from the DoWork routine
+        ' _bwr holds the counts of the run, whether it completed, failed or was stopped.
 
-        Dim bwr As backgroundWorkerResult = CType(e.Result, backgroundWorkerResult)
+        Dim bwr As backgroundWorkerResult = _bwr
         Dim msg As String = "Final status: Unknown"
         If bwr.ex IsNot Nothing Then
             msg = bwr.ex.ToString

@@ -61,6 +61,22 @@ Public Class CannedQsTests
                 f.btnUpdaeUC.PerformClick()
             End Using
             Assert.Equal({3, 0, 1, AppConfig.MinAnswers - 1}, Enumerable.Range(0, 4).Select(Function(i) grid(i).UsedCount))
+            ' Stopped as soon as it starts, the check reports the stop.
+            Dim log As String = Nothing
+            Using New Dialogs(Function(x)
+                                  Dim u = TryCast(x, f2UpdateCQUC)
+                                  If u Is Nothing Then Return DialogResult.OK
+                                  If u.tsbStop.Text = "Start" Then u.BeginInvoke(New Action(Sub()
+                                                                                               u.tsbStop.PerformClick()
+                                                                                               u.tsbStop.PerformClick()
+                                                                                           End Sub))
+                                  If u.tsbStop.Text <> "Stopped" Then Return DialogResult.None
+                                  log = u.rtbResults.Text
+                                  Return DialogResult.OK
+                              End Function)
+                f.btnUpdaeUC.PerformClick()
+            End Using
+            Assert.Contains("Check canceled after", log)
 
             ' A question added at position 2 typed into the dialog, then the first row typed past
             ' the last position and the fourth to the first: the grid re-sorts each time, the
@@ -93,6 +109,7 @@ Public Class CannedQsTests
                 f.tsmiCQDel.PerformClick()
                 Assert.Contains("Aborted", d.Captions)
             End Using
+            Assert.Contains("Remove canceled after", _results)
             AppConfig.EmailSmtpPort = smtpPort
             hang.Stop()
             Assert.False(grid(0).Idisabled)
@@ -124,6 +141,9 @@ Public Class CannedQsTests
         Return If(tsb.Text = endText, result, DialogResult.None)
     End Function
 
+    ' The results window's text when its run ended.
+    Private Shared _results As String
+
     ''' <summary>
     ''' As a user removes a question in f2DelQ with both e-mail texts: confirms, and in the
     ''' results window either stops at once and closes the window after the stop (when the mail
@@ -145,6 +165,7 @@ Public Class CannedQsTests
             If Not f3.rtbResults.Text.Contains("Checking every entry") Then Return DialogResult.None
             If hang IsNot Nothing AndAlso f3.tsbStop.Text = "Stop" Then f3.tsbStop.PerformClick() : hang.Stop()
             If f3.bgwCQs.IsBusy Then Return DialogResult.None
+            _results = f3.rtbResults.Text
             ' Finished: Exit when it offers it, else the window's close box.
             Return If(f3.tsbStop.Text = "Exit", Click(f3.tsbStop, "Exit", "", DialogResult.None), DialogResult.Cancel)
         End If
