@@ -286,13 +286,14 @@ Partial Public Class f1Maint
                                 Return
                             End If
                         Case ConfigIDs.ConfigID.MinAnswers
+                            Dim cfgMinQ As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MinQuestions).First
                             Dim cfgMaxQ As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.MaxQuestions).First
                             Dim cfgTry As Config = (From cf In cfgs Where cf.Iid = ConfigIDs.ConfigID.TryAnotherQuestions).First
 
                             Dim maxQ As Integer = CInt(Val(cfgMaxQ.StrValue))
                             Dim tryA As Integer = CInt(Val(cfgTry.StrValue))
                             ' Example: MaxQuestions 6 and TryAnotherQuestions 2 allow MinAnswers
-                            ' from 1 to 4.
+                            ' from 1 to 4, and no more than MinQuestions.
                             Dim total As Integer = i + tryA
 
                             If i <= 0 OrElse i > maxQ Then
@@ -301,6 +302,10 @@ Partial Public Class f1Maint
                                 Return
                             ElseIf total > maxQ Then
                                 MessageBox.Show("MinAnswers + TryAnotherQuestions must be <= MaxQuestions" & vbCrLf & vbCrLf & "(To revert to the previous value, use the Escape key)", "Invalid Value")
+                                e.Cancel = True
+                                Return
+                            ElseIf i > CInt(Val(cfgMinQ.StrValue)) Then
+                                MessageBox.Show("MinQuestions must be >= MinAnswers" & vbCrLf & vbCrLf & "(To revert to the previous value, use the Escape key)", "Invalid Value")
                                 e.Cancel = True
                                 Return
                             End If

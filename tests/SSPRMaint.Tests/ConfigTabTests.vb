@@ -102,7 +102,8 @@ Public Class ConfigTabTests
             ' Defaults: MinQuestions 5, MinAnswers 3, MaxQuestions 8, TryAnotherQuestions 2.
             For Each c In {(8, "x", "Value must be an integer"), (1, "yes", "Value must be either True or False"),
                            (8, "4", "Value must be >= MinQuestions"), (7, "7", "MinAnswers + TryAnotherQuestions must be <= MaxQuestions"),
-                           (6, "2", "MinQuestions must be >= MinAnswers"), (87, "-1", "TryAnotherQuestions must be >= 0")}
+                           (6, "2", "MinQuestions must be >= MinAnswers"), (7, "6", "MinQuestions must be >= MinAnswers"),
+                           (87, "-1", "TryAnotherQuestions must be >= 0")}
                 Dim before As Object = Cell(f, c.Item1, "Value").Value
                 Assert.Equal({c.Item3 & vbCrLf & vbCrLf & "(To revert to the previous value, use the Escape key)"}, Edit(f, c.Item1, c.Item2))
                 Assert.Equal(before, Cell(f, c.Item1, "Value").Value)
