@@ -37,19 +37,19 @@ Public Class Email
             Return SentAlertResult.No_Destination
         End If
         Dim mimeMsg As New MimeMessage()
-        ' Each comma-separated piece must parse as a mailbox. A parse exception is thrown to the
+        ' Each piece between separators must parse as a mailbox. A parse exception is thrown to the
         ' caller rather than becoming Send_Error, because the Try below covers only the enqueue.
-        For Each adr As String In mTo.Split(","c)
+        For Each adr As String In mTo.Split(EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
             mimeMsg.To.Add(MailboxAddress.Parse(adr))
         Next
 
         If Not String.IsNullOrWhiteSpace(mBcc) Then
-            For Each adr As String In mBcc.Split(","c)
+            For Each adr As String In mBcc.Split(EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
                 mimeMsg.Bcc.Add(MailboxAddress.Parse(adr))
             Next
         End If
         If Not String.IsNullOrWhiteSpace(mCc) Then
-            For Each adr As String In mCc.Split(","c)
+            For Each adr As String In mCc.Split(EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
                 mimeMsg.Cc.Add(MailboxAddress.Parse(adr))
             Next
         End If
@@ -160,17 +160,17 @@ Public Class Email
 
         'Parse out the email addresses
         Dim mimeMsg As New MimeMessage()
-        For Each adr As String In mTo.Split(","c)
+        For Each adr As String In mTo.Split(EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
             mimeMsg.To.Add(MailboxAddress.Parse(adr))
         Next
 
         If Not String.IsNullOrWhiteSpace(mBcc) Then
-            For Each adr As String In mBcc.Split(","c)
+            For Each adr As String In mBcc.Split(EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
                 mimeMsg.Bcc.Add(MailboxAddress.Parse(adr))
             Next
         End If
         If Not String.IsNullOrWhiteSpace(mCc) Then
-            For Each adr As String In mCc.Split(","c)
+            For Each adr As String In mCc.Split(EmailSepChrs, StringSplitOptions.RemoveEmptyEntries)
                 mimeMsg.Cc.Add(MailboxAddress.Parse(adr))
             Next
         End If
